@@ -916,9 +916,12 @@ Public onoffStr() As String = {"OFF", "ON"}
             End If
         End If
 
+        ' A fraction that rounds up to a whole unit carries into the integer part.
+        If DTm >= DotArr(If(_para = PARAMETER.PH, 2, range)) Then ITm += 1 : DTm = 0
         ' Phase uses the fixed 3-decimal entry (index 2), and the resistance-type parameters use
         ' the current range's entry.
         If _para = PARAMETER.T Then
+
             post = dm.ToString(T_format, CultureInfo.InvariantCulture)
         ElseIf _para = PARAMETER.V Then
             post = dm.ToString(V_format, CultureInfo.InvariantCulture)

@@ -34,3 +34,17 @@ Public Structure STRUCTURE_SWEEP
     Dim sweep4_interval As Integer
     Dim sweep4_timeunit As Integer
 End Structure
+
+''' <summary>
+''' Frequency bands that GetFreqIndex returns, in band order.
+''' </summary>
+Public Enum CounterFrequencyOption
+    f0k_05 = 0
+    f0_1k = 1
+    f1k = 2
+    f10k = 3
+    f100k = 4
+    f200k = 5
+    f1M = 6
+    f5M = 7
+End Enum

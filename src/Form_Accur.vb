@@ -623,7 +623,7 @@ Public Class Form_Accur
             Case 2   'Vrms
                 ' This is 0.0035 % of the reading plus V_Tbl_Alpha counts of V_Resolution (10 µV).
                 ' For example, 4 V gives 0.00014 + 5 × 0.00001 = 0.00019 V.
-                ret = ParaMain * 0.0035 * 0.01 + V_Tbl_Alpha(CInt(g_Speed)) * V_Resolution
+                ret = Math.Abs(ParaMain) * 0.0035 * 0.01 + V_Tbl_Alpha(CInt(g_Speed)) * V_Resolution
             Case 3   'Temperature
                 Select Case g_Sensor
 
@@ -714,7 +714,7 @@ Public Class Form_Accur
                     Case TEMP.HIGH, TEMP.LOW
                         ' Here the base is the measured voltage itself. For example, 4 V at 35 °C
                         ' gives (0.00002 + 0.00001) × 7 = 0.00021 V.
-                        ret = (_dBaseVal * 0.0005 * 0.01 + V_Resolution) * dif   'Low/High
+                        ret = (Math.Abs(_dBaseVal) * 0.0005 * 0.01 + V_Resolution) * dif   'Low/High
                     Case Else
                         ret = Error_Accur_Temp
                 End Select

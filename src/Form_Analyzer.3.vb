@@ -80,7 +80,6 @@ Partial Public Class Form_Analyzer
         ParameterToolStripMenuItem.Checked = False
         Cole2PlotToolStripMenuItem.Checked = True
 
-        AddHandler Me.MouseWheel, New MouseEventHandler(AddressOf Form_Analyzer_MouseWheel)
 
         ' Any running measurement is aborted before the trigger setting is read.
         InterfaceLib.WriteData(":ABOR")

@@ -244,7 +244,7 @@ Partial Public Class Form_Analyzer
         Dim ret As Boolean = False
         Dim answer As DialogResult
         Select Case mode_anal
-            Case e_ModeAnal.MODE_ANAL_Parameter
+            Case _MODE_ANALYZE.PARAMETER
                 Me.Cbx_Analyzer_Func.Items.Clear()
                 ' &H5 - 1 is 4, so all five function labels 0..4 are listed. func must therefore
                 ' lie in 0..4.
@@ -253,7 +253,7 @@ Partial Public Class Form_Analyzer
                 Next i
                 Me.Cbx_Analyzer_Func.SelectedIndex = func
                 ret = True
-            Case e_ModeAnal.MODE_ANAL_Cole_Cole
+            Case _MODE_ANALYZE.COLE2PLOT
                 ' Cole-Cole mode allows only functions 0 and 1. Any other function has to be
                 ' changed to 0 or the mode has to be left.
                 If (func = &H0 Or func = &H1) = False Then
@@ -326,6 +326,21 @@ Partial Public Class Form_Analyzer
         Call SetAvgT(avg_T)
     End Sub
 
+    ''' <summary>
+    ''' Shows the average voltage; NaN means no value and clears the box.
+    ''' </summary>
+    Public Sub SetAvgV(ByVal value As Double)
+        Me.Tbx_ANALYZER_AVE_V.Text = If(Double.IsNaN(value), "", value.ToString(format_All(PARAMETER.V), CultureInfo.InvariantCulture))
+    End Sub
+
+    ''' <summary>
+    ''' Shows the average temperature; NaN means no value and clears the box.
+    ''' </summary>
+    Public Sub SetAvgT(ByVal value As Double)
+        Me.Tbx_ANALYZER_AVE_T.Text = If(Double.IsNaN(value), "", value.ToString(format_All(PARAMETER.T), CultureInfo.InvariantCulture))
+    End Sub
+
+
     Public Sub InitFreq()
         Me.Tbx_ANALYZER_FREQ.BackColor = System.Drawing.Color.White
         Me.Tbx_ANALYZER_FREQ.BackColor = System.Drawing.SystemColors.Control
@@ -373,7 +388,7 @@ Partial Public Class Form_Analyzer
     ''' </summary>
     Public Sub InitGraph()
         Select Case mode_anal
-            Case e_ModeAnal.MODE_ANAL_Parameter
+            Case _MODE_ANALYZE.PARAMETER
                 Chart1.ChartAreas(AREA_PARAMETER).Visible = True
                 Chart1.ChartAreas(AREA_COLE2PLOT).Visible = False
 
@@ -384,10 +399,10 @@ Partial Public Class Form_Analyzer
 
                 ' For evenly spanned points the X axis counts points with format "D". Otherwise it
                 ' shows frequency with "F2", so 1234.5 shows as "1234.50".
-                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_MAP.OuterAxisX, If(Sweep.sweep_set_mode = SWEEP_MODE.EVENLY_SPANNED_POINTS, "POINTS", "FREQUENCY(Hz)"), Double.NaN, Double.NaN, False, True, True, True, If(Sweep.sweep_set_mode = SWEEP_MODE.EVENLY_SPANNED_POINTS, "D", "F2"))
+                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_TYPE._X, If(Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL, "POINTS", "FREQUENCY(Hz)"), Double.NaN, Double.NaN, False, True, True, True, If(Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL, "D", "F2"))
                 ' "#.00E0" shows values in scientific form. For example, 1234.5 shows as "1.23E3".
-                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_MAP.OuterAxisY, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
-                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_MAP.OuterAxisY2, paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
+                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_TYPE._Y, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
+                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_TYPE._Y2, paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
 
                 SetSerSetting(Chart1, SER_COLE2PLOT, False, "Cole-Cole Plot", Chart1.Series(SER_COLE2PLOT).Color)
 
@@ -397,7 +412,7 @@ Partial Public Class Form_Analyzer
                 SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> 0, True, False), paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Color.Orange)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(para(2)) & GetParaUnitStr2(para(2)), Color.LightBlue)
                 SetSerSetting(Chart1, SER_PARA4, False, paralabel_All(para(3)) & GetParaUnitStr2(para(3)), Color.Pink)
-            Case e_ModeAnal.MODE_ANAL_Cole_Cole
+            Case _MODE_ANALYZE.COLE2PLOT
                 Chart1.ChartAreas(AREA_PARAMETER).Visible = False
                 Chart1.ChartAreas(AREA_COLE2PLOT).Visible = True
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.ScaleView.ZoomReset()
@@ -406,9 +421,9 @@ Partial Public Class Form_Analyzer
                 Chart1.ChartAreas(AREA_COLE2PLOT).CursorY.Position = Double.NaN
                 ' Cole-Cole plots para(0) on X against para(1) on Y. The Y title carries a leading
                 ' "-", and Y2 is labeled with frequency.
-                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_MAP.OuterAxisX, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
-                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_MAP.OuterAxisY, "-" & paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
-                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_MAP.OuterAxisY2, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
+                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._X, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
+                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y, "-" & paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
+                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y2, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
                 ' In Cole-Cole mode only the Cole-Cole series can be shown, and that depends only
                 ' on para(1).
                 SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> 0, True, False), "Cole-Cole Plot", Color.LimeGreen)
@@ -425,14 +440,14 @@ Partial Public Class Form_Analyzer
     ''' </summary>
     Public Sub UpdateGraphset()
         Select Case mode_anal
-            Case e_ModeAnal.MODE_ANAL_Parameter
+            Case _MODE_ANALYZE.PARAMETER
                 Chart1.ChartAreas(AREA_PARAMETER).Visible = True
                 Chart1.ChartAreas(AREA_COLE2PLOT).Visible = False
                 Chart1.ChartAreas(AREA_PARAMETER).AxisX.ScaleView.ZoomReset()
                 Chart1.ChartAreas(AREA_PARAMETER).CursorX.Position = Double.NaN
-                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_MAP.OuterAxisX, If(Sweep.sweep_set_mode = SWEEP_MODE.EVENLY_SPANNED_POINTS, "POINTS", "FREQUENCY(Hz)"), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_PARAMETER).AxisX.MajorGrid.Enabled, Chart1.ChartAreas(AREA_PARAMETER).AxisX.MajorTickMark.Enabled, True, If(Sweep.sweep_set_mode = SWEEP_MODE.EVENLY_SPANNED_POINTS, "D", "F2"))
-                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_MAP.OuterAxisY, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_PARAMETER).AxisY.MajorGrid.Enabled, Chart1.ChartAreas(AREA_PARAMETER).AxisY.MajorTickMark.Enabled, False, "#.00E0")
-                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_MAP.OuterAxisY2, paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_PARAMETER).AxisY2.MajorGrid.Enabled, Chart1.ChartAreas(AREA_PARAMETER).AxisY2.MajorTickMark.Enabled, False, "#.00E0")
+                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_TYPE._X, If(Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL, "POINTS", "FREQUENCY(Hz)"), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_PARAMETER).AxisX.MajorGrid.Enabled, Chart1.ChartAreas(AREA_PARAMETER).AxisX.MajorTickMark.Enabled, True, If(Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL, "D", "F2"))
+                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_TYPE._Y, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_PARAMETER).AxisY.MajorGrid.Enabled, Chart1.ChartAreas(AREA_PARAMETER).AxisY.MajorTickMark.Enabled, False, "#.00E0")
+                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_TYPE._Y2, paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_PARAMETER).AxisY2.MajorGrid.Enabled, Chart1.ChartAreas(AREA_PARAMETER).AxisY2.MajorTickMark.Enabled, False, "#.00E0")
 
                 SetSerSetting(Chart1, SER_COLE2PLOT, False, "Cole-Cole Plot", Chart1.Series(SER_COLE2PLOT).Color)
 
@@ -440,16 +455,16 @@ Partial Public Class Form_Analyzer
                 SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> 0, True, False), paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Chart1.Series(SER_PARA2).Color)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(para(2)) & GetParaUnitStr2(para(2)), Chart1.Series(SER_PARA3).Color)
                 SetSerSetting(Chart1, SER_PARA4, False, paralabel_All(para(3)) & GetParaUnitStr2(para(3)), Chart1.Series(SER_PARA4).Color)
-            Case e_ModeAnal.MODE_ANAL_Cole_Cole
+            Case _MODE_ANALYZE.COLE2PLOT
                 Chart1.ChartAreas(AREA_PARAMETER).Visible = False
                 Chart1.ChartAreas(AREA_COLE2PLOT).Visible = True
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.ScaleView.ZoomReset()
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.ScaleView.ZoomReset()
                 Chart1.ChartAreas(AREA_COLE2PLOT).CursorX.Position = Double.NaN
                 Chart1.ChartAreas(AREA_COLE2PLOT).CursorY.Position = Double.NaN
-                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_MAP.OuterAxisX, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.MajorTickMark.Enabled, True, "#.00E0")
-                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_MAP.OuterAxisY, "-" & paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.MajorTickMark.Enabled, True, "#.00E0")
-                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_MAP.OuterAxisY2, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.MajorTickMark.Enabled, False, "#.00E0")
+                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._X, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.MajorTickMark.Enabled, True, "#.00E0")
+                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y, "-" & paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.MajorTickMark.Enabled, True, "#.00E0")
+                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y2, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.MajorTickMark.Enabled, False, "#.00E0")
                 SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> 0, True, False), "Cole-Cole Plot", Chart1.Series(SER_COLE2PLOT).Color)
                 SetSerSetting(Chart1, SER_PARA1, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA1).Color)
                 SetSerSetting(Chart1, SER_PARA2, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA2).Color)
@@ -464,14 +479,14 @@ Partial Public Class Form_Analyzer
     ''' </summary>
     Public Sub ResetGraphset()
         Select Case mode_anal
-            Case e_ModeAnal.MODE_ANAL_Parameter
+            Case _MODE_ANALYZE.PARAMETER
                 Chart1.ChartAreas(AREA_PARAMETER).Visible = True
                 Chart1.ChartAreas(AREA_COLE2PLOT).Visible = False
                 Chart1.ChartAreas(AREA_PARAMETER).CursorX.Position = Double.NaN
 
-                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_MAP.OuterAxisX, Chart1.ChartAreas(AREA_PARAMETER).AxisX.Title, Double.NaN, Double.NaN, False, True, True, True, If(Sweep.sweep_set_mode = SWEEP_MODE.EVENLY_SPANNED_POINTS, "D", "F2"))
-                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_MAP.OuterAxisY, Chart1.ChartAreas(AREA_PARAMETER).AxisY.Title, Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
-                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_MAP.OuterAxisY2, Chart1.ChartAreas(AREA_PARAMETER).AxisY2.Title, Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
+                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_TYPE._X, Chart1.ChartAreas(AREA_PARAMETER).AxisX.Title, Double.NaN, Double.NaN, False, True, True, True, If(Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL, "D", "F2"))
+                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_TYPE._Y, Chart1.ChartAreas(AREA_PARAMETER).AxisY.Title, Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
+                SetAxisSetting(Chart1, AREA_PARAMETER, AXIS_TYPE._Y2, Chart1.ChartAreas(AREA_PARAMETER).AxisY2.Title, Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
 
                 SetSerSetting(Chart1, SER_COLE2PLOT, False, Chart1.Series(SER_COLE2PLOT).LegendText, Chart1.Series(SER_COLE2PLOT).Color)
 
@@ -479,14 +494,14 @@ Partial Public Class Form_Analyzer
                 SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> 0, True, False), Chart1.Series(SER_PARA2).LegendText, Color.Orange)
                 SetSerSetting(Chart1, SER_PARA3, False, Chart1.Series(SER_PARA3).LegendText, Color.LightBlue)
                 SetSerSetting(Chart1, SER_PARA4, False, Chart1.Series(SER_PARA4).LegendText, Color.Pink)
-            Case e_ModeAnal.MODE_ANAL_Cole_Cole
+            Case _MODE_ANALYZE.COLE2PLOT
                 Chart1.ChartAreas(AREA_PARAMETER).Visible = False
                 Chart1.ChartAreas(AREA_COLE2PLOT).Visible = True
                 Chart1.ChartAreas(AREA_COLE2PLOT).CursorX.Position = Double.NaN
                 Chart1.ChartAreas(AREA_COLE2PLOT).CursorY.Position = Double.NaN
-                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_MAP.OuterAxisX, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.Title, Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
-                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_MAP.OuterAxisY, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Title, Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
-                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_MAP.OuterAxisY2, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.Title, Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
+                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._X, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.Title, Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
+                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Title, Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
+                SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y2, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.Title, Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
                 SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> 0, True, False), Chart1.Series(SER_COLE2PLOT).LegendText, Color.LimeGreen)
                 SetSerSetting(Chart1, SER_PARA1, False, Chart1.Series(SER_PARA1).LegendText, Chart1.Series(SER_PARA1).Color)
                 SetSerSetting(Chart1, SER_PARA2, False, Chart1.Series(SER_PARA2).LegendText, Chart1.Series(SER_PARA2).Color)

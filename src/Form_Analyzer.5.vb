@@ -143,7 +143,7 @@ Partial Public Class Form_Analyzer
                 maxmindefine(2) = False
                 maxmindefine(3) = False
                 divdata = Variable.Sweep.sweep_num
-                If Variable.Sweep.sweep_set_mode = ENUM_SWEEP_SET_MODE.TIME_SERIES Then
+                If Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                     Chart1.ChartAreas(AREA_PARAMETER).AxisX.Minimum = 1
                     Chart1.ChartAreas(AREA_PARAMETER).AxisX.Maximum = divdata
                 Else
@@ -175,7 +175,7 @@ Partial Public Class Form_Analyzer
 
                 For x = 0 To divdata - 1
                     If CheckMeasError(_sweep_meas(x).para1) Then
-                        If Variable.Sweep.sweep_set_mode = ENUM_SWEEP_SET_MODE.TIME_SERIES Then
+                        If Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                             ' In time-series mode X is the 1-based sample number, so the axis runs
                             ' from 1 to sweep_num. Otherwise X is the swept point value.
                             Chart1.Series(SER_PARA1).Points.Add(New DataVisualization.Charting.DataPoint(x + 1, _sweep_meas(x).para1))
@@ -191,17 +191,17 @@ Partial Public Class Form_Analyzer
                             Variable.para1_min = Math.Min(Variable.para1_min, _sweep_meas(x).para1)
                             Variable.para1_max = Math.Max(Variable.para1_max, _sweep_meas(x).para1)
                         End If
-                        ' The average lists depend on which slot holds R_ESR or DELAYTIME. Only
+                        ' The average lists depend on which slot holds the V or T parameter. Only
                         ' values that passed CheckMeasError are counted.
-                        If Variable.para(0) = ENUM_PARAMETER.R_ESR Then
+                        If Variable.para(0) = PARAMETER.V Then
                             _avg_v_data.Add(_sweep_meas(x).para1)
-                        ElseIf Variable.para(0) = ENUM_PARAMETER.DELAYTIME Then
+                        ElseIf Variable.para(0) = PARAMETER.T Then
                             _avg_t_data.Add(_sweep_meas(x).para1)
                         End If
                     End If
 
                     If CheckMeasError(_sweep_meas(x).para2) Then
-                        If Variable.Sweep.sweep_set_mode = ENUM_SWEEP_SET_MODE.TIME_SERIES Then
+                        If Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                             Chart1.Series(SER_PARA2).Points.Add(New DataVisualization.Charting.DataPoint(x + 1, _sweep_meas(x).para2))
                         Else
                             Chart1.Series(SER_PARA2).Points.Add(New DataVisualization.Charting.DataPoint(_sweep_meas(x).point, _sweep_meas(x).para2))
@@ -215,36 +215,36 @@ Partial Public Class Form_Analyzer
                             Variable.para2_min = Math.Min(Variable.para2_min, _sweep_meas(x).para2)
                             Variable.para2_max = Math.Max(Variable.para2_max, _sweep_meas(x).para2)
                         End If
-                        If Variable.para(1) = ENUM_PARAMETER.R_ESR Then
+                        If Variable.para(1) = PARAMETER.V Then
                             _avg_v_data.Add(_sweep_meas(x).para2)
-                        ElseIf Variable.para(1) = ENUM_PARAMETER.DELAYTIME Then
+                        ElseIf Variable.para(1) = PARAMETER.T Then
                             _avg_t_data.Add(_sweep_meas(x).para2)
                         End If
                     End If
 
                     If CheckMeasError(_sweep_meas(x).para3) Then
-                        If Variable.Sweep.sweep_set_mode = ENUM_SWEEP_SET_MODE.TIME_SERIES Then
+                        If Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                             Chart1.Series(SER_PARA3).Points.Add(New DataVisualization.Charting.DataPoint(x + 1, _sweep_meas(x).para3))
                         Else
                             Chart1.Series(SER_PARA3).Points.Add(New DataVisualization.Charting.DataPoint(_sweep_meas(x).point, _sweep_meas(x).para3))
                         End If
-                        If (Variable.para(2) = ENUM_PARAMETER.R_ESR) Then
+                        If (Variable.para(2) = PARAMETER.V) Then
                             _avg_v_data.Add(_sweep_meas(x).para3)
-                        ElseIf (Variable.para(2) = ENUM_PARAMETER.DELAYTIME) Then
+                        ElseIf (Variable.para(2) = PARAMETER.T) Then
                             _avg_t_data.Add(_sweep_meas(x).para3)
                         End If
                     End If
 
                     If CheckMeasError(_sweep_meas(x).para4) Then
-                        If Variable.Sweep.sweep_set_mode = ENUM_SWEEP_SET_MODE.TIME_SERIES Then
+                        If Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                             Chart1.Series(SER_PARA4).Points.Add(New DataVisualization.Charting.DataPoint(x + 1, _sweep_meas(x).para4))
                         Else
                             Chart1.Series(SER_PARA4).Points.Add(New DataVisualization.Charting.DataPoint(_sweep_meas(x).point, _sweep_meas(x).para4))
                         End If
 
-                        If (Variable.para(3) = ENUM_PARAMETER.R_ESR) Then
+                        If (Variable.para(3) = PARAMETER.V) Then
                             _avg_v_data.Add(_sweep_meas(x).para4)
-                        ElseIf (Variable.para(3) = ENUM_PARAMETER.DELAYTIME) Then
+                        ElseIf (Variable.para(3) = PARAMETER.T) Then
                             _avg_t_data.Add(_sweep_meas(x).para4)
                         End If
                     End If
@@ -365,13 +365,13 @@ Partial Public Class Form_Analyzer
                             Variable.para2_max = Math.Max(Variable.para2_max, -1.0 * _sweep_meas(x).para2)
                         End If
                         ' para3 and para4 are not checked here. They are averaged only for points
-                        ' whose para1 and para2 passed. In R_AND_RESISTANCE mode para3 feeds the V
-                        ' average and para4 the T average. In R_AND_PHASE mode para3 feeds the T
+                        ' whose para1 and para2 passed. In RXVT mode para3 feeds the V
+                        ' average and para4 the T average. In RXT mode para3 feeds the T
                         ' average.
-                        If Variable.func = ENUM_ANALYSIS.R_AND_RESISTANCE Then
+                        If Variable.func = _FUNCTION.RXVT Then
                             _avg_v_data.Add(_sweep_meas(x).para3)
                             _avg_t_data.Add(_sweep_meas(x).para4)
-                        ElseIf Variable.func = ENUM_ANALYSIS.R_AND_PHASE Then
+                        ElseIf Variable.func = _FUNCTION.RXT Then
                             _avg_t_data.Add(_sweep_meas(x).para3)
                         End If
                     End If
@@ -504,20 +504,20 @@ Partial Public Class Form_Analyzer
                 Dgv_ANA.Columns(2).DefaultCellStyle.Format = Variable.format_All(Variable.para(0))
                 Dgv_ANA.Columns(3).HeaderCell.Value = Variable.paralabel_All(Variable.para(1)) + Variable_lib.GetParaUnitStr2(Variable.para(1))
                 Dgv_ANA.Columns(3).DefaultCellStyle.Format = Variable.format_All(Variable.para(1))
-                ' Column 4 shows R_ESR only when neither of the first two slots already shows it
-                ' and slot 2 is non-zero. Column 5 follows the same rule for DELAYTIME. DrawList
+                ' Column 4 shows the V parameter only when neither of the first two slots already shows it
+                ' and slot 2 is non-zero. Column 5 follows the same rule for the T parameter. DrawList
                 ' must use the same conditions, or values land under the wrong headers.
-                If (Variable.para(0) <> ENUM_PARAMETER.R_ESR And Variable.para(1) <> ENUM_PARAMETER.R_ESR) And Variable.para(2) <> 0 Then
-                    Dgv_ANA.Columns(4).HeaderCell.Value = Variable.paralabel_All(ENUM_PARAMETER.R_ESR) + Variable_lib.GetParaUnitStr2(ENUM_PARAMETER.R_ESR)
-                    Dgv_ANA.Columns(4).DefaultCellStyle.Format = Variable.format_All(ENUM_PARAMETER.R_ESR)
+                If (Variable.para(0) <> PARAMETER.V And Variable.para(1) <> PARAMETER.V) And Variable.para(2) <> 0 Then
+                    Dgv_ANA.Columns(4).HeaderCell.Value = Variable.paralabel_All(PARAMETER.V) + Variable_lib.GetParaUnitStr2(PARAMETER.V)
+                    Dgv_ANA.Columns(4).DefaultCellStyle.Format = Variable.format_All(PARAMETER.V)
                 Else
-                    Dgv_ANA.Columns(4).HeaderCell.Value = Variable.paralabel_All(ENUM_PARAMETER.NONE_DEF) + Variable_lib.GetParaUnitStr2(ENUM_PARAMETER.NONE_DEF)
+                    Dgv_ANA.Columns(4).HeaderCell.Value = Variable.paralabel_All(PARAMETER.OFF) + Variable_lib.GetParaUnitStr2(PARAMETER.OFF)
                 End If
-                If (Variable.para(0) <> ENUM_PARAMETER.DELAYTIME And Variable.para(1) <> ENUM_PARAMETER.DELAYTIME) And Variable.para(3) <> 0 Then
-                    Dgv_ANA.Columns(5).HeaderCell.Value = Variable.paralabel_All(ENUM_PARAMETER.DELAYTIME) + Variable_lib.GetParaUnitStr2(ENUM_PARAMETER.DELAYTIME)
-                    Dgv_ANA.Columns(5).DefaultCellStyle.Format = Variable.format_All(ENUM_PARAMETER.DELAYTIME)
+                If (Variable.para(0) <> PARAMETER.T And Variable.para(1) <> PARAMETER.T) And Variable.para(3) <> 0 Then
+                    Dgv_ANA.Columns(5).HeaderCell.Value = Variable.paralabel_All(PARAMETER.T) + Variable_lib.GetParaUnitStr2(PARAMETER.T)
+                    Dgv_ANA.Columns(5).DefaultCellStyle.Format = Variable.format_All(PARAMETER.T)
                 Else
-                    Dgv_ANA.Columns(5).HeaderCell.Value = Variable.paralabel_All(ENUM_PARAMETER.NONE_DEF) + Variable_lib.GetParaUnitStr2(ENUM_PARAMETER.NONE_DEF)
+                    Dgv_ANA.Columns(5).HeaderCell.Value = Variable.paralabel_All(PARAMETER.OFF) + Variable_lib.GetParaUnitStr2(PARAMETER.OFF)
                 End If
             Case 2
                 Dgv_ANA.Columns(1).HeaderCell.Value = Variable.sweepmainStr(Variable.Sweep.main_source) + "(" + Variable.sweepmainunitStr(Variable.Sweep.main_source) + ")"
@@ -563,13 +563,13 @@ Partial Public Class Form_Analyzer
                     Dgv_ANA.Item(1, x).Value = _sweep_meas(x).point
                     Dgv_ANA.Item(2, x).Value = _sweep_meas(x).para1
                     Dgv_ANA.Item(3, x).Value = _sweep_meas(x).para2
-                    If (Variable.para(0) <> ENUM_PARAMETER.R_ESR And Variable.para(1) <> ENUM_PARAMETER.R_ESR) And Variable.para(2) <> 0 Then
+                    If (Variable.para(0) <> PARAMETER.V And Variable.para(1) <> PARAMETER.V) And Variable.para(2) <> 0 Then
                         Dgv_ANA.Item(4, x).Value = _sweep_meas(x).para3
                     Else
                         ' Columns that InitList labelled as unused get 0.0 instead of a value.
                         Dgv_ANA.Item(4, x).Value = 0.0
                     End If
-                    If (Variable.para(0) <> ENUM_PARAMETER.DELAYTIME And Variable.para(1) <> ENUM_PARAMETER.DELAYTIME) And Variable.para(3) <> 0 Then
+                    If (Variable.para(0) <> PARAMETER.T And Variable.para(1) <> PARAMETER.T) And Variable.para(3) <> 0 Then
                         Dgv_ANA.Item(5, x).Value = _sweep_meas(x).para4
                     Else
                         Dgv_ANA.Item(5, x).Value = 0.0

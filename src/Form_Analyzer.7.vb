@@ -902,15 +902,16 @@ Partial Public Class Form_Analyzer
     ' --------------------------------------------------------------------
     Private Sub Form_Analyzer_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
+        ' Runs on every close path, including the Mode button and Exit menu.
+        SetTrig(trigger) ' Reset Trigger State
+
         ' The serial port is left open when check_if is 2.
         If (Variable.check_if <> 2) Then
 
             SerialPort_Close() ' Serial port close
         End If
-
-        ' Runs on every close path, including the Mode button and Exit menu.
-        SetTrig(trigger) ' Reset Trigger State
     End Sub
+
 
 End Class
 

@@ -25,6 +25,14 @@ Partial Public Class Form_Analyzer
         _Y2 = 3
     End Enum
 
+    ''' <summary>
+    ''' The frequency has no parameter slot of its own; it labels with the empty OFF slot.
+    ''' </summary>
+    Public Enum e_Parameter
+        frequency = PARAMETER.OFF
+    End Enum
+
+
     Public Structure RECT
         Dim left As Integer
         Dim top As Integer

@@ -90,7 +90,7 @@ Public Class Form_Analyzer_Graph
         ' InitFrame must run before GetInitialGraphSet and InitGraphSet, because Reset and Cancel
         ' later decide what to apply from the visibility and enabled state set here.
         Select Case mode_anal
-            Case _SWEEP_Z._ANALYZ_ADMITTANCE
+            Case _MODE_ANALYZE.PARAMETER
                 ' Each group box is shown and enabled only when its parameter is active in para,
                 ' so an inactive parameter cannot be edited, reset or cancelled.
                 Gbx_ANA_Graph_para1.Enabled = (para(0)) ' 有効/無効
@@ -103,7 +103,7 @@ Public Class Form_Analyzer_Graph
                 Lbl_ANA_Graph_y_para2_view.Visible = True
                 Cbx_ANA_Graph_y_para1_view.Visible = True
                 Cbx_ANA_Graph_y_para2_view.Visible = True
-            Case _SWEEP_Z._ANALYZ_COLE2PLOT
+            Case _MODE_ANALYZE.COLE2PLOT
                 Gbx_ANA_Graph_para1.Enabled = True
                 Gbx_ANA_Graph_para1.Visible = True
                 Gbx_ANA_Graph_para1.Text = GetParaStr(_GRAPH_PARA.PARA1, mode_anal)
@@ -122,7 +122,7 @@ Public Class Form_Analyzer_Graph
     '現在のグラフ設定を読み取る
     Private Sub GetInitialGraphSet()
         Select Case mode_anal
-            Case _SWEEP_Z._ANALYZ_ADMITTANCE
+            Case _MODE_ANALYZE.PARAMETER
                 ' グラフプロパティから、パラメータの描画状況、
                 ' 表示色、グリッド表示の状態を読み取る
                 ' setting[0] : param1
@@ -133,7 +133,7 @@ Public Class Form_Analyzer_Graph
                 gParaOld.view2 = If(Form_Analyzer.disp_para(1), _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
                 gParaOld.col2 = Form_Analyzer.Chart1.Series("Series2").Color
                 gParaOld.grid2 = If(Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY2.MajorGrid.Enabled, _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
-            Case _SWEEP_Z._ANALYZ_COLE2PLOT
+            Case _MODE_ANALYZE.COLE2PLOT
                 ' グラフプロパティから、
                 ' 表示色、グリッド表示の状態を読み取る
                 ' setting[0] : param1
@@ -149,7 +149,7 @@ Public Class Form_Analyzer_Graph
     '現在のグラフ設定値を表示にセット
     Private Sub InitGraphSet(ByVal _gPara As GraphParam)
         Select Case mode_anal
-            Case _SWEEP_Z._ANALYZ_ADMITTANCE
+            Case _MODE_ANALYZE.PARAMETER
                 ' グラフプロパティから、パラメータの描画状況、
                 ' 表示色、グリッド表示の状態を設定
                 ' setting[0] : param1
@@ -160,7 +160,7 @@ Public Class Form_Analyzer_Graph
                 Cbx_ANA_Graph_y_para2_view.SelectedIndex = _gPara.view2
                 Btn_ANA_Graph_y_para2_color.BackColor = _gPara.col2
                 Cbx_ANA_Graph_y_para2_grid.SelectedIndex = _gPara.grid2
-            Case _SWEEP_Z._ANALYZ_COLE2PLOT
+            Case _MODE_ANALYZE.COLE2PLOT
                 ' グラフプロパティから、
                 ' 表示色、グリッド表示の状態を設定
                 ' setting[0] : param1
@@ -208,13 +208,13 @@ Public Class Form_Analyzer_Graph
         If Me.CanFocus = False Then Exit Sub
 
         Select Case mode_anal
-            Case _SWEEP_Z._ANALYZ_ADMITTANCE
+            Case _MODE_ANALYZE.PARAMETER
                 If Me.Cbx_ANA_Graph_y_para1_view.SelectedIndex = _GRAPH_DISP._ON Then
                     Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = True
                 Else
                     Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = False
                 End If
-            Case _SWEEP_Z._ANALYZ_COLE2PLOT
+            Case _MODE_ANALYZE.COLE2PLOT
         End Select
         '----------------------------------------------------------------------------
         ' グラフの再描画
@@ -228,13 +228,13 @@ Public Class Form_Analyzer_Graph
         If ColorDialog.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         Select Case mode_anal
-            Case _SWEEP_Z._ANALYZ_ADMITTANCE
+            Case _MODE_ANALYZE.PARAMETER
                 ' Admittance mode uses Series1 and Series2 on ChartArea1, and Cole-Cole mode uses
                 ' Series7 on ChartArea4. These names must match the series and areas defined in
                 ' Form_Analyzer.Chart1.
                 Form_Analyzer.Chart1.Series("Series1").Color = ColorDialog.Color
                 Btn_ANA_Graph_y_para1_color.BackColor = ColorDialog.Color
-            Case _SWEEP_Z._ANALYZ_COLE2PLOT
+            Case _MODE_ANALYZE.COLE2PLOT
                 Form_Analyzer.Chart1.Series("Series7").Color = ColorDialog.Color
                 Btn_ANA_Graph_y_para1_color.BackColor = ColorDialog.Color
         End Select
@@ -248,7 +248,7 @@ Public Class Form_Analyzer_Graph
         If Me.CanFocus = False Then Exit Sub
 
         Select Case mode_anal
-            Case _SWEEP_Z._ANALYZ_ADMITTANCE
+            Case _MODE_ANALYZE.PARAMETER
                 If Me.Cbx_ANA_Graph_y_para1_grid.SelectedIndex = _GRAPH_DISP._ON Then
                     Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY.MajorGrid.Enabled = True
                 Else
@@ -257,7 +257,7 @@ Public Class Form_Analyzer_Graph
             ' In Cole-Cole mode one grid setting drives both the X and Y major grids of
             ' ChartArea4. GetInitialGraphSet reads only AxisY, so Cancel sets both axes from the Y
             ' state.
-            Case _SWEEP_Z._ANALYZ_COLE2PLOT
+            Case _MODE_ANALYZE.COLE2PLOT
                 If Me.Cbx_ANA_Graph_y_para1_grid.SelectedIndex = _GRAPH_DISP._ON Then
                     Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisX.MajorGrid.Enabled = True
                     Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisY.MajorGrid.Enabled = True
@@ -322,7 +322,7 @@ Public Class Form_Analyzer_Graph
     ' 設定初期化
     Private Sub Btn_ANA_set_reset_Click(sender As Object, e As EventArgs) Handles Btn_ANA_set_reset.Click
         Select Case mode_anal
-            Case _SWEEP_Z._ANALYZ_ADMITTANCE
+            Case _MODE_ANALYZE.PARAMETER
                 ' Visible and Enabled also report False when the parent group box is hidden or
                 ' disabled. So a parameter group that InitFrame hid is skipped here and its chart
                 ' setting is left untouched.
@@ -344,7 +344,7 @@ Public Class Form_Analyzer_Graph
                 If (Cbx_ANA_Graph_y_para2_grid.Enabled And Cbx_ANA_Graph_y_para2_grid.Visible) Then
                     Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY2.MajorGrid.Enabled = If(gParaDefault.grid2 = _GRAPH_DISP._ON, True, False)
                 End If
-            Case _SWEEP_Z._ANALYZ_COLE2PLOT
+            Case _MODE_ANALYZE.COLE2PLOT
                 ' In Cole-Cole mode the first parameter is always switched back on, whatever the
                 ' stored view setting says, because its view combo is hidden there.
                 Form_Analyzer.disp_para(0) = True
@@ -367,7 +367,7 @@ Public Class Form_Analyzer_Graph
     ' キャンセル（グラフパラメータを選択前の状態に復帰）
     Private Sub Btn_GraphSet_Cancel_Click(sender As Object, e As EventArgs) Handles Btn_GraphSet_Cancel.Click
         Select Case mode_anal
-            Case _SWEEP_Z._ANALYZ_ADMITTANCE
+            Case _MODE_ANALYZE.PARAMETER
                 ' Like Reset, this skips any parameter whose group box InitFrame hid or disabled,
                 ' so only settings the user could have changed are restored.
                 If (Cbx_ANA_Graph_y_para1_view.Enabled And Cbx_ANA_Graph_y_para1_view.Visible) Then
@@ -388,7 +388,7 @@ Public Class Form_Analyzer_Graph
                 If (Cbx_ANA_Graph_y_para2_grid.Enabled And Cbx_ANA_Graph_y_para2_grid.Visible) Then
                     Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY2.MajorGrid.Enabled = If(gParaOld.grid2 = _GRAPH_DISP._ON, True, False)
                 End If
-            Case _SWEEP_Z._ANALYZ_COLE2PLOT
+            Case _MODE_ANALYZE.COLE2PLOT
                 ' The first parameter is forced on here for the same reason as in Reset: its view
                 ' combo is hidden in Cole-Cole mode.
                 Form_Analyzer.disp_para(0) = True

@@ -1029,11 +1029,11 @@ Public Class Form_Analyzer_Set
             Else
                 If bCheckStart = False And bCheckStop = True Then
                     'Startが不可
-                    MsgBox(Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStart))
+                    MsgBox(String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStart))
                 ElseIf bCheckStart = True And bCheckStop = False Then
-                    MsgBox(Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStop))
+                    MsgBox(String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStop))
                 ElseIf bCheckStart = False And bCheckStop = False Then
-                    MsgBox(Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStart) & Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStop))
+                    MsgBox(String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStart) & String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStop))
                 End If
 
                 'SweepPointList クリア

@@ -558,12 +558,13 @@ Public Class Form_MEAS
 
 
     Private Sub Form_MEAS_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        'トリガー設定を変更した場合元に戻す
+        SetTrig(trigger)
         ' The serial port is closed for every check_if value except 2.
         If check_if <> 2 Then
             SerialPort_Close()
         End If
-        'トリガー設定を変更した場合元に戻す
-        SetTrig(trigger)
+
         Tmr_meas.Stop()
         Tmr_Abort.Stop()
     End Sub

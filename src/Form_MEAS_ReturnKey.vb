@@ -161,7 +161,7 @@ Public Class Form_MEAS_ReturnKey
         OutputData.OutputStreamLine(tempstr)
     End Sub
 
-    Private Sub OutputHeader()
+    Friend Sub OutputHeader()
         Dim tempstr As String = ""
         Dim i As Integer
         Dim paraname() As String

@@ -148,9 +148,9 @@ Public Class Form_MEAS_Sweep
         ' function from this line, not from the current setting.
         Call Form_MEAS.Init_MEAS()
         If Me.Rbtn_MEAS_zview.Checked = True Then
-            Call Variable_lib.SetFunction(Variable.MEAS_RV)
+            Call Variable_lib.SetFunction(Variable._FUNCTION.RXVT)
         End If
-        If Variable.func = Variable.MEAS_V Then
+        If Variable.func = Variable._FUNCTION.VT Then
             MsgBox(My.Resources.ErrInvalidFunction)
             Call Me.BtnEnable()
             Exit Sub
@@ -171,11 +171,11 @@ Public Class Form_MEAS_Sweep
                 ' ZView has no case of its own and opens a CSV stream. Its layout comes only from
                 ' SaveData and TrgMeas.
                 If Rbtn_MEAS_excelnew.Checked = True Then
-                    file_successflag = OutputData.OpenStream(Format.EXCEL_Reduction)
+                    file_successflag = OutputData.OpenStream(OUTPUT_MODE.EXCEL_new)
                 ElseIf Rbtn_MEAS_excel.Checked = True Then
-                    file_successflag = OutputData.OpenStream(Format.EXCEL_Full)
+                    file_successflag = OutputData.OpenStream(OUTPUT_MODE.EXCEL)
                 Else
-                    file_successflag = OutputData.OpenStream(Format.CSV)
+                    file_successflag = OutputData.OpenStream(OUTPUT_MODE.CSV)
                 End If
             Catch ex As Exception
                 MsgBox(My.Resources.FileErrCloseSameFile)
@@ -598,15 +598,15 @@ Public Class Form_MEAS_Sweep
         End If
 
         Select Case Variable.func                 ' parameter name
-            Case Variable.MEAS_RV
+            Case Variable._FUNCTION.RXVT
                 paralabelStr = Variable.paralabel_RV
-            Case Variable.MEAS_R
+            Case Variable._FUNCTION.RXT
                 paralabelStr = Variable.paralabel_R
-            Case Variable.MEAS_ZV
+            Case Variable._FUNCTION.ZPVT
                 paralabelStr = Variable.paralabel_ZV
-            Case Variable.MEAS_Z
+            Case Variable._FUNCTION.ZPT
                 paralabelStr = Variable.paralabel_Z
-            Case Variable.MEAS_V
+            Case Variable._FUNCTION.VT
                 paralabelStr = Variable.paralabel_V
             Case Else
                 paralabelStr = Variable.paralabel_All

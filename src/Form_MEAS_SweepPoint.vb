@@ -68,14 +68,14 @@ Public Class Form_MEAS_SweepPoint
         End If
 
         If chk_start = False And chk_stop = True Then
-            msg = Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStart)
+            msg = String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStart)
             MsgBox(msg)
         ElseIf chk_start = True And chk_stop = False Then
-            msg = Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStop)
+            msg = String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStop)
             MsgBox(msg)
         ElseIf chk_start = False And chk_stop = False Then
-            msg = Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStart)
-            msg = msg & Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStop)
+            msg = String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStart)
+            msg = msg & String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepPointStop)
             MsgBox(msg)
         End If
 

@@ -40,6 +40,15 @@ Public Class Functions
     End Sub
 
     ''' <summary>
+    ''' Frequency units in Hz.
+    ''' </summary>
+    Public Class Val
+        Public Const kHz As Double = 1000.0
+        Public Const MHz As Double = 1000000.0
+    End Class
+
+
+    ''' <summary>
     ''' シリアルポートを列挙する
     ''' </summary>
     ''' <param name="SerialPortsDictionary">COM番号をキー、NameをvalueとしたDictionary</param>

@@ -26,6 +26,14 @@ Module OutputData
     Private range = Nothing
     Private col As Integer
     Private row As Integer
+
+    ''' <summary>
+    ''' Releases a COM object; an object that is not COM (a stand-in) has nothing to release.
+    ''' </summary>
+    Private Sub ReleaseComObject(ByVal o As Object)
+        If System.Runtime.InteropServices.Marshal.IsComObject(o) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(o)
+    End Sub
+
     ''' <summary>
     ''' Rows written since OpenExcel; row + row_offset is the next row to write.
     ''' </summary>
@@ -78,7 +86,7 @@ Module OutputData
                 books.Add()
                 ' Each held COM reference keeps Excel alive, so collections are released as soon
                 ' as they have been used.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(books)
+                ReleaseComObject(books)
                 books = Nothing
                 book = app.ActiveWorkbook
             Else                        '起動されている場合
@@ -87,7 +95,7 @@ Module OutputData
 
                     books = app.Workbooks
                     books.Add()
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(books)
+                    ReleaseComObject(books)
                     books = Nothing
                     book = app.ActiveWorkbook
 
@@ -98,9 +106,9 @@ Module OutputData
                     If outputmode = 0 Then
                         sheets = book.Worksheets    'シートを追加する
                         sheet = sheets.Add()
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(sheet)
+                        ReleaseComObject(sheet)
                         sheet = Nothing
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(sheets)
+                        ReleaseComObject(sheets)
                         sheets = Nothing
                     End If
                 End If
@@ -111,13 +119,13 @@ Module OutputData
             cell = app.ActiveCell
             row = cell.Row
             col = cell.Column
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(cell)
+            ReleaseComObject(cell)
             cell = Nothing
             row_offset = 0
 
             range = sheet.Cells(row, col)
             range.Activate()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(range)
+            ReleaseComObject(range)
             range = Nothing
 
             app.ActiveWindow.ScrollRow = row
@@ -163,14 +171,14 @@ Module OutputData
                     Try
                         range = sheet.Cells(row + row_offset, c)
                         range.Value = values(i)
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(range)  'EXCELオブジェクト解放
+                        ReleaseComObject(range)  'EXCELオブジェクト解放
                         range = Nothing
                     Catch ex As System.Runtime.InteropServices.COMException
                         ' On this one error code the write is retried immediately and without
                         ' limit. Any other COMException ends the loop without writing the value.
                         If ex.ErrorCode = Convert.ToInt32("800AC472", 16) Then
                             If Not IsNothing(range) Then
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(range)
+                                ReleaseComObject(range)
                                 range = Nothing
                             End If
                             Continue While
@@ -259,31 +267,31 @@ Module OutputData
             ' References are released but Quit is not called, so Excel and the workbook stay open
             ' for the user.
             If range IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(range)
+                ReleaseComObject(range)
                 range = Nothing
             End If
             If cell IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(cell)
+                ReleaseComObject(cell)
                 cell = Nothing
             End If
             If sheets IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(sheets)
+                ReleaseComObject(sheets)
                 sheets = Nothing
             End If
             If sheet IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(sheet)
+                ReleaseComObject(sheet)
                 sheet = Nothing
             End If
             If book IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(book)
+                ReleaseComObject(book)
                 book = Nothing
             End If
             If books IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(books)
+                ReleaseComObject(books)
                 books = Nothing
             End If
             If app IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(app)
+                ReleaseComObject(app)
                 app = Nothing
             End If
         End If

@@ -2437,50 +2437,51 @@ Module Variable_lib
     ''' <summary>
     ''' Maps a range index to a combo position by subtracting the first range of the current
     ''' range_mode. The sets are 0-2 for modes 0 and 1, 3-4 for mode 2, 3-5 for mode 3, 4-5 for mode
-    ''' 4, and 4-6 for mode 5; for example, mode 2 with range 4 gives 1. Only values below the first
-    ''' range are clamped, and values above pass through. An unknown range_mode returns 0.
+    ''' 4, and 4-6 for mode 5; for example, mode 2 with range 4 gives 1. Values outside the set are
+    ''' clamped to its ends. An unknown range_mode returns 0.
+
     ''' </summary>
     Public Function ConvertRangeToCmbIndex(ByVal rng As Integer) As Integer
         Dim ret As Integer
         If Variable.range_mode = 0 Or Variable.range_mode = 1 Then
             If rng < 0 Then
                 rng = 0
-                If rng > 2 Then
-                    rng = 2
-                End If
+            End If
+            If rng > 2 Then
+                rng = 2
             End If
             ret = rng - 0
         ElseIf Variable.range_mode = 2 Then
             If rng < 3 Then
                 rng = 3
-                If rng > 4 Then
-                    rng = 4
-                End If
+            End If
+            If rng > 4 Then
+                rng = 4
             End If
             ret = rng - 3
         ElseIf Variable.range_mode = 3 Then
             If rng < 3 Then
                 rng = 3
-                If rng > 5 Then
-                    rng = 5
-                End If
+            End If
+            If rng > 5 Then
+                rng = 5
             End If
             ret = rng - 3
         ElseIf Variable.range_mode = 4 Then
             If rng < 4 Then
                 rng = 4
-                If rng > 5 Then
-                    rng = 5
-                End If
+            End If
+            If rng > 5 Then
+                rng = 5
             End If
             ret = rng - 4
 
         ElseIf Variable.range_mode = 5 Then
             If rng < 4 Then
                 rng = 4
-                If rng > 6 Then
-                    rng = 6
-                End If
+            End If
+            If rng > 6 Then
+                rng = 6
             End If
             ret = rng - 4
 

@@ -128,6 +128,7 @@ Partial Class Form_MEAS_Interval
         resources.ApplyResources(Me.Nbx_MEAS_time, "Nbx_MEAS_time")
         Me.Nbx_MEAS_time.Maximum = New Decimal(New Integer() {32000, 0, 0, 0})
         Me.Nbx_MEAS_time.Name = "Nbx_MEAS_time"
+        Me.Nbx_MEAS_time.Value = New Decimal(New Integer() {1, 0, 0, 0})
         '
         'Lbl_MEAS_time_unit
         '

@@ -294,8 +294,8 @@ Partial Public Class Form_Analyzer
                         End If
                     End If
 
-                    ' The secondary axis is scaled from the para2 range.
-                    If para(2) <> 0 Then
+                    ' The secondary axis is scaled from the para2 range, the values of para(1).
+                    If para(1) <> 0 Then
                         delta = 0
                         y_max = 0
                         y_min = 0

@@ -43,6 +43,9 @@ Public Class Form_Analyzer_Set
             Next
         End If
 
+        ' Removing and adding pages moves the selection; the tab handler would then reload the
+        ' point fields before InitSource has filled the source combo, so it waits until the end.
+        RemoveHandler Tab_ANA_sweeppoint.SelectedIndexChanged, AddressOf Tab_ANA_sweeppoint_SelectedIndexChanged
         Try
             ' Pages are removed from the last index down so the remaining indices do not shift
             ' during the loop.
@@ -66,6 +69,7 @@ Public Class Form_Analyzer_Set
                 Me.Tab_ANA_sweeppoint.TabPages.Add(Me.SweepTabPageList(1))
                 Me.Tab_ANA_sweeppoint.TabPages.Add(Me.SweepTabPageList(2))
         End Select
+        AddHandler Tab_ANA_sweeppoint.SelectedIndexChanged, AddressOf Tab_ANA_sweeppoint_SelectedIndexChanged
     End Sub
 
     Private Sub InitSet()

@@ -1699,7 +1699,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
         Dim trig As String = ""
         '記録データ出力　:SYST:DATA?
-        WriteReadData(":SYST:DATA?", trig, 999999999)
+        WriteReadData(":SYST:DATA?", trig, 5000)
         bRet = CheckCommandErr()
 
         If bRet Then

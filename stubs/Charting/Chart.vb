@@ -179,7 +179,11 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 Using g = Graphics.FromImage(bmp)
                     Render(g, bmp.Width, bmp.Height)
                 End Using
-                bmp.Save(imageFileName, If(format = ChartImageFormat.Bmp, ImageFormat.Bmp, If(format = ChartImageFormat.Jpeg, ImageFormat.Jpeg, If(format = ChartImageFormat.Gif, ImageFormat.Gif, ImageFormat.Png))))
+                ' Written through a FileStream, whose path goes through Mono's IO layer (MONO_IOMAP
+                ' maps the program's backslashes); GDI+ would take a file name as it is.
+                Using fs As New IO.FileStream(imageFileName, IO.FileMode.Create)
+                    bmp.Save(fs, If(format = ChartImageFormat.Bmp, ImageFormat.Bmp, If(format = ChartImageFormat.Jpeg, ImageFormat.Jpeg, If(format = ChartImageFormat.Gif, ImageFormat.Gif, ImageFormat.Png))))
+                End Using
             End Using
         End Sub
 

@@ -54,6 +54,9 @@ Partial Public Class Form_Analyzer
         If Not sweep_conifig Or SweepMeas.Count = 0 Then
             CreateSweepMeas(1050)
             InitSweepMeasEx()
+            ' The points start from the stored sweep settings until the settings dialog sets a list.
+            CalcSweepPoint(Sweep.sweep_set_mode, Sweep.sweep_num)
+
             SweepMeas_Cbx_MEAS_set = False
             SweepMeas_Cbx_OutputNo = True
         End If

@@ -39,9 +39,13 @@ Public Class AnalyzerTests
     <Fact>
     Public Sub OpensInColeColeModeWithTheMetersSettings()
         Meter().Execute(":FUNC R;:FREQ 250.5")
+        App.Variable_lib.InitSweep()
         Dim trig = ""
         OnAnalyzer(Sub(ana)
                        trig = Meter().Execute(":TRIG:SOUR?")
+                       ' The points of the stored sweep (1000 Hz down to 0.1 Hz) are ready to measure.
+                       Assert.Equal({1000.0, 0.1}, {App.Variable.SweepMeas(0).point, App.Variable.SweepMeas(App.Variable.Sweep.sweep_num - 1).point})
+
                        Assert.Equal("Cole-Cole Plot", ana.Tbx_Analyzer_Mode.Text)
                        Assert.True(ana.Cole2PlotToolStripMenuItem.Checked)
                        Assert.True(ana.Chart1.ChartAreas(App.Form_Analyzer.AREA_COLE2PLOT).Visible)

@@ -36,7 +36,12 @@ Friend Module TestSupport
     ''' where nothing listens when offline is True.
     ''' </summary>
     Friend Function MainWindow(Optional offline As Boolean = False) As App.Form_Main
+        ' As the start-up does before the main window: the system's culture stands for AUTO.
+        If App.Variable.defaultlang Is Nothing Then App.Variable.defaultlang = Threading.Thread.CurrentThread.CurrentCulture.ToString()
+        ' Not the first start, whose Upgrade() reloads the settings file.
+        Settings.UpgradeRequired = False
         Settings.SerialPort = 2
+
         Settings.IPaddress = "127.0.0.1"
         Settings.LANPort = If(offline, 1, Meter().Port)
         Dim main = Forms.Form_Main

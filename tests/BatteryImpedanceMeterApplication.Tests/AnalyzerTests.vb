@@ -13,9 +13,6 @@ Public Class AnalyzerTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public
     Private Const Cole As String = App.Form_Analyzer.SER_COLE2PLOT
 
-    ' The stand-in's own defaults, set before and after each test.
-    Private Const Defaults As String = ":FUNC RV;:FREQ 1000;:RANG 3.0E-3;:SAMP:RATE Z,MEDIUM;:SAMP:RATE V,MEDIUM;:TRIG:SOUR IMM;:INIT:CONT ON"
-
     Private Shared ReadOnly ShiftJis As System.Text.Encoding = System.Text.Encoding.GetEncoding("shift_jis")
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
 
@@ -558,105 +555,31 @@ Public Class AnalyzerTests
         App.Variable.Model = 0
         App.Variable_lib.SetConfigurableFreq(0)
         Dim table = ""
-        Dim failure As Exception = Nothing
         Dim dialog = Forms.Form_Analyzer_Set
-        Using watcher As New Watcher(Sub(f) WhenLoaded(
-                             Sub()
-                                 If f IsNot dialog Then f.Close() : Return
-                                 Try
-                                     fill(dialog)
-                                     dialog.Btn_ANA_updatetable.PerformClick()
-                                     table = dialog.Tbx_MEAS_sweeppoint_list.Text
-                                 Catch ex As Exception
-                                     failure = ex
-                                 Finally
-                                     dialog.Btn_ANA_set_Cancel.PerformClick()
-                                 End Try
-                             End Sub))
+        Using watcher As New ModalWatcher(
+            Sub(f)
+                If f IsNot dialog Then f.Close() : Return
+                Try
+                    fill(dialog)
+                    dialog.Btn_ANA_updatetable.PerformClick()
+                    table = dialog.Tbx_MEAS_sweeppoint_list.Text
+                Finally
+                    dialog.Btn_ANA_set_Cancel.PerformClick()
+                End Try
+            End Sub)
             dialog.ShowDialog()
-            If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+            watcher.Rethrow()
             Return (table, watcher.Texts.Skip(1).ToList())
         End Using
     End Function
 
     ''' <summary>
-    ''' Opens Analyzer over LAN on the stand-in from the main window and runs work on it from its own
-    ''' message loop, then leaves by leave. Each modal window opened meanwhile goes to answer once
-    ''' loaded; when answer returns False (or there is none) it is closed. Returns the texts of the
-    ''' modal windows, and rethrows a failure of work or answer.
+    ''' Opens Analyzer over LAN on the stand-in from the main window and runs work on it, then leaves
+    ''' by leave; see OnScreen. Returns the texts of the other modal windows.
     ''' </summary>
     Private Shared Function OnAnalyzer(work As Action(Of App.Form_Analyzer), Optional answer As Func(Of Form, Boolean) = Nothing,
                                        Optional leave As String = "Btn_ANA_mode_Click", Optional main As App.Form_Main = Nothing) As List(Of String)
-        main = If(main, MainWindow())
-        Dim failure As Exception = Nothing
-        Using watcher As New Watcher(Sub(f) WhenLoaded(
-                Sub()
-                    If TypeOf f Is App.Form_Analyzer Then
-                        Try
-                            work(CType(f, App.Form_Analyzer))
-                        Catch ex As Exception
-                            failure = If(failure, ex)
-                        Finally
-                            Invoke(f, leave, Nothing, EventArgs.Empty)
-                        End Try
-                        Return
-                    End If
-                    Dim handled = False
-                    Try
-                        handled = answer IsNot Nothing AndAlso answer(f)
-                    Catch ex As Exception
-                        failure = If(failure, ex)
-                    End Try
-                    If Not handled AndAlso f.Visible Then f.Close()
-                End Sub))
-            Invoke(main, "Btn_Analyzer_Click", Nothing, EventArgs.Empty)
-            If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
-            Return watcher.Texts.Skip(1).ToList()   ' after the Analyzer's own title
-        End Using
-    End Function
-
-    ''' <summary>
-    ''' Runs action from the message loop, so that a modal window it opens is answered in turn, and
-    ''' once no form is inside its Load.
-    ''' </summary>
-    Private Shared Sub WhenLoaded(action As Action)
-        Dim timer As New Timer With {.Interval = 20}
-        AddHandler timer.Tick,
-            Sub()
-                If New StackTrace().GetFrames().Any(Function(frame) frame.GetMethod().Name = "OnLoad") Then Return
-                timer.Dispose()
-                action()
-            End Sub
-        timer.Start()
-    End Sub
-
-    ''' <summary>The text of a message box, else the title.</summary>
-    Private Shared Function TextOf(f As Form) As String
-        Dim field = f.GetType().GetField("msgbox_text", Flags)
-        Return If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text)
-    End Function
-
-    ''' <summary>
-    ''' Answers a file dialog of Mono (a DialogForm) as a user does: types the path into its file
-    ''' name box and presses its Save or Open button. Other windows are left to the default.
-    ''' </summary>
-    Private Shared Function SaveAs(f As Form, file As String) As Boolean
-        If f.GetType().Name <> "DialogForm" Then Return False
-        Dim owner = FieldOf(f, "owner")
-        If Not TypeOf owner Is FileDialog Then Return False
-        CType(FieldOf(owner, "fileNameComboBox"), ComboBox).Text = file
-        CType(FieldOf(owner, "openSaveButton"), Button).PerformClick()
-        Return True
-    End Function
-
-    Private Shared Function FieldOf(o As Object, name As String) As Object
-        Dim t = o.GetType()
-        Do Until t Is Nothing
-            Dim field = t.GetField(name, Flags)
-            If field IsNot Nothing Then Return field.GetValue(o)
-            t = t.BaseType
-        Loop
-        Throw New MissingFieldException(o.GetType().Name, name)
+        Return OnScreen(If(main, MainWindow()), "Btn_Analyzer_Click", leave, work, answer).Skip(1).ToList()   ' after the Analyzer's own title
     End Function
 
     ''' <summary>
@@ -679,39 +602,6 @@ Public Class AnalyzerTests
                     End Function
         Invoke(chart, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, pixel(a.AxisX, x), pixel(a.AxisY, y), 0))
     End Sub
-
-    ''' <summary>
-    ''' Like ModalWatcher, but each showing of a modal window goes to answer, so that a dialog the
-    ''' program shows again (its one SaveFileDialog) is answered again; keeps the texts.
-    ''' </summary>
-    Private Class Watcher
-        Implements IDisposable
-
-        Private WithEvents timer As New Timer With {.Interval = 50}
-        Private ReadOnly showing As New HashSet(Of Form)
-        Private ReadOnly answer As Action(Of Form)
-        Public ReadOnly Texts As New List(Of String)
-
-        Public Sub New(answer As Action(Of Form))
-            Me.answer = answer
-            timer.Start()
-        End Sub
-
-        Private Sub Tick(sender As Object, e As EventArgs) Handles timer.Tick
-            For Each f In Application.OpenForms.Cast(Of Form)().ToList()
-                If f.Visible AndAlso f.Modal AndAlso showing.Add(f) Then
-                    ' Hidden and shown again between two ticks, it is a new showing all the same.
-                    AddHandler f.VisibleChanged, Sub() If Not f.Visible Then showing.Remove(f)
-                    Texts.Add(TextOf(f))
-                    answer(f)
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            timer.Dispose()
-        End Sub
-    End Class
 
     Private Class TraceCollector
         Inherits TraceListener

@@ -13,9 +13,6 @@ Public Class MeasTests
         X As Integer = App.Variable.PARAMETER.X, V As Integer = App.Variable.PARAMETER.V,
         PH As Integer = App.Variable.PARAMETER.PH, T As Integer = App.Variable.PARAMETER.T
 
-    ' The stand-in's own defaults, set before and after each test.
-    Private Const Defaults As String = ":FUNC RV;:FREQ 1000;:RANG 3.0E-3;:SAMP:RATE Z,MEDIUM;:SAMP:RATE V,MEDIUM;:TRIG:SOUR IMM;:INIT:CONT ON"
-
     Public Sub New()
         Meter().Execute(Defaults)
     End Sub
@@ -282,65 +279,18 @@ Public Class MeasTests
         End Try
     End Sub
 
-    ''' <summary>Opens MEAS over LAN on the stand-in and runs work on it, then leaves by Mode.</summary>
+    ''' <summary>
+    ''' Opens MEAS over LAN on the stand-in and runs work on it, then leaves by Mode. Dialogs of the
+    ''' program opened meanwhile go to dialog (else closed), message boxes are closed.
+    ''' </summary>
     Private Function OnMeas(work As Action(Of App.Form_MEAS), Optional dialog As Action(Of Form) = Nothing) As List(Of String)
-        Return OnScreen(main:=MainWindow(), button:="Btn_MEAS_Click", leave:="Btn_MEAS_mode_Click", work:=work, dialog:=dialog)
+        Return OnScreen(MainWindow(), "Btn_MEAS_Click", "Btn_MEAS_mode_Click", work,
+                        Function(f)
+                            If dialog Is Nothing OrElse f.GetType().Assembly IsNot GetType(App.Form_Main).Assembly Then Return False
+                            dialog(f)
+                            Return True
+                        End Function)
     End Function
-
-    ''' <summary>
-    ''' Clicks button on the main window; once the screen TScreen has loaded, runs work on it from
-    ''' its own message loop and then calls leave on it. Dialogs of the program opened meanwhile go
-    ''' to dialog once loaded (else closed), message boxes are closed. Returns the texts of the
-    ''' modal windows, and rethrows a failure of work or dialog.
-    ''' </summary>
-    Private Function OnScreen(Of TScreen As Form)(main As App.Form_Main, button As String, leave As String, work As Action(Of TScreen), Optional dialog As Action(Of Form) = Nothing) As List(Of String)
-        Dim failure As Exception = Nothing
-        Using watcher As New ModalWatcher()
-            watcher.Answer =
-                Sub(f)
-                    If TypeOf f Is TScreen Then
-                        WhenLoaded(Sub()
-                                       Try
-                                           work(CType(f, TScreen))
-                                       Catch ex As Exception
-                                           failure = If(failure, ex)
-                                       Finally
-                                           Invoke(f, leave, Nothing, EventArgs.Empty)
-                                       End Try
-                                   End Sub)
-                    ElseIf dialog IsNot Nothing AndAlso f.GetType().Assembly Is GetType(App.Form_Main).Assembly Then
-                        WhenLoaded(Sub()
-                                       Try
-                                           dialog(f)
-                                       Catch ex As Exception
-                                           failure = If(failure, ex)
-                                           f.Close()
-                                       End Try
-                                   End Sub)
-                    Else
-                        f.Close()
-                    End If
-                End Sub
-            Invoke(main, button, Nothing, EventArgs.Empty)
-            If failure IsNot Nothing Then System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
-            Return watcher.Texts
-        End Using
-    End Function
-
-    ''' <summary>
-    ''' Runs action from the message loop once no form is inside its Load: a Load that waits on the
-    ''' meter pumps messages, so a modal form is already visible while it loads.
-    ''' </summary>
-    Private Shared Sub WhenLoaded(action As Action)
-        Dim timer As New Timer With {.Interval = 20}
-        AddHandler timer.Tick,
-            Sub()
-                If New StackTrace().GetFrames().Any(Function(frame) frame.GetMethod().Name = "OnLoad") Then Return
-                timer.Dispose()
-                action()
-            End Sub
-        timer.Start()
-    End Sub
 
     Private Shared Sub Pump(milliseconds As Integer, sample As Action)
         Dim sw = Stopwatch.StartNew()

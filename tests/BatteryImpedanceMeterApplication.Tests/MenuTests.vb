@@ -54,17 +54,12 @@ Public Class MenuTests
     End Function
 
     ''' <summary>
-    ''' An answer for ModalWatcher that works a dialog of type T; if a step fails (another window
-    ''' opened, a control missing), the window is closed so that the path ends and the asserts tell.
+    ''' An answer for ModalWatcher that works a dialog of type T and closes other windows; if a step
+    ''' fails (a control missing), the watcher closes the dialog so that the path ends and the
+    ''' asserts tell.
     ''' </summary>
     Private Shared Function Answering(Of T As Form)(act As Action(Of T)) As Action(Of Form)
-        Return Sub(f)
-                   Try
-                       act(DirectCast(f, T))
-                   Catch ex As Exception
-                       f.Close()
-                   End Try
-               End Sub
+        Return Sub(f) If TypeOf f Is T Then act(DirectCast(f, T)) Else f.Close()
     End Function
 
     ' ---- 7: Exit and Cancel keep the connection settings ----
@@ -215,16 +210,13 @@ Public Class MenuTests
         App.Variable.defaultlang = "ja-JP"
         Dim main = MainWindow(offline:=True)
         Dim texts As List(Of String) = Nothing
-        Using New ModalWatcher(Answering(Of App.Form_Option)(
-                               Sub(dialog)
-                                   DirectCast(dialog.Controls.Find(button, True)(0), RadioButton).Checked = True
-                                   ' A second watcher answers the message that OK opens.
-                                   Using w As New ModalWatcher()
-                                       dialog.Btn_Option_OK.PerformClick()
-                                       texts = w.Texts
-                                   End Using
-                               End Sub))
+        Using w As New ModalWatcher(Answering(Of App.Form_Option)(
+                                    Sub(dialog)
+                                        DirectCast(dialog.Controls.Find(button, True)(0), RadioButton).Checked = True
+                                        dialog.Btn_Option_OK.PerformClick()
+                                    End Sub))
             main.OptionToolStripMenuItem.PerformClick()
+            texts = w.Texts.Skip(1).ToList()   ' after the dialog's own title
         End Using
         Assert.Equal({App.My.Resources.LangChange}, texts)
         Settings.Reload()

@@ -7,7 +7,6 @@ Imports App = BatteryImpedanceMeterApplication
 Public Class OutputTests
     Implements IDisposable
 
-    Private Const Defaults As String = ":FUNC RV;:FREQ 1000;:RANG 3.0E-3;:SAMP:RATE Z,MEDIUM;:SAMP:RATE V,MEDIUM;:TRIG:SOUR IMM;:INIT:CONT ON"
     ''' <summary>A reading as the meter sends it; {0} is the decimal mark.</summary>
     Private Const Reading As String = "[+-]\d{0}\d{{5}}E[+-]\d\d"
     Private ReadOnly file As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".csv")
@@ -238,59 +237,21 @@ Public Class OutputTests
     ''' boxes are closed. Returns their texts and rethrows a failure of work or points.
     ''' </summary>
     Private Function OnMeasMenu(Of TScreen As Form)(menu As String, work As Action(Of TScreen), Optional points As Action(Of App.Form_MEAS_SweepPoint) = Nothing) As List(Of String)
-        Dim failure As Exception = Nothing
         Dim messages As New List(Of String)
-        Dim guard = Sub(action As Action, f As Form)
-                        Later(Sub()
-                                  Try
-                                      action()
-                                  Catch ex As Exception
-                                      failure = If(failure, ex)
-                                  Finally
-                                      If f.Visible Then f.Close()
-                                  End Try
-                              End Sub)
-                    End Sub
-        Using watcher As New ModalWatcher()
-            watcher.Answer =
-                Sub(f)
-                    Dim name = f.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-                    If TypeOf f Is App.Form_MEAS Then
-                        guard(Sub()
-                                  Invoke(f, menu, Nothing, EventArgs.Empty)
-                                  Invoke(f, "Btn_MEAS_mode_Click", Nothing, EventArgs.Empty)
-                              End Sub, f)
-                    ElseIf TypeOf f Is TScreen Then
-                        guard(Sub() work(CType(f, TScreen)), f)
-                    ElseIf TypeOf f Is App.Form_MEAS_SweepPoint AndAlso points IsNot Nothing Then
-                        guard(Sub() points(CType(f, App.Form_MEAS_SweepPoint)), f)
-                    ElseIf name IsNot Nothing AndAlso f.AcceptButton IsNot Nothing Then
-                        name.Text = file
-                        CType(f.AcceptButton, Button).PerformClick()
-                    Else
-                        messages.Add(watcher.Texts.Last())
-                        f.Close()
-                    End If
-                End Sub
-            Invoke(MainWindow(), "Btn_MEAS_Click", Nothing, EventArgs.Empty)
-            If failure IsNot Nothing Then System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
-            Return messages
-        End Using
+        OnScreen(Of App.Form_MEAS)(MainWindow(), "Btn_MEAS_Click", "Btn_MEAS_mode_Click", Sub(meas) Invoke(meas, menu, Nothing, EventArgs.Empty),
+            Function(f)
+                If TypeOf f Is TScreen Then
+                    work(CType(f, TScreen))
+                ElseIf TypeOf f Is App.Form_MEAS_SweepPoint AndAlso points IsNot Nothing Then
+                    points(CType(f, App.Form_MEAS_SweepPoint))
+                ElseIf SaveAs(f, file) Then
+                    Return True
+                Else
+                    messages.Add(TextOf(f))
+                End If
+                Return False   ' closed if still open
+            End Function)
+        Return messages
     End Function
-
-    ''' <summary>
-    ''' Runs action from its own timer once no form is inside its Load (a Load that talks to the
-    ''' meter pumps messages, so a modal form shows before its Load ends).
-    ''' </summary>
-    Private Shared Sub Later(action As Action)
-        Dim timer As New Timer With {.Interval = 20}
-        AddHandler timer.Tick,
-            Sub()
-                If New StackTrace().GetFrames().Any(Function(frame) frame.GetMethod().Name = "OnLoad") Then Return
-                timer.Dispose()
-                action()
-            End Sub
-        timer.Start()
-    End Sub
 
 End Class

@@ -231,11 +231,10 @@ Public Class Form_MEAS_Sweep
         rtn = False
         pointlist = New List(Of Double)
         outputstr = ""
-        ' The trailing line break ends the last line like the others. The split can leave stray CR
-        ' or LF characters and empty entries. They are stripped below, and empty entries are
-        ' skipped, so blank lines add no points.
+        ' The trailing line break ends the last line like the others. The split on CR and on LF
+        ' leaves empty entries, which are skipped, so blank lines add no points.
         splitstr = Me.Tbx_MEAS_sweeppoint_list.Text + vbCrLf
-        point = splitstr.Split(vbCrLf)
+        point = splitstr.Split(vbCrLf.ToCharArray())
 
         For i = 0 To point.Count - 1
             point(i) = point(i).Replace(vbCr, "")

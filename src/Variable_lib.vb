@@ -1654,8 +1654,7 @@ Module Variable_lib
     End Function
 
     ''' <summary>
-    ''' The reply is read but not parsed. On success ave_num is set to 1 whatever the instrument
-    ''' holds, so a later SetAveNum with the same value sends the command again.
+    ''' On success ave_num holds the number in the reply.
     ''' </summary>
     Public Function GetAveNum() As Boolean
         Dim bRet As Boolean = False
@@ -1665,7 +1664,7 @@ Module Variable_lib
         WriteReadData("CALC:AVER?", str, 5000)
         bRet = CheckCommandErr()
         If bRet Then
-            Variable.ave_num = 1
+            Variable.ave_num = Functions.StringToInteger(str)
         Else
             'コマンドエラー時の処理(Windowsメッセージ)
             MsgBox(My.Resources.ErrGetacaverage)

@@ -13,7 +13,7 @@ Namespace System.Management
         End Sub
 
         <Runtime.InteropServices.DllImport("libc", CharSet:=Runtime.InteropServices.CharSet.Ansi)>
-        Private Shared Function readlink(path As String, buffer As Text.StringBuilder, size As Integer) As Integer
+        Private Shared Function readlink(path As String, buffer As Byte(), size As Integer) As Integer
         End Function
 
         Public Function GetInstances() As List(Of ManagementObject)
@@ -23,8 +23,9 @@ Namespace System.Management
                 Dim port = Path.GetFileName(file)
                 Dim no As Integer
                 If Not Integer.TryParse(port.Substring(3), no) Then Continue For
-                Dim target As New Text.StringBuilder(4096)
-                If readlink(file, target, target.Capacity) > 0 AndAlso target.ToString().Contains("ttyUSB") Then
+                Dim target(4095) As Byte
+                Dim length = readlink(file, target, target.Length)
+                If length > 0 AndAlso Text.Encoding.UTF8.GetString(target, 0, length).Contains("ttyUSB") Then
                     list.Add(New ManagementObject("Prolific USB-to-Serial Comm Port (" & port & ")", "Prolific"))
                 Else
                     list.Add(New ManagementObject("Communications Port (" & port & ")", "(Standard port types)"))

@@ -53,8 +53,11 @@ Public Class MeasTests
             symlink("ttyUSB0", Path.Combine(dir, "COM8"))
             Directory.SetCurrentDirectory(dir)
             Dim main = MainWindow()
-            Assert.Equal({"COM7"}, main.Cbx_RS_port.Items.Cast(Of String)())
-            Assert.Equal({"COM8"}, main.Cbx_USB_port.Items.Cast(Of String)())
+            For refresh = 1 To 200
+                Assert.Equal({"COM7"}, main.Cbx_RS_port.Items.Cast(Of String)())
+                Assert.Equal({"COM8"}, main.Cbx_USB_port.Items.Cast(Of String)())
+                Invoke(main, "Btn_update_Click", Nothing, EventArgs.Empty)
+            Next
             If checkIf = 0 Then main.Rbtn_RS.Checked = True Else main.Rbtn_USB.Checked = True
 
             Dim texts = OnScreen(Of App.Form_MEAS)(main, "Btn_MEAS_Click", "Btn_MEAS_mode_Click", Sub(meas) Return)
@@ -85,15 +88,17 @@ Public Class MeasTests
         Assert.Equal(2, analyzer.Count)
         Assert.EndsWith("[No Connect]", analyzer(1))
         Assert.False(App.Variable.connect_instrument)
+        main.Tbx_LAN_port.Text = "abc"
+        Assert.Equal("The port number is invalid.", OnScreen(Of App.Form_MEAS)(main, "Btn_MEAS_Click", "Btn_MEAS_mode_Click", Sub(f) Return)(0))
     End Sub
 
     <Fact>
     Public Sub TheScreenShowsTheMetersSettings()
-        Meter().Execute(":FUNC ZV;:FREQ 250.5;:RANG 10.0E-3;:SAMP:RATE Z,SLOW;:SAMP:RATE V,FAST")
+        Meter().Execute(":FUNC ZV;:FREQ 250.5;:RANG 10.0E-3;:SAMP:RATE Z,SLOW;:SAMP:RATE V,FAST;CALC:AVER 8")
         OnMeas(Sub(meas)
                    Assert.Equal(2, meas.Cbx_Meas_FUNC_Set.SelectedIndex)
-                   Assert.Equal({"(ZθVT)", "250.50Hz", "10mohm", "SLOW", "FAST"},
-                                {meas.Tbx_MEAS_FUNC.Text, meas.Tbx_MEAS_FREQ.Text, meas.Tbx_MEAS_RANGE.Text, meas.Tbx_MEAS_SPEED_Z.Text, meas.Tbx_MEAS_SPEED_V.Text})
+                   Assert.Equal({"(ZθVT)", "250.50Hz", "10mohm", "SLOW", "FAST", "8"},
+                                {meas.Tbx_MEAS_FUNC.Text, meas.Tbx_MEAS_FREQ.Text, meas.Tbx_MEAS_RANGE.Text, meas.Tbx_MEAS_SPEED_Z.Text, meas.Tbx_MEAS_SPEED_V.Text, meas.Tbx_MEAS_AVG.Text})
                    Assert.Equal({"Z", "θ", "V", "T"}, {meas.Btn_MEAS_para1.Text, meas.Btn_MEAS_para2.Text, meas.Btn_MEAS_para3.Text, meas.Btn_MEAS_para4.Text})
                End Sub)
     End Sub

@@ -102,7 +102,7 @@ Public Class OutputTests
             Sub(sweep)
                 sweep.Rbtn_MEAS_excelnew.Checked = True
                 cap = sweep.Nbx_MEAS_meascount.Maximum
-                sweep.Tbx_MEAS_sweeppoint_list.Text = "50" & vbCrLf & "500"
+                sweep.Tbx_MEAS_sweeppoint_list.Text = "50" & vbLf & "500"
                 Invoke(sweep, "Btn_MEAS_measstart_Click", Nothing, EventArgs.Empty)
                 rows = SheetRows()
             End Sub)

@@ -142,14 +142,13 @@ Partial Public Class Form_Analyzer
                 maxmindefine(1) = False
                 maxmindefine(2) = False
                 maxmindefine(3) = False
-                divdata = Variable.Sweep.sweep_num
+                divdata = _sweep_meas.Count
                 If Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                     Chart1.ChartAreas(AREA_PARAMETER).AxisX.Minimum = 1
                     Chart1.ChartAreas(AREA_PARAMETER).AxisX.Maximum = divdata
                 Else
-                    ' This needs sweep_num of at least 1 and at least sweep_num entries in
-                    ' _sweep_meas. The smaller end point becomes the axis minimum whichever
-                    ' direction the sweep ran.
+                    ' This needs at least one entry in _sweep_meas. The smaller end point
+                    ' becomes the axis minimum whichever direction the sweep ran.
                     If (_sweep_meas(0).point < _sweep_meas(divdata - 1).point) Then
                         Chart1.ChartAreas(AREA_PARAMETER).AxisX.Minimum = _sweep_meas(0).point
                         Chart1.ChartAreas(AREA_PARAMETER).AxisX.Maximum = _sweep_meas(divdata - 1).point
@@ -330,7 +329,7 @@ Partial Public Class Form_Analyzer
 
                 maxmindefine(0) = False    'false = 再定義; true = 再定義なし
                 maxmindefine(1) = False
-                divdata = Variable.Sweep.sweep_num
+                divdata = _sweep_meas.Count
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.Minimum = Double.NaN
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.Maximum = Double.NaN
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Maximum = Double.NaN
@@ -541,7 +540,7 @@ Partial Public Class Form_Analyzer
         Dim x As Integer
         Dim divdata As Integer
 
-        divdata = Variable.Sweep.sweep_num
+        divdata = _sweep_meas.Count
         ' Rows are added from the current row count onward, so repeated calls add only the missing
         ' rows. A point of 0 is treated as the end of data.
         For x = Dgv_ANA.RowCount To _sweep_meas.Count - 1
@@ -551,8 +550,8 @@ Partial Public Class Form_Analyzer
             Dgv_ANA.Rows.Add()
         Next
 
-        ' This loop is bounded by sweep_num, which must not exceed the rows created above unless a
-        ' zero point ends it first.
+        ' This loop is bounded by the list's length, and a zero point ends it where the rows created
+        ' above end.
         For x = 0 To divdata - 1
             If _sweep_meas(x).point = 0 Then
                 Exit For

@@ -176,10 +176,9 @@ Public Class Form_Analyzer_Graph
         Dim chk_enable_data As Boolean = True
         Dim index As Integer = 0
 
-        ' The graph is redrawn only if the data selector on the analyzer form is visible, enabled,
-        ' has items and has a selection. Otherwise the chart changes wait for the next draw.
+        ' The graph is redrawn only if the data selector on the analyzer form is visible, has items
+        ' and has a selection. Otherwise the chart changes wait for the next draw.
         If Not Form_Analyzer.Cbx_Analyzer_DataNum.Visible Then chk_enable_data = False
-        If Not Form_Analyzer.Cbx_Analyzer_DataNum.Enabled Then chk_enable_data = False
 
 
         If Form_Analyzer.Cbx_Analyzer_DataNum.Items.Count > 0 Then

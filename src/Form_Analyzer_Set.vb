@@ -852,10 +852,10 @@ Public Class Form_Analyzer_Set
         bFlg = False
 
         '入力値の取得
-        tmpMeasList = (Me.Tbx_MEAS_sweeppoint_list.Text & vbCrLf).Split(Chr(Asc(vbCr)))
+        tmpMeasList = (Me.Tbx_MEAS_sweeppoint_list.Text & vbCrLf).Split(vbCrLf.ToCharArray())
 
-        ' Lines are split on CR, and stray CR and LF characters are then removed. Blank lines and
-        ' lines that fail to parse are dropped without a message.
+        ' Lines are split on CR and on LF. Blank lines and lines that fail to parse are dropped
+        ' without a message.
         For i As Integer = 0 To tmpMeasList.Count - 1
             tmpMeasList(i) = tmpMeasList(i).Replace(vbCr, "")
             tmpMeasList(i) = tmpMeasList(i).Replace(vbLf, "")

@@ -148,12 +148,14 @@ Public Class AnalyzerTests
                        dialog.Cbx_OutputNo.Checked = False
                        dialog.Btn_ANA_updatetable.PerformClick()
                        listShown = dialog.Tbx_MEAS_sweeppoint_list.Text
+                       dialog.Tbx_MEAS_sweeppoint_list.Text = "1000" & vbLf & "500" & vbLf & "100"   ' typed: under Mono a line ends in LF
+                       dialog.Btn_ANA_set_OK.PerformClick()   ' shows the list as it is stored
                        dialog.Btn_ANA_set_OK.PerformClick()
                        Return True
                    End Function)
         Assert.Equal("1000.00" & vbCrLf & "550.00" & vbCrLf & "100.00", listShown)
         Assert.Equal(3, App.Variable.Sweep.sweep_num)
-        Assert.Equal({1000.0, 550.0, 100.0, 0.0}, App.Variable.SweepMeas.Take(4).Select(Function(m) m.point))
+        Assert.Equal({1000.0, 500.0, 100.0, 0.0}, App.Variable.SweepMeas.Take(4).Select(Function(m) m.point))
         Assert.Equal({1000.0, 100.0, 1}, {App.Variable.Sweep.sweep1_start, App.Variable.Sweep.sweep1_stop, App.Variable.Sweep.sweep1_scale})
         Assert.Equal(2, App.Variable.repeat_count)
         Assert.False(App.Variable.SweepMeas_Cbx_OutputNo)
@@ -181,7 +183,7 @@ Public Class AnalyzerTests
                        End If
                        Dim ana = Forms.Form_Analyzer
                        Dim area = ana.Chart1.ChartAreas(App.Form_Analyzer.AREA_PARAMETER)
-                       Dim state = Function() New Object() {ana.disp_para(1), ana.Chart1.Series("Series1").Color, area.AxisY.MajorGrid.Enabled}
+                       Dim state = Function() New Object() {ana.disp_para(1), ana.Chart1.Series("Series1").Color, area.AxisY.MajorGrid.Enabled, ana.Chart1.Series("Series2").Enabled}
                        seen.Add({graph.Cbx_ANA_Graph_y_para1_view.SelectedIndex, graph.Btn_ANA_Graph_y_para1_color.BackColor})
                        graph.Cbx_ANA_Graph_y_para2_view.SelectedIndex = 1
                        graph.Cbx_ANA_Graph_y_para1_grid.SelectedIndex = 1
@@ -196,8 +198,8 @@ Public Class AnalyzerTests
                        Return True
                    End Function)
         Assert.Equal(New Object() {0, Color.Blue}, seen(0))
-        Assert.Equal(New Object() {False, Color.Red, False}, seen(1))
-        Assert.Equal(New Object() {True, Color.LimeGreen, True}, seen(2))
+        Assert.Equal(New Object() {False, Color.Red, False, False}, seen(1))
+        Assert.Equal(New Object() {True, Color.LimeGreen, True, True}, seen(2))
         Assert.Equal(New Object() {0, 0}, seen(3))
         Assert.Equal(New Object() {True, Color.Blue, True}, seen(4))
     End Sub
@@ -400,7 +402,7 @@ Public Class AnalyzerTests
             "2,2026-01-02,03:04:05,100.00,+1.20000E-03,-4.00000E-05,+3.69999E+00,+2.49000E+01" & vbCrLf,
             ShiftJis)
         OnAnalyzer(Sub(ana)
-                       UseSweep({1000, 100}, repeats:=1, interval:=0)
+                       UseSweep({1000, 500, 100}, repeats:=1, interval:=0)   ' one point more than the file
                        Invoke(ana, "btnImport_Click", Nothing, EventArgs.Empty)
                        Dim pts = ana.Chart1.Series(Cole).Points
                        Assert.Equal({0.001, 0.0012}, pts.Select(Function(p) p.XValue))

@@ -921,7 +921,6 @@ Public onoffStr() As String = {"OFF", "ON"}
         ' Phase uses the fixed 3-decimal entry (index 2), and the resistance-type parameters use
         ' the current range's entry.
         If _para = PARAMETER.T Then
-
             post = dm.ToString(T_format, CultureInfo.InvariantCulture)
         ElseIf _para = PARAMETER.V Then
             post = dm.ToString(V_format, CultureInfo.InvariantCulture)

@@ -90,19 +90,20 @@ Partial Public Class Form_Analyzer
     Private Sub LoadFile(ByVal strName As String)
         Dim buf As New ArrayList
         '文字列を読み込んでいく
-        Dim parsedFile As New TextFieldParser( _
+        Using parsedFile As New TextFieldParser( _
                 strName, _
                 System.Text.Encoding.GetEncoding(932))
 
-        parsedFile.TextFieldType = FieldType.Delimited
-        parsedFile.Delimiters = New String() {","}
+            parsedFile.TextFieldType = FieldType.Delimited
+            parsedFile.Delimiters = New String() {","}
 
-        Do Until parsedFile.EndOfData
+            Do Until parsedFile.EndOfData
 
-            Dim row As String() = parsedFile.ReadFields
-            buf.Add(row)
+                Dim row As String() = parsedFile.ReadFields
+                buf.Add(row)
 
-        Loop
+            Loop
+        End Using
 
         ' Last row index; with no rows this is -1 and the loop below does not run.
         Dim row_num As Integer = buf.Count - 1

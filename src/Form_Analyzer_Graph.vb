@@ -200,11 +200,11 @@ Public Class Form_Analyzer_Graph
     '****************************************************************************************
     '****************************************************************************************
     Private Sub Cbx_ANA_Graph_y_para1_view_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbx_ANA_Graph_y_para1_view.SelectedIndexChanged
-        ' While Load fills the combos through InitGraphSet the form cannot take focus yet, so this
+        ' While Load fills the combos through InitGraphSet the combo cannot take focus yet, so this
         ' guard stops those programmatic index changes from writing back to the chart or
         ' redrawing. After the form is shown, a programmatic change such as Reset does pass
-        ' through.
-        If Me.CanFocus = False Then Exit Sub
+        ' through, except on a combo whose group InitFrame hid.
+        If Me.Cbx_ANA_Graph_y_para1_view.CanFocus = False Then Exit Sub
 
         Select Case mode_anal
             Case _MODE_ANALYZE.PARAMETER
@@ -244,7 +244,7 @@ Public Class Form_Analyzer_Graph
     End Sub
 
     Private Sub Cbx_ANA_Graph_y_para1_grid_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbx_ANA_Graph_y_para1_grid.SelectedIndexChanged
-        If Me.CanFocus = False Then Exit Sub
+        If Me.Cbx_ANA_Graph_y_para1_grid.CanFocus = False Then Exit Sub
 
         Select Case mode_anal
             Case _MODE_ANALYZE.PARAMETER
@@ -275,7 +275,7 @@ Public Class Form_Analyzer_Graph
     ''' Cole-Cole mode, so the user cannot change it there.
     ''' </summary>
     Private Sub Cbx_ANA_Graph_y_para2_view_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbx_ANA_Graph_y_para2_view.SelectedIndexChanged
-        If Me.CanFocus = False Then Exit Sub
+        If Me.Cbx_ANA_Graph_y_para2_view.CanFocus = False Then Exit Sub
 
         If Me.Cbx_ANA_Graph_y_para2_view.SelectedIndex = _GRAPH_DISP._ON Then
             Form_Analyzer.disp_para(_GRAPH_PARA.PARA2) = True
@@ -298,7 +298,7 @@ Public Class Form_Analyzer_Graph
     End Sub
 
     Private Sub Cbx_ANA_Graph_y_para2_grid_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbx_ANA_Graph_y_para2_grid.SelectedIndexChanged
-        If Me.CanFocus = False Then Exit Sub
+        If Me.Cbx_ANA_Graph_y_para2_grid.CanFocus = False Then Exit Sub
         If Me.Cbx_ANA_Graph_y_para2_grid.SelectedIndex = _GRAPH_DISP._ON Then
             Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY2.MajorGrid.Enabled = True
         Else

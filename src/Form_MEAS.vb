@@ -564,7 +564,6 @@ Public Class Form_MEAS
         If check_if <> 2 Then
             SerialPort_Close()
         End If
-
         Tmr_meas.Stop()
         Tmr_Abort.Stop()
     End Sub

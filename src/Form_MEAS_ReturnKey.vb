@@ -143,8 +143,9 @@ Public Class Form_MEAS_ReturnKey
         End If
 
         ' existbool stays True on the internal path, so there only a lost connection stops the
-        ' line.
+        ' line. The instrument's value is put back either way.
         If existbool = False Or CheckConnection() = False Then
+            SetMeasVal(measval)
             Exit Sub
         End If
 

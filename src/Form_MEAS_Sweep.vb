@@ -419,6 +419,11 @@ Public Class Form_MEAS_Sweep
 
 
                 rtn = Variable_lib.GetMeasure(data)
+                ' A failed reading, one without the fields cut below, or a lost link ends the loop.
+                If rtn = False Or data.IndexOf(","c) < 0 Or Variable_lib.CheckConnection() = False Then
+                    rtn = False
+                    Exit For
+                End If
                 elapsed_time = CDbl(sw.ElapsedTicks) / CDbl(Stopwatch.Frequency)
                 elapsed_time = Math.Ceiling((elapsed_time))
 
@@ -725,7 +730,9 @@ Public Class Form_MEAS_Sweep
 
     Private Sub Form_MEAS_Sweep_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Runs on every close, including Cancel, after the trigger was forced to 1 at load and in
-        ' each run.
+        ' each run. A run in progress stops as with Stop, so no later run forces it again.
+        flag_meascheck = False
+        Variable_lib.TmrStop()
         Call Variable_lib.SetTrig(trigger)
     End Sub
 End Class

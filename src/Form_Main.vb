@@ -1048,9 +1048,9 @@ Public Class Form_Main
         ElseIf Rbtn_LAN.Checked Then
             My.Settings.SerialPort = 2
             My.Settings.IPaddress = Tbx_LAN_address.Text
-            ' Integer.Parse throws on an empty or non-numeric port box, and the exception surfaces
-            ' while the form is closing.
-            My.Settings.LANPort = Integer.Parse(Tbx_LAN_port.Text)
+            ' An empty or non-numeric port box keeps the stored port number.
+            Dim port As Integer
+            If Integer.TryParse(Tbx_LAN_port.Text, port) Then My.Settings.LANPort = port
         Else
             ' With no button checked, USB is stored.
             My.Settings.SerialPort = 1

@@ -135,7 +135,7 @@ Public Class Functions
     Public Shared Function UpdateComList(ByRef ComDictionary As Dictionary(Of String, Integer)) As Integer
         Dim device_number As Integer = 0
         Dim hDevInfo As IntPtr
-        Dim DeviceInformation As New System.Text.StringBuilder
+        Dim DeviceInformation As New System.Text.StringBuilder(512)
         Dim DeviceInformationSize As Int32
         Dim guid As New Guid
 
@@ -150,6 +150,8 @@ Public Class Functions
         ' Device indexes run from 0 until the API reports no device at that index.
         While USB_Win32.SetupDiEnumDeviceInfo(hDevInfo, device_number, DeviceInfo)
 
+            ' Cleared so that a device without a class does not keep the previous device's text.
+            DeviceInformation.Clear()
             USB_Win32.SetupDiGetDeviceRegistryProperty(hDevInfo, DeviceInfo, 7, 0, DeviceInformation, 512, DeviceInformationSize) 'SPDRP_CLASS
             Dim dispstr As String = CType(DeviceInformation.ToString(), String)
 
@@ -189,6 +191,7 @@ Public Class Functions
 
             device_number += 1
         End While
+        USB_Win32.SetupDiDestroyDeviceInfoList(hDevInfo)
 
         Return ComDictionary.Count
 
@@ -573,6 +576,7 @@ Public Class Functions
             End Select
         Else
         End If
+        Return retresult
     End Function
 
 End Class

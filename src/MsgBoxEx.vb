@@ -65,7 +65,7 @@ Public Class MsgBoxEx
         Dim w As Integer = 0 'width
         Dim h As Integer = 0 'height
 
-        w = Me.Width
+        w = Me.ClientSize.Width
         h = mgn + TextLabel.Height + mgn + TextEdit.Height + mgn + mgn + Button1.Height + mgn
         Me.SetClientSizeCore(w, h)
 

@@ -175,7 +175,8 @@ Module OutputData
                         range = Nothing
                     Catch ex As System.Runtime.InteropServices.COMException
                         ' On this one error code the write is retried immediately and without
-                        ' limit. Any other COMException ends the loop without writing the value.
+                        ' limit. Any other COMException goes to the handler below, which reports
+                        ' it and returns False.
                         If ex.ErrorCode = Convert.ToInt32("800AC472", 16) Then
                             If Not IsNothing(range) Then
                                 ReleaseComObject(range)
@@ -183,6 +184,7 @@ Module OutputData
                             End If
                             Continue While
                         End If
+                        Throw
                     End Try
                     Exit While
                 End While

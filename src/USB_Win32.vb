@@ -26,6 +26,9 @@ Public Class USB_Win32
      ByRef PropertyRegDataType As Integer, ByVal PropertyBuffer As System.Text.StringBuilder, ByVal PropertyBufferSize As Integer,
      ByRef RequiredSize As Integer) As Boolean
 
+    Public Declare Auto Function SetupDiDestroyDeviceInfoList Lib "setupapi.dll" _
+    (ByVal DeviceInfoSet As IntPtr) As Boolean
+
     Public Declare Function CM_Get_DevNode_Status Lib "cfgmgr32.dll" _
     (ByRef pulStatus As UInt64, ByRef pulProblemNumber As UInt64, ByVal dnDevInst As Integer, ByVal ulFlags As Integer) As Integer
 #End Region

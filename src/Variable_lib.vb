@@ -263,8 +263,12 @@ Module Variable_lib
             End If
         End If
         ' Puts back the range that was active before the probe so the user's setting is not
-        ' changed by detection.
-        WriteData(":RANG " + Variable.rangecmd(r))
+        ' changed by detection. A first reply that matched no range is an error.
+        If r >= 0 Then
+            WriteData(":RANG " + Variable.rangecmd(r))
+        Else
+            bResult = False
+        End If
         bRet = CheckCommandErr()
         If Not bRet Then
             bResult = False
@@ -1760,9 +1764,8 @@ Module Variable_lib
             unit = Variable.TIME_UNIT.Second
         End If
 
-        ' val is in display units while repeat_interval holds seconds. With a minute or hour unit
-        ' this comparison differs on every call, so the value is rewritten and True is returned.
-        If Not Variable.repeat_interval = val Or Not Variable.repeat_unit = unit Then
+        ' val is in display units while repeat_interval holds seconds, so val is compared in seconds.
+        If Not Variable.repeat_interval = GetIntervalSaveValueByUnit(val, unit) Or Not Variable.repeat_unit = unit Then
             Variable.repeat_interval = GetIntervalSaveValueByUnit(val, unit)
             Variable.repeat_unit = unit
             bRet = True
@@ -1908,10 +1911,9 @@ Module Variable_lib
                     Variable.Sweep.sweep4_point = val1
                     bModified = True
                 End If
-                ' val2 is in display units while sweep4_interval holds seconds. For a minute or
-                ' hour unit the two differ even when unchanged, so the interval is rewritten and
-                ' bModified is set on every call.
-                If Not Variable.Sweep.sweep4_interval = val2 Then
+                ' val2 is in display units while sweep4_interval holds seconds, so val2 is compared
+                ' in seconds.
+                If Not Variable.Sweep.sweep4_interval = GetIntervalSaveValueByUnit(CInt(val2), interval_unit) Then
                     ' CInt rounds val2 to the nearest integer, with halves going to the even
                     ' neighbour, before the unit is applied.
                     Variable.Sweep.sweep4_interval = GetIntervalSaveValueByUnit(CInt(val2), interval_unit)
@@ -2438,7 +2440,6 @@ Module Variable_lib
     ''' range_mode. The sets are 0-2 for modes 0 and 1, 3-4 for mode 2, 3-5 for mode 3, 4-5 for mode
     ''' 4, and 4-6 for mode 5; for example, mode 2 with range 4 gives 1. Values outside the set are
     ''' clamped to its ends. An unknown range_mode returns 0.
-
     ''' </summary>
     Public Function ConvertRangeToCmbIndex(ByVal rng As Integer) As Integer
         Dim ret As Integer
@@ -2541,7 +2542,7 @@ Module Variable_lib
             System.Windows.Forms.Application.DoEvents()
         Loop
 
-        waittmr.Stop()
+        waittmr.Dispose()
     End Sub
 
     Public Sub TmrWaitMin(ByVal min As Integer)
@@ -2549,7 +2550,7 @@ Module Variable_lib
         AddHandler waittmr.Tick, AddressOf waittmr_Tick
         waittmr.Interval = 1000
 
-        waitcount = min
+        waitcount = min * 60 ' one count per one-second tick
 
         flag_tmrcont = True     '終了待ちフラグ
         waittmr.Start()
@@ -2561,7 +2562,7 @@ Module Variable_lib
             System.Windows.Forms.Application.DoEvents()
         Loop
 
-        waittmr.Stop()
+        waittmr.Dispose()
     End Sub
 
     ''' <summary>
@@ -2585,7 +2586,7 @@ Module Variable_lib
             System.Windows.Forms.Application.DoEvents()
         Loop
 
-        waittmr.Stop()
+        waittmr.Dispose()
     End Sub
 
 

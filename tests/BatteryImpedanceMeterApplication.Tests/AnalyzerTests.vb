@@ -159,6 +159,33 @@ Public Class AnalyzerTests
         Assert.Equal({1000.0, 100.0, 1}, {App.Variable.Sweep.sweep1_start, App.Variable.Sweep.sweep1_stop, App.Variable.Sweep.sweep1_scale})
         Assert.Equal(2, App.Variable.repeat_count)
         Assert.False(App.Variable.SweepMeas_Cbx_OutputNo)
+
+        ' The repeat interval and the interval tab's interval in minutes: 1, then 60.
+        Dim minutes = 0
+        Dim stored As New List(Of Integer)
+        OnAnalyzer(Sub(ana)
+                       Invoke(ana, "ParameterToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+                       For Each minutes In {1, 60}
+                           Invoke(ana, "Btn_ANA_set_Click", Nothing, EventArgs.Empty)
+                           stored.AddRange({App.Variable.repeat_interval, App.Variable.Sweep.sweep4_interval})
+                       Next
+                   End Sub,
+                   Function(f)
+                       Dim dialog = TryCast(f, App.Form_Analyzer_Set)
+                       If dialog Is Nothing Then Return False
+                       dialog.Tab_ANA_sweeppoint.SelectedIndex = 3
+                       dialog.Tbx_ANA_point4_interval.Value = minutes
+                       dialog.Cbx_ANA_point4_interval_unit.SelectedIndex = App.Variable.TIME_UNIT.Minute
+                       dialog.Tbx_ANA_INTVL.Value = minutes
+                       dialog.Cbx_ANA_Repeat_Unit.SelectedIndex = App.Variable.TIME_UNIT.Minute
+                       For i = 1 To 3
+                           If dialog.Visible Then dialog.Btn_ANA_set_OK.PerformClick()
+                       Next
+                       Return True
+                   End Function)
+        Assert.Equal({60, 60, 3600, 3600}, stored)
+        App.Variable_lib.InitBasicSetup()
+        App.Variable_lib.InitSweep()
     End Sub
 
     <Fact>
@@ -173,12 +200,25 @@ Public Class AnalyzerTests
                        ' Closed by Cancel: the settings at opening are back.
                        Dim area = ana.Chart1.ChartAreas(App.Form_Analyzer.AREA_PARAMETER)
                        seen.Add({ana.disp_para(1), ana.Chart1.Series("Series1").Color, area.AxisY.MajorGrid.Enabled})
+                       ' Parameter 2 set OFF (its group hidden), its line and grid off: Reset leaves them.
+                       Dim para2 = App.Variable.para(1)
+                       App.Variable.para(1) = 0
+                       ana.disp_para(1) = False
+                       area.AxisY2.MajorGrid.Enabled = False
+                       Invoke(ana, "GraphSetToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+                       seen.Add({ana.disp_para(1), area.AxisY2.MajorGrid.Enabled})
+                       App.Variable.para(1) = para2
                    End Sub,
                    Function(f)
                        Dim graph = TryCast(f, App.Form_Analyzer_Graph)
                        If graph Is Nothing Then
                            If f.GetType().Name <> "DialogForm" Then Return False
                            f.DialogResult = DialogResult.OK   ' the colour dialog, keeping the colour set below
+                           Return True
+                       End If
+                       If Not graph.Gbx_ANA_Graph_para2.Visible Then
+                           graph.Btn_ANA_set_reset.PerformClick()
+                           graph.Btn_ANA_set_OK.PerformClick()
                            Return True
                        End If
                        Dim ana = Forms.Form_Analyzer
@@ -202,6 +242,7 @@ Public Class AnalyzerTests
         Assert.Equal(New Object() {True, Color.LimeGreen, True, True}, seen(2))
         Assert.Equal(New Object() {0, 0}, seen(3))
         Assert.Equal(New Object() {True, Color.Blue, True}, seen(4))
+        Assert.Equal(New Object() {False, False}, seen(5))
     End Sub
 
     <Fact>
@@ -412,6 +453,8 @@ Public Class AnalyzerTests
                        Assert.Equal("+2.50000E+01", ana.Tbx_ANALYZER_AVE_T.Text)
                        Assert.Equal(2, ana.Dgv_ANA.RowCount)
                        Assert.Equal(0.0012, CDbl(ana.Dgv_ANA.Rows(1).Cells(2).Value))
+                       Using IO.File.Open(file, FileMode.Open, FileAccess.ReadWrite, FileShare.None)   ' the import let the file go
+                       End Using
                    End Sub,
                    Function(f) SaveAs(f, file))
     End Sub

@@ -38,6 +38,12 @@ Public Class MeasTests
         Assert.Equal(0, App.Variable.range_mode)
         ' The range probe of SetModel puts the meter's range back.
         Assert.Equal("+3.00000E-03", Meter().Execute(":RANG?"))
+
+        ' Replies with headers match no range: the probe says so and the screen opens.
+        Meter().Execute("SYST:HEAD ON")
+        texts = OnScreen(Of App.Form_MEAS)(main, "Btn_MEAS_Click", "Btn_MEAS_mode_Click", Sub(meas) Return)
+        Assert.Equal(App.My.Resources.ErrGetrange, texts(0))
+        Assert.EndsWith("[127.0.0.1]", texts(1))
     End Sub
 
     <Theory>

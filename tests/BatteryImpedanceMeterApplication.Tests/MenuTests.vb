@@ -79,6 +79,12 @@ Public Class MenuTests
         Assert.True(again.Rbtn_LAN.Checked)
         Assert.Equal("localhost", again.Tbx_LAN_address.Text)
         Assert.Equal("5025", again.Tbx_LAN_port.Text)
+
+        ' An emptied port box keeps the stored port.
+        again.Tbx_LAN_address.Text = "127.0.0.1"
+        again.Tbx_LAN_port.Text = ""
+        again.ExitToolStripMenuItem.PerformClick()
+        Assert.Equal({"127.0.0.1", "5025"}, {Settings.IPaddress, Settings.LANPort.ToString()})
     End Sub
 
     <Fact>

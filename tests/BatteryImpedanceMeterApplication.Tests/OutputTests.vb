@@ -13,12 +13,14 @@ Public Class OutputTests
     Private ReadOnly decimalMark As App.DecimalOption = Settings.DecimalOption
     Private ReadOnly separator As App.ListSeparatorOption = Settings.ListSeparatorOption
     Private ReadOnly model As Integer = App.Variable.Model
+    Private ReadOnly waits As New MinuteWaits()
 
     Public Sub New()
         Meter().Execute(Defaults)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        waits.Dispose()
         CloseAll()
         Forms.Form_MEAS_Sweep = Nothing
         Forms.Form_MEAS_SweepPoint = Nothing
@@ -62,12 +64,13 @@ Public Class OutputTests
         Dim row = "^\d{4}-\d\d-\d\d;\d\d:\d\d:\d\d;[\d,]+(;" & String.Format(Reading, ",") & "){4}$"
         Assert.All(rows.Skip(1), Sub(r) Assert.Matches(row, r))
         Assert.True(elapsed.TotalSeconds >= 1, "the wait between the runs")
+        Assert.Equal({60}, waits.Seconds)   ' one minute
     End Sub
 
     <Fact>
     Public Sub SweepToZViewSwitchesToRvAndWritesItsOwnHeaderAndColumns()
         Meter().Execute(":FUNC Z")
-        Dim list = ""
+        Dim list = "", func = "", lines As String() = Nothing
         Settings.DecimalOption = App.DecimalOption.Comma
         Settings.ListSeparatorOption = App.ListSeparatorOption.SemiColon
         Dim texts = OnMeasMenu(Of App.Form_MEAS_Sweep)("SweepMeasurementToolStripMenuItem_Click",
@@ -78,11 +81,25 @@ Public Class OutputTests
                 sweep.Nbx_MEAS_time_point.Value = 1
                 Invoke(sweep, "Btn_MEAS_measstart_Click", Nothing, EventArgs.Empty)
                 list = sweep.Tbx_MEAS_sweeppoint_list.Text
+                func = Meter().Execute(":FUNC?")
+                lines = IO.File.ReadAllLines(file)
+                ' The meter is switched to V (one field a reading) after the first point: the run ends there.
+                IO.File.Delete(file)
+                sweep.Pgb_MEAS_meas.Value = 0
+                Dim panel As New Timer With {.Interval = 10}
+                AddHandler panel.Tick, Sub()
+                                           If sweep.Pgb_MEAS_meas.Value = 0 Then Return
+                                           panel.Dispose()
+                                           Meter().Execute(":FUNC V")
+                                       End Sub
+                panel.Start()
+                Invoke(sweep, "Btn_MEAS_measstart_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(12, IO.File.ReadAllLines(file).Length)
             End Sub)
         Assert.Equal("10.00" & vbCrLf & "100.00" & vbCrLf & "1000.00", list)
-        Assert.Equal({App.My.Resources.EndMeas}, texts)
-        Assert.Equal("RV", Meter().Execute(":FUNC?"))
-        Dim lines = IO.File.ReadAllLines(file)
+        Assert.Equal({App.My.Resources.EndMeas, App.My.Resources.AbortMeas}, texts)
+        Assert.Equal({60, 60, 60}, waits.Seconds)
+        Assert.Equal("RV", func)
         Assert.Equal("""ZView Calculated Data File:""", lines(0))
         Assert.StartsWith("""MODEL BT4560 SerialNO ", lines(1))
         Assert.StartsWith("DATE ", lines(2))
@@ -105,8 +122,20 @@ Public Class OutputTests
                 sweep.Tbx_MEAS_sweeppoint_list.Text = "50" & vbLf & "500"
                 Invoke(sweep, "Btn_MEAS_measstart_Click", Nothing, EventArgs.Empty)
                 rows = SheetRows()
+                ' Closed by its title bar while it waits after the first of three runs: the runs end.
+                sweep.Nbx_MEAS_meascount.Value = 3
+                sweep.Nbx_MEAS_time.Value = 1
+                Dim closer As New Timer With {.Interval = 10}
+                AddHandler closer.Tick, Sub()
+                                            If Not sweep.lblDelaying.Visible Then Return
+                                            closer.Dispose()
+                                            sweep.Close()
+                                        End Sub
+                closer.Start()
+                Invoke(sweep, "Btn_MEAS_measstart_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(3, SheetRows().Count)
             End Sub)
-        Assert.Equal({App.My.Resources.EndMeas}, texts)
+        Assert.Equal({App.My.Resources.EndMeas, App.My.Resources.AbortMeas}, texts)
         Assert.Equal(1048576D, cap)
         Assert.Equal("DATE,TIME,FREQUENCY(Hz),R(ohm),X(ohm),V(V),T(deg C)", rows(0))
         Assert.Equal({"50.00", "500.00"}, rows.Skip(1).Select(Function(r) r.Split(","c)(2)))
@@ -192,6 +221,7 @@ Public Class OutputTests
         Assert.Equal(3, rows.Count - 1)
         Assert.All(rows.Skip(1), Sub(r) Assert.Matches("^\d{4}-\d\d-\d\d,\d\d:\d\d:\d\d(," & String.Format(Reading, "\.") & "){4}$", r))
         Assert.True(elapsed.TotalSeconds >= 2, "two intervals")
+        Assert.Equal({60, 60}, waits.Seconds)
     End Sub
 
     <Theory>
@@ -215,6 +245,35 @@ Public Class OutputTests
         Assert.Equal(3, rows.Count - 1)
         Assert.All(rows.Skip(1), Sub(r) Assert.Matches("^\d{4}-\d\d-\d\d,\d\d:\d\d:\d\d(," & String.Format(Reading, "\.") & "){4}$", r))
     End Sub
+
+    ''' <summary>
+    ''' While it lives, keeps the length of each wait in minutes (one count per one-second tick)
+    ''' and shortens it to one tick a minute, so that a test waits seconds where the program waits
+    ''' minutes.
+    ''' </summary>
+    Private Class MinuteWaits
+        Implements IDisposable
+        Private WithEvents timer As New Timer With {.Interval = 10}
+        Private seen As Timer
+        Public ReadOnly Seconds As New List(Of Integer)
+
+        Public Sub New()
+            seen = App.Variable_lib.waittmr   ' not a wait of an earlier test
+            timer.Start()
+        End Sub
+
+        Private Sub Tick(sender As Object, e As EventArgs) Handles timer.Tick
+            Dim wait = App.Variable_lib.waittmr
+            If wait Is seen OrElse wait.Interval <> 1000 OrElse App.Variable_lib.waitcount <= 0 Then Return
+            seen = wait
+            Seconds.Add(App.Variable_lib.waitcount)
+            App.Variable_lib.waitcount = CInt(Math.Ceiling(App.Variable_lib.waitcount / 60))
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            timer.Dispose()
+        End Sub
+    End Class
 
     ''' <summary>The rows of the Excel stand-in's active sheet down to the first empty one, cells joined by commas.</summary>
     Private Shared Function SheetRows() As List(Of String)

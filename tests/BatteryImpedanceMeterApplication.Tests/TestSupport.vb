@@ -33,7 +33,7 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>The stand-in's own defaults, set before and after each test that uses the meter.</summary>
-    Friend Const Defaults As String = ":FUNC RV;:FREQ 1000;:RANG 3.0E-3;:SAMP:RATE Z,MEDIUM;:SAMP:RATE V,MEDIUM;:TRIG:SOUR IMM;:INIT:CONT ON;CALC:AVER 1"
+    Friend Const Defaults As String = ":FUNC RV;:FREQ 1000;:RANG 3.0E-3;:SAMP:RATE Z,MEDIUM;:SAMP:RATE V,MEDIUM;:TRIG:SOUR IMM;:INIT:CONT ON;CALC:AVER 1;SYST:HEAD OFF"
 
     ''' <summary>
     ''' Opens the main window as the program does, with LAN pointed at the stand-in, or at a port

@@ -169,6 +169,9 @@ Public Class Form_MEAS_Interval
     End Sub
     '
     Private Sub Form_MEAS_Interval_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' A run in progress stops as with Stop.
+        flag_meascheck = False
+        Variable_lib.TmrStop()
         Call Variable_lib.SetTrig(trigger)
     End Sub
 End Class

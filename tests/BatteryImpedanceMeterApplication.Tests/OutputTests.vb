@@ -215,13 +215,24 @@ Public Class OutputTests
                 elapsed = sw.Elapsed
                 Assert.Equal("3", interval.Lbl_MEAS_meascounts.Text)
                 rows = If(excel, SheetRows(), IO.File.ReadAllLines(file).ToList())
+                If Not excel Then Return
+                ' Closed by its title bar while it waits after the first reading: the readings end.
+                Dim closer As New Timer With {.Interval = 10}
+                AddHandler closer.Tick, Sub()
+                                            If interval.Lbl_MEAS_meascounts.Text <> "1" Then Return
+                                            closer.Dispose()
+                                            interval.Close()
+                                        End Sub
+                closer.Start()
+                Invoke(interval, "Btn_MEAS_measstart_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(2, SheetRows().Count)
             End Sub)
-        Assert.Equal({App.My.Resources.EndMeas}, texts)
+        Assert.Equal(If(excel, {App.My.Resources.EndMeas, App.My.Resources.AbortMeas}, {App.My.Resources.EndMeas}), texts)
         Assert.Equal("DATE,TIME,R(ohm),X(ohm),V(V),T(deg C)", rows(0))
         Assert.Equal(3, rows.Count - 1)
         Assert.All(rows.Skip(1), Sub(r) Assert.Matches("^\d{4}-\d\d-\d\d,\d\d:\d\d:\d\d(," & String.Format(Reading, "\.") & "){4}$", r))
         Assert.True(elapsed.TotalSeconds >= 2, "two intervals")
-        Assert.Equal({60, 60}, waits.Seconds)
+        Assert.Equal({60, 60}, waits.Seconds.Take(2))
     End Sub
 
     <Theory>

@@ -86,13 +86,7 @@ Public Class OutputTests
                 ' The meter is switched to V (one field a reading) after the first point: the run ends there.
                 IO.File.Delete(file)
                 sweep.Pgb_MEAS_meas.Value = 0
-                Dim panel As New Timer With {.Interval = 10}
-                AddHandler panel.Tick, Sub()
-                                           If sweep.Pgb_MEAS_meas.Value = 0 Then Return
-                                           panel.Dispose()
-                                           Meter().Execute(":FUNC V")
-                                       End Sub
-                panel.Start()
+                Once(Function() sweep.Pgb_MEAS_meas.Value > 0, Sub() Meter().Execute(":FUNC V"))
                 Invoke(sweep, "Btn_MEAS_measstart_Click", Nothing, EventArgs.Empty)
                 Assert.Equal(12, IO.File.ReadAllLines(file).Length)
             End Sub)
@@ -125,13 +119,7 @@ Public Class OutputTests
                 ' Closed by its title bar while it waits after the first of three runs: the runs end.
                 sweep.Nbx_MEAS_meascount.Value = 3
                 sweep.Nbx_MEAS_time.Value = 1
-                Dim closer As New Timer With {.Interval = 10}
-                AddHandler closer.Tick, Sub()
-                                            If Not sweep.lblDelaying.Visible Then Return
-                                            closer.Dispose()
-                                            sweep.Close()
-                                        End Sub
-                closer.Start()
+                Once(Function() sweep.lblDelaying.Visible, AddressOf sweep.Close)
                 Invoke(sweep, "Btn_MEAS_measstart_Click", Nothing, EventArgs.Empty)
                 Assert.Equal(3, SheetRows().Count)
             End Sub)
@@ -217,13 +205,7 @@ Public Class OutputTests
                 rows = If(excel, SheetRows(), IO.File.ReadAllLines(file).ToList())
                 If Not excel Then Return
                 ' Closed by its title bar while it waits after the first reading: the readings end.
-                Dim closer As New Timer With {.Interval = 10}
-                AddHandler closer.Tick, Sub()
-                                            If interval.Lbl_MEAS_meascounts.Text <> "1" Then Return
-                                            closer.Dispose()
-                                            interval.Close()
-                                        End Sub
-                closer.Start()
+                Once(Function() interval.Lbl_MEAS_meascounts.Text = "1", AddressOf interval.Close)
                 Invoke(interval, "Btn_MEAS_measstart_Click", Nothing, EventArgs.Empty)
                 Assert.Equal(2, SheetRows().Count)
             End Sub)
@@ -255,6 +237,17 @@ Public Class OutputTests
         Assert.Equal("DATE,TIME,R(ohm),X(ohm),V(V),T(deg C)", rows(0))
         Assert.Equal(3, rows.Count - 1)
         Assert.All(rows.Skip(1), Sub(r) Assert.Matches("^\d{4}-\d\d-\d\d,\d\d:\d\d:\d\d(," & String.Format(Reading, "\.") & "){4}$", r))
+    End Sub
+
+    ''' <summary>Runs act once, from the message loop, as soon as condition holds.</summary>
+    Private Shared Sub Once(condition As Func(Of Boolean), act As Action)
+        Dim timer As New Timer With {.Interval = 10}
+        AddHandler timer.Tick, Sub()
+                                   If Not condition() Then Return
+                                   timer.Dispose()
+                                   act()
+                               End Sub
+        timer.Start()
     End Sub
 
     ''' <summary>

@@ -64,14 +64,11 @@ Public Class AnalyzerTests
                 UseSweep({1000, 500, 100}, repeats:=3, interval:=1)
                 ' Stop is pressed while the sweep waits its interval after the second run.
                 Dim measuring = False
-                Dim stopper As New Timer With {.Interval = 10}
-                AddHandler stopper.Tick, Sub()
-                                             If ana.Cbx_Analyzer_DataNum.Items.Count < 2 Then Return
-                                             stopper.Dispose()
-                                             measuring = ana.Btn_ANA_Stop.Enabled AndAlso Not ana.Btn_ANA_trig.Enabled
-                                             ana.Btn_ANA_Stop.PerformClick()
-                                         End Sub
-                stopper.Start()
+                Once(Function() ana.Cbx_Analyzer_DataNum.Items.Count >= 2,
+                     Sub()
+                         measuring = ana.Btn_ANA_Stop.Enabled AndAlso Not ana.Btn_ANA_trig.Enabled
+                         ana.Btn_ANA_Stop.PerformClick()
+                     End Sub)
                 Invoke(ana, "Btn_ANA_trig_Click", Nothing, EventArgs.Empty)
                 Assert.True(measuring)
 

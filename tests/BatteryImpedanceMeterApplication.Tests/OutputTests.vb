@@ -239,17 +239,6 @@ Public Class OutputTests
         Assert.All(rows.Skip(1), Sub(r) Assert.Matches("^\d{4}-\d\d-\d\d,\d\d:\d\d:\d\d(," & String.Format(Reading, "\.") & "){4}$", r))
     End Sub
 
-    ''' <summary>Runs act once, from the message loop, as soon as condition holds.</summary>
-    Private Shared Sub Once(condition As Func(Of Boolean), act As Action)
-        Dim timer As New Timer With {.Interval = 10}
-        AddHandler timer.Tick, Sub()
-                                   If Not condition() Then Return
-                                   timer.Dispose()
-                                   act()
-                               End Sub
-        timer.Start()
-    End Sub
-
     ''' <summary>
     ''' While it lives, keeps the length of each wait in minutes (one count per one-second tick)
     ''' and shortens it to one tick a minute, so that a test waits seconds where the program waits

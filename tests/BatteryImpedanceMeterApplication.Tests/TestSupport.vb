@@ -86,6 +86,17 @@ Friend Module TestSupport
         Return If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text)
     End Function
 
+    ''' <summary>Runs act once, from the message loop, as soon as condition holds.</summary>
+    Friend Sub Once(condition As Func(Of Boolean), act As Action)
+        Dim timer As New Timer With {.Interval = 10}
+        AddHandler timer.Tick, Sub()
+                                   If Not condition() Then Return
+                                   timer.Dispose()
+                                   act()
+                               End Sub
+        timer.Start()
+    End Sub
+
     ''' <summary>
     ''' Answers a file dialog of Mono (a DialogForm) as a user does: types the path into its file
     ''' name box and presses its Save or Open button. Returns False for other windows.

@@ -106,7 +106,7 @@ Module Variable
 
     Public Enum _MODEL
         BT4560 = 0
-        OHTER = 1
+        OTHER = 1
     End Enum
 
     ' ===== Measuring Status
@@ -123,7 +123,7 @@ Module Variable
         RETURN_CABLE_ERR = 5
         LIMIT_V = 6
         OVER_V = 7
-        CONST_CRURR_ERR = 8
+        CONST_CURR_ERR = 8
         AD_ERR = 9
         BATTERY_ERR = 10
         NO_MEAS = 11
@@ -443,7 +443,7 @@ Module Variable
     Public speed_z As Integer
     Public speed_v As Integer
     Public ave_num As Integer
-    Public sweep_conifig As Boolean
+    Public sweep_config As Boolean
     Public range_mode As Integer
     Public dataout_enable As Integer
     Public data_out As Integer
@@ -651,7 +651,7 @@ Public onoffStr() As String = {"OFF", "ON"}
                 value = StatusMeasStr(status)
             Case STATUS_MEAS.OVER_V
                 value = StatusMeasStr(status)
-            Case STATUS_MEAS.CONST_CRURR_ERR
+            Case STATUS_MEAS.CONST_CURR_ERR
                 value = StatusMeasStr(status)
             Case STATUS_MEAS.AD_ERR
                 value = StatusMeasStr(status)
@@ -798,14 +798,14 @@ Public onoffStr() As String = {"OFF", "ON"}
     ''' any other value.
     ''' </summary>
     Public Function CheckMeasError(value As Double) As Boolean
-        Dim Iserr As Boolean = False
+        Dim isValid As Boolean = False
         If value = 100000000.0 Or value = 200000000.0 Or value = 300000000.0 Or value = 4.0E+08 Or value = 5.0E+08 Or value = 6.0E+08 Or _
             value = 7.0E+08 Or value = 8.0E+08 Or value = 9.0E+08 Or value = 1.0E+09 Or value = 2.0E+09 Or value = 0 Then
-            Iserr = False
+            isValid = False
         Else
-            Iserr = True
+            isValid = True
         End If
-        Return Iserr
+        Return isValid
     End Function
 
     ''' <summary>
@@ -947,15 +947,15 @@ Public onoffStr() As String = {"OFF", "ON"}
         Dim val As Integer
         Dim sts As Boolean
         Dim ans As String = ""
-        Dim CommErr As Boolean = False
+        Dim noError As Boolean = False
         InterfaceLib.WriteReadData("*ESR?", ans, TimeoutDefault)
 
         val = Functions.StringToInteger(ans, sts) And &H30
 
         If val = 0 Then
-            CommErr = True
+            noError = True
         End If
-        Return CommErr
+        Return noError
     End Function
 
     ''' <summary>

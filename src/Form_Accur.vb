@@ -126,7 +126,7 @@ Public Class Form_Accur
         End If
     End Function
     '温度から温度レベルを判定する
-    Private Function IsTemp(ByVal _temp As Double) As Integer
+    Private Function GetTempLevel(ByVal _temp As Double) As Integer
         ' Bands come from TempLo = {0, 18} and TempHi = {28, 40}. From 0 to 18 is LOW, above 18
         ' and below 28 is MID, 28 to 40 is HIGH, above 40 is OVER and below 0 is UNDER. 18 and 28
         ' count as LOW and HIGH, but their difference is 0, so they add nothing.
@@ -143,7 +143,7 @@ Public Class Form_Accur
         End If
     End Function
     '温度から温度レベルを判定する(Z-2005用)
-    Private Function IsTempZ2005(ByVal _temp As Double) As Integer
+    Private Function GetTempLevelZ2005(ByVal _temp As Double) As Integer
         ' MID is tested first and covers 10 to 40 inclusive. LOW runs from −10 up to but not
         ' including 10, HIGH runs from above 40 to 60, above 60 is OVER and below −10 is UNDER.
         If (TempLo_Z2005(MIN_MAX._MAX) <= _temp And _temp <= TempHi_Z2005(MIN_MAX._MIN)) Then
@@ -160,7 +160,7 @@ Public Class Form_Accur
     End Function
 
 
-    Private Sub Form_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form_Accur_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Icon = My.Resources.BatteryImpedanceMeter
 
@@ -632,7 +632,7 @@ Public Class Form_Accur
                         ' band of the measured reading (ParaMain), not the ambient temperature.
                         ret = 0.1
                     Case SENSOR_TYPE.Z2005
-                        Select Case (IsTempZ2005(ParaMain))
+                        Select Case (GetTempLevelZ2005(ParaMain))
                             Case TEMP_Z2005.MID
                                 ret = 0.5
                             Case TEMP_Z2005.HIGH
@@ -682,7 +682,7 @@ Public Class Form_Accur
         Dim dif As Double
         ' The band comes from the ambient g_Temp passed in, even for the T trace with a Z-2005
         ' sensor.
-        av = IsTemp(_Temperature)
+        av = GetTempLevel(_Temperature)
         dif = GetDifTemperature(av, _Temperature)
 
         Select Case g_Para

@@ -603,7 +603,7 @@ Partial Public Class Form_Analyzer
         ' before any sweep is taken, once the delay has finished.
         Call Variable_lib.TmrWaitSec(Variable.Sweep.start_delaytime)
         lblDelaying.Visible = False
-        If Not (meas_chekck) Then
+        If Not (meas_check) Then
             Return (bRet)
         End If
         For Each _sweep_meas_one As List(Of STRUCTURE_SWEEPMEAS) In Variable.SweepMeasList
@@ -630,7 +630,7 @@ Partial Public Class Form_Analyzer
             i = i + 1
             ' The loop stops at the first failed set, lost connection or cleared stop flag, and
             ' the result becomes False.
-            If Not bRet Or Not Variable_lib.CheckConnection() Or Not meas_chekck Then
+            If Not bRet Or Not Variable_lib.CheckConnection() Or Not meas_check Then
                 bRet = False
                 Exit For
             End If

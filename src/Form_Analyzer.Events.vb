@@ -65,7 +65,7 @@ Partial Public Class Form_Analyzer
             Dim fileName As String
             Dim filePath As String
             ' True means every file was opened.
-            Dim FailCreateFlag As Boolean = True
+            Dim AllCreatedFlag As Boolean = True
             Dim saveFilelist As New List(Of String) ' Save Successful Filename
 
             For i = 0 To listcount - 1
@@ -83,7 +83,7 @@ Partial Public Class Form_Analyzer
                     sw = New StreamWriter(filePath, False, System.Text.Encoding.GetEncoding("shift_jis"))
                     OutputData.SetStreamOutputmode(sw, 2)
                 Catch ex As Exception
-                    FailCreateFlag = False
+                    AllCreatedFlag = False
                     Continue For
                 End Try
 
@@ -191,7 +191,7 @@ Partial Public Class Form_Analyzer
             Next i
 
 
-            If (FailCreateFlag = False) Then MsgBox(My.Resources.FileErrCloseSameFile) ' Error Message If False
+            If (AllCreatedFlag = False) Then MsgBox(My.Resources.FileErrCloseSameFile) ' Error Message If False
             If (saveFilelist.Count > 0) Then
 
                 ' Show Message
@@ -276,7 +276,7 @@ Partial Public Class Form_Analyzer
             Dim folderPath As String = SaveAllFBD.SelectedPath
             Dim fileName As String
             Dim filePath As String
-            Dim FailCreateFlag As Boolean = True
+            Dim AllCreatedFlag As Boolean = True
             Dim saveFilelist As New List(Of String) ' Save Successful Filename
 
             For i = 0 To listcount - 1
@@ -296,7 +296,7 @@ Partial Public Class Form_Analyzer
                         Try
                             Chart1.SaveImage(filePath, format)
                         Catch ex As Exception
-                            FailCreateFlag = False
+                            AllCreatedFlag = False
                             Continue For
                         End Try
                         saveFilelist.Add(fileName)
@@ -310,7 +310,7 @@ Partial Public Class Form_Analyzer
             ' which is why a selected index is required above.
             DrawGraph(Variable.SweepMeasList(listselectindex))
 
-            If (FailCreateFlag = False) Then MsgBox(My.Resources.FileErrCloseSameFile) ' Error Message If False
+            If (AllCreatedFlag = False) Then MsgBox(My.Resources.FileErrCloseSameFile) ' Error Message If False
             If (saveFilelist.Count > 0) Then
                 ' Show Message
                 Dim msg As New MsgBoxEx
@@ -503,7 +503,7 @@ Partial Public Class Form_Analyzer
 
         ' -- Pre Initialize -- '
         EnableResponse()
-        ' Exits before any control is disabled or meas_chekck is set, so the form stays idle.
+        ' Exits before any control is disabled or meas_check is set, so the form stays idle.
         If Not (InterfaceLib.Check_Connect_forMeas()) Then Exit Sub
         Me.Cursor = Cursors.Arrow
 
@@ -519,7 +519,7 @@ Partial Public Class Form_Analyzer
 
 
         ' Stays True while the sweep runs; the Stop button clears it.
-        meas_chekck = True
+        meas_check = True
 
 
         ' -- Initialize - '
@@ -537,7 +537,7 @@ Partial Public Class Form_Analyzer
         If Not (CheckMeasFreq()) Then
             EnabledIdle()
             InitRepeatCombo() ' Skip Measure After Return Idle
-            meas_chekck = False
+            meas_check = False
             Me.Cursor = org_cursor ' Resume Mouse Cursor
             Exit Sub
         End If
@@ -548,7 +548,7 @@ Partial Public Class Form_Analyzer
             MsgBox(My.Resources.ErrInvalidFunction)
             EnabledIdle()
             InitRepeatCombo() ' Skip Measure After Return Idle
-            meas_chekck = False
+            meas_check = False
             Me.Cursor = org_cursor ' Resume Mouse Cursor
             Exit Sub
         End If
@@ -561,7 +561,7 @@ Partial Public Class Form_Analyzer
 
         Me.Cursor = org_cursor ' Resume Mouse Cursor
 
-        meas_chekck = False
+        meas_check = False
 
         If (chkbuf = False) Then Exit Sub
 
@@ -577,7 +577,7 @@ Partial Public Class Form_Analyzer
     Private Sub Btn_ANA_Stop_Click(sender As Object, e As EventArgs) Handles Btn_ANA_Stop.Click
 
         ' Cleared before the timer stops so the sweep loop sees the stop request.
-        meas_chekck = False
+        meas_check = False
         TmrStop()
     End Sub
 

@@ -5,7 +5,7 @@ Imports Microsoft.VisualBasic.FileIO
 Partial Public Class Form_Analyzer
     Inherits System.Windows.Forms.Form
 
-    Private meas_chekck As Boolean = False
+    Private meas_check As Boolean = False
     Private TickOld As Double = 0
     Private Bairitsu As Double = 1
     Private originX As Double = 0
@@ -51,7 +51,7 @@ Partial Public Class Form_Analyzer
 
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
         ' 初期サイン値・初期範囲値の現在の保存値を取り込んではいけません。
-        If Not sweep_conifig Or SweepMeas.Count = 0 Then
+        If Not sweep_config Or SweepMeas.Count = 0 Then
             CreateSweepMeas(1050)
             InitSweepMeasEx()
             ' The points start from the stored sweep settings until the settings dialog sets a list.
@@ -151,8 +151,8 @@ Partial Public Class Form_Analyzer
         ' Any index other than 0, including -1 when no tab is selected, gets the list labels.
         If index = 0 Then
             ' Buttons get the text without the accelerator part; the menu items below keep it.
-            Btn_ANA_save.Text = RemoveAcceralator(My.Resources.CtrlTextSave_Graph)
-            Btn_ANA_saveall.Text = RemoveAcceralator(My.Resources.CtrlTextSaveAll_Graph)
+            Btn_ANA_save.Text = RemoveAccelerator(My.Resources.CtrlTextSave_Graph)
+            Btn_ANA_saveall.Text = RemoveAccelerator(My.Resources.CtrlTextSaveAll_Graph)
 
             ' A missing menu item is skipped, but the buttons are still relabelled.
             If Not IsNothing(objSave) Then
@@ -163,8 +163,8 @@ Partial Public Class Form_Analyzer
                 objSaveAll.Text = My.Resources.CtrlTextSaveAll_Graph
             End If
         Else
-            Btn_ANA_save.Text = RemoveAcceralator(My.Resources.CtrlTextSave_List)
-            Btn_ANA_saveall.Text = RemoveAcceralator(My.Resources.CtrlTextSaveAll_List)
+            Btn_ANA_save.Text = RemoveAccelerator(My.Resources.CtrlTextSave_List)
+            Btn_ANA_saveall.Text = RemoveAccelerator(My.Resources.CtrlTextSaveAll_List)
 
             If Not IsNothing(objSave) Then
                 objSave.Text = My.Resources.CtrlTextSave_List
@@ -186,7 +186,7 @@ Partial Public Class Form_Analyzer
     ''' <param name="str">文字列</param>
     ''' <returns>アクセラレータを削除された文字列</returns>
     ''' <remarks></remarks>
-    Private Function RemoveAcceralator(ByVal str As String) As String
+    Private Function RemoveAccelerator(ByVal str As String) As String
         Dim ret As String = ""
         Dim index As Integer = 0
 

@@ -130,7 +130,7 @@ Partial Public Class Form_Analyzer
     End Sub
 
     ''' <summary>
-    ''' Clears points and values, and also clears sweep_conifig, so no cached sweep setting is used
+    ''' Clears points and values, and also clears sweep_config, so no cached sweep setting is used
     ''' afterwards.
     ''' </summary>
     Public Sub InitSweepMeasEx()
@@ -141,12 +141,12 @@ Partial Public Class Form_Analyzer
             Variable.SweepMeas(i_cls).para3 = 0.0
             Variable.SweepMeas(i_cls).para4 = 0.0
         Next i_cls
-        Variable.sweep_conifig = False
+        Variable.sweep_config = False
         Variable.sweepcount = 0
     End Sub
 
     ''' <summary>
-    ''' Same as InitSweepMeasEx, except that sweep_conifig is left unchanged.
+    ''' Same as InitSweepMeasEx, except that sweep_config is left unchanged.
     ''' </summary>
     Public Sub InitSweepMeasPointValueEx()
         For i_cls = 0 To 1050
@@ -173,18 +173,18 @@ Partial Public Class Form_Analyzer
     End Sub
 
     ''' <summary>
-    ''' Keeps the cached points only when sweep_conifig is set and the first point lies in
-    ''' 0.01..10000. Otherwise every point is zeroed and sweep_conifig is cleared.
+    ''' Keeps the cached points only when sweep_config is set and the first point lies in
+    ''' 0.01..10000. Otherwise every point is zeroed and sweep_config is cleared.
     ''' </summary>
     Public Sub InitSweepMeasSettingEx()
 
         Dim point_cache_enable As Boolean = False
 
-        If (Variable.sweep_conifig) Then
+        If (Variable.sweep_config) Then
             If (0.01 <= Variable.SweepMeas(0).point And Variable.SweepMeas(0).point <= 10000.0) Then
                 point_cache_enable = True
             Else
-                Variable.sweep_conifig = False
+                Variable.sweep_config = False
             End If
         End If
 

@@ -43,7 +43,7 @@ Partial Public Class Form_Analyzer
         For i As Integer = 0 To sweep_num - 1
             ' Checked before every point, so a stop request or lost connection ends the sweep with
             ' False. Points already read keep their values.
-            If meas_chekck = False Or CheckConnection() = False Then 'check stop at through of the process and check connection
+            If meas_check = False Or CheckConnection() = False Then 'check stop at through of the process and check connection
                 return_value = False
                 Exit For
             End If

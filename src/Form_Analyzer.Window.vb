@@ -16,11 +16,11 @@ Partial Public Class Form_Analyzer
                 Dim rc1 = CType(Marshal.PtrToStructure(m.LParam, GetType(RECT)), RECT)
                 'フォーム全体の幅と高さ
                 Dim width As Integer = rc1.right - rc1.left - (Me.Size.Width - Me.ClientSize.Width)
-                Dim heigth As Integer = rc1.bottom - rc1.top - (Me.Size.Height - Me.ClientSize.Height)
+                Dim height As Integer = rc1.bottom - rc1.top - (Me.Size.Height - Me.ClientSize.Height)
 
                 '幅<->高さの変更幅
-                Dim deltaWt As Integer = CInt(heigth * fixedRate + 0.5) - width
-                Dim deltaHt As Integer = CInt(width / fixedRate + 0.5) - heigth
+                Dim deltaWt As Integer = CInt(height * fixedRate + 0.5) - width
+                Dim deltaHt As Integer = CInt(width / fixedRate + 0.5) - height
                 ' wParam names the edge being dragged. The dragged dimension is kept and the other
                 ' one is corrected at a free edge.
                 Select Case m.WParam.ToInt32

@@ -286,7 +286,7 @@ Public Class Form_Analyzer_Set
     End Sub
 
     Private Sub InitStartDelay()
-        Me.Cbx_ANA_DELAY.SelectedIndex = Variable_lib.ConvDelayTimeToConvIndex(Variable.Sweep.start_delaytime.ToString())
+        Me.Cbx_ANA_DELAY.SelectedIndex = Variable_lib.ConvDelayTimeToComboIndex(Variable.Sweep.start_delaytime.ToString())
     End Sub
 
     Private Sub InitSweepmode()

@@ -520,7 +520,7 @@ Public Class Form_MEAS_Sweep
 
         Dim strData As String
         Dim strInst As String
-        Dim splited() As String
+        Dim splitted() As String
         Dim flag_check As Boolean
 
         strData = ""
@@ -532,15 +532,15 @@ Public Class Form_MEAS_Sweep
         If flag_check = False Then
             Exit Sub
         End If
-        splited = Split(strInst, ",")                   ' separate each model , serial NO. Ver
+        splitted = Split(strInst, ",")                   ' separate each model , serial NO. Ver
 
-        strData = "MODEL" & Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & splited(1)
+        strData = "MODEL" & Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & splitted(1)
         Call OutputData.OutputStreamLine(strData)
 
-        strData = "Serial NO." & Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & splited(2)
+        strData = "Serial NO." & Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & splitted(2)
         Call OutputData.OutputStreamLine(strData)
 
-        strData = "Ver" & Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & splited(3)
+        strData = "Ver" & Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & splitted(3)
         Call OutputData.OutputStreamLine(strData)
 
 

@@ -79,7 +79,7 @@ Public Class Form_MEAS_SweepPoint
             MsgBox(msg)
         End If
 
-        Dim Tmp_STR As Double
+        Dim Tmp_Step As Double
         Dim tmp_Start As Double
         Dim tmp_Stop As Double
         Dim StrTmp_Applied As String
@@ -100,9 +100,9 @@ Public Class Form_MEAS_SweepPoint
                     ' Points are equally spaced. For example, 10 to 100 with 4 points gives a step
                     ' of 30 and the points 10, 40, 70, 100. A STOP below START gives a negative
                     ' step and a descending list.
-                    Tmp_STR = ([STOP] - START) / (NUM - 1)
+                    Tmp_Step = ([STOP] - START) / (NUM - 1)
                     For Tmp_Idx = 0 To NUM - 1
-                        StrTmp_Applied = SetValueStep(START + Tmp_STR * Tmp_Idx)
+                        StrTmp_Applied = SetValueStep(START + Tmp_Step * Tmp_Idx)
                         ' Points are joined by CrLf with no trailing line break.
                         If Tmp_Idx > 0 Then
                             Str_LIST = Str_LIST + vbCrLf
@@ -115,11 +115,11 @@ Public Class Form_MEAS_SweepPoint
                     ' negative infinity and a negative value gives NaN.
                     tmp_Start = Math.Log(START)
                     tmp_Stop = Math.Log([STOP])
-                    Tmp_STR = (tmp_Stop - tmp_Start) / (NUM - 1)
+                    Tmp_Step = (tmp_Stop - tmp_Start) / (NUM - 1)
                     For Tmp_Idx = 0 To NUM - 1
                         ' Floating error can leave the last point slightly off STOP before
                         ' SetValueStep formats it.
-                        StrTmp_Applied = SetValueStep(Math.Exp(tmp_Start + Tmp_STR * Tmp_Idx))
+                        StrTmp_Applied = SetValueStep(Math.Exp(tmp_Start + Tmp_Step * Tmp_Idx))
                         If Tmp_Idx > 0 Then
                             Str_LIST = Str_LIST + vbCrLf
                         End If

@@ -226,7 +226,7 @@ Public Class Form_Main
                     ' of 1, or 4 and above, leaves it unchanged.
                     If Variable.range_mode <> 1 Then             'MEAS Auto以外の測定ModeでLAN Offに変更
                         If Variable.range_mode < 4 Then
-                            Lan_DisVisible()
+                            Lan_Disable()
                         End If
                     End If
                 End If
@@ -510,7 +510,7 @@ Public Class Form_Main
         ' The speed is read from the combo text, not its index. The combo has three entries,
         ' matching the 0 to 2 range enforced for SpeedCom.
         intSpeed = Functions.StringToInteger(Cbx_RS_speed.Text, False)
-        result_flag = SerialPort.Test_SerialPor_Open(strPortName, intSpeed)    '通信ポート開設
+        result_flag = SerialPort.Test_SerialPort_Open(strPortName, intSpeed)    '通信ポート開設
         If result_flag Then     'SerialPort存在
             ' The ID query gets only 300 ms, so a silent port is given up quickly.
             result_flag = Test_SendAndReceiveData(strvIDN, strID, 300)
@@ -566,7 +566,7 @@ Public Class Form_Main
         ' Each speed in Variable.ComSpeed is tried in order until the instrument answers.
         For intSPindex = 0 To Variable.ComSpeed.Length - 1
             intSpeed = Variable.ComSpeed(intSPindex)         'Select bps
-            result_flag = SerialPort.Test_SerialPor_Open(strPortName, intSpeed)    '通信ポート開設
+            result_flag = SerialPort.Test_SerialPort_Open(strPortName, intSpeed)    '通信ポート開設
             If result_flag = True Then      'SerialPort存在
                 result_flag = Test_SendAndReceiveData(strvIDN, strID, 300)
                 If result_flag = True Then
@@ -619,7 +619,7 @@ Public Class Form_Main
         Tbx_LAN_port.Text = My.Settings.LANPort.ToString
     End Sub
 
-    Private Sub Lan_DisVisible()
+    Private Sub Lan_Disable()
         ' Only the LAN button is disabled. Its check state and the address and port boxes are left
         ' unchanged.
         Rbtn_LAN.Enabled = False

@@ -550,7 +550,7 @@ Public Class Functions
         Return retList
     End Function
 
-    Public Shared Function ChangeProgessBarState(ProgressbarState As Integer, ByRef Progress_bar As ProgressBar) As Boolean
+    Public Shared Function ChangeProgressBarState(ProgressbarState As Integer, ByRef Progress_bar As ProgressBar) As Boolean
 
         Dim retresult As Boolean = True
 

@@ -153,7 +153,7 @@ Module OutputData
         Return Is_ok
     End Function
 
-    Public Function OutputExcel(ByVal outpudata As String) As Boolean
+    Public Function OutputExcel(ByVal outputdata As String) As Boolean
         Dim Is_ok As Boolean = False
         Dim i As Integer
         Dim c As Integer
@@ -161,7 +161,7 @@ Module OutputData
         Try
             ' The line must be built with the same list separator setting, or it will land in a
             ' single cell.
-            Dim values() As String = outpudata.Split(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption))
+            Dim values() As String = outputdata.Split(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption))
             For i = 0 To values.Length - 1
                 c = col + i
                 ' Values beyond the last column all go to the last column, each one overwriting

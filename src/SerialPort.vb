@@ -1,35 +1,35 @@
 ''' <summary>
-''' All functions share the single port object k. Opening replaces k, and the other calls throw on a
-''' Nothing k; those errors are reported by a message box and a False result.
+''' All functions share the single port object comPort. Opening replaces comPort, and the other calls throw on a
+''' Nothing comPort; those errors are reported by a message box and a False result.
 ''' </summary>
 Module SerialPort
 
     ' ========================================================
     '   SERIAL PORT GLOBAL VARIABLE and constant part
     ' ========================================================
-    Public k As System.IO.Ports.SerialPort
+    Public comPort As System.IO.Ports.SerialPort
 
     ' ==========================================================================
     '   SERIAL PORT FUNCTION
     ' ==========================================================================
 
     ' *************************************
-    '   SerialPor_Open for send and receive
+    '   SerialPort_Open for send and receive
     ' *************************************
-    Function SerialPor_Open(ByRef port As String, speed As Integer) As Boolean
+    Function SerialPort_Open(ByRef port As String, speed As Integer) As Boolean
 
         Dim myportstatus As Boolean = False
-        ' Each call replaces k with a new port object.
-        k = New System.IO.Ports.SerialPort
+        ' Each call replaces comPort with a new port object.
+        comPort = New System.IO.Ports.SerialPort
 
         Try
-            k.PortName = port
-            k.BaudRate = speed
-            k.RtsEnable = True
-            k.WriteTimeout = 1000
+            comPort.PortName = port
+            comPort.BaudRate = speed
+            comPort.RtsEnable = True
+            comPort.WriteTimeout = 1000
             ' ReadBufferSize can only be set while the port is closed, so it must be set before
             ' Open.
-            k.ReadBufferSize = 65536
+            comPort.ReadBufferSize = 65536
         Catch ex As Exception
             myportstatus = False
             Return myportstatus
@@ -38,7 +38,7 @@ Module SerialPort
         ' A failure to open is shown to the user. An invalid name or baud rate in the block above
         ' returns False without a message.
         Try
-            k.Open()
+            comPort.Open()
             myportstatus = True
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -50,26 +50,26 @@ Module SerialPort
     End Function
 
     ''' <summary>
-    ''' Same as SerialPor_Open, but an open failure returns False silently, for probing ports.
+    ''' Same as SerialPort_Open, but an open failure returns False silently, for probing ports.
     ''' </summary>
-    Function Test_SerialPor_Open(ByRef port As String, speed As Integer) As Boolean
+    Function Test_SerialPort_Open(ByRef port As String, speed As Integer) As Boolean
 
         Dim myportstatus As Boolean = False
-        k = New System.IO.Ports.SerialPort
+        comPort = New System.IO.Ports.SerialPort
 
         Try
-            k.PortName = port
-            k.BaudRate = speed
-            k.RtsEnable = True
-            k.WriteTimeout = 1000
-            k.ReadBufferSize = 65536
+            comPort.PortName = port
+            comPort.BaudRate = speed
+            comPort.RtsEnable = True
+            comPort.WriteTimeout = 1000
+            comPort.ReadBufferSize = 65536
         Catch ex As Exception
             myportstatus = False
             Return myportstatus
         End Try
 
         Try
-            k.Open()
+            comPort.Open()
             myportstatus = True
         Catch ex As Exception
             myportstatus = False
@@ -85,7 +85,7 @@ Module SerialPort
     Function SerialPort_Close() As Boolean
         Dim myportstatus As Boolean = False
         Try
-            k.Close()
+            comPort.Close()
             myportstatus = True
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -104,10 +104,10 @@ Module SerialPort
         Try
             ' Unread input is discarded first, so the next read only sees the reply to this
             ' command.
-            If k.BytesToRead > 0 Then
-                k.ReadExisting()
+            If comPort.BytesToRead > 0 Then
+                comPort.ReadExisting()
             End If
-            k.Write(snddata)
+            comPort.Write(snddata)
             myportstatus = True
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -125,7 +125,7 @@ Module SerialPort
             rcvdata = ""
             ' ReadExisting does not wait: it returns only what has arrived so far, which may be ""
             ' or part of a reply, so callers must keep reading.
-            rcvdata = k.ReadExisting
+            rcvdata = comPort.ReadExisting
             myportstatus = True
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -139,10 +139,10 @@ Module SerialPort
     Function Test_SerialPort_SendData(snddata As String) As Boolean
         Dim myportstatus As Boolean = False
         Try
-            If k.BytesToRead > 0 Then
-                k.ReadExisting()
+            If comPort.BytesToRead > 0 Then
+                comPort.ReadExisting()
             End If
-            k.Write(snddata)
+            comPort.Write(snddata)
             myportstatus = True
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -160,7 +160,7 @@ Module SerialPort
         Dim myportstatus As Boolean = False
         Try
             rcvdata = ""
-            rcvdata = k.ReadExisting
+            rcvdata = comPort.ReadExisting
             myportstatus = True
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -391,7 +391,7 @@ Module Variable_lib
     Public Sub InitSweep()
         With Variable.Sweep
             .main_source = 0
-            Variable.sweep_conifig = False
+            Variable.sweep_config = False
             .trig = 1
             .draw = 0
             .start_delaytime = Functions.StringToInteger(Variable.startdelayStr(0), False)
@@ -800,8 +800,8 @@ Module Variable_lib
     Public Function CheckPhysicalConnection() As Boolean
         Dim bRet As Boolean = False
 
-        If Not IsNothing(SerialPort.k) Then
-            If Not SerialPort.k.IsOpen Then
+        If Not IsNothing(SerialPort.comPort) Then
+            If Not SerialPort.comPort.IsOpen Then
                 bRet = False
             Else
                 bRet = True
@@ -1929,7 +1929,7 @@ Module Variable_lib
                     bModified = True
                 End If
         End Select
-        Variable.sweep_conifig = True
+        Variable.sweep_config = True
 
         bRet = True
 
@@ -1937,7 +1937,7 @@ Module Variable_lib
     End Function
 
     ''' <summary>
-    ''' Returns False for an empty list and then leaves sweep_conifig unchanged.
+    ''' Returns False for an empty list and then leaves sweep_config unchanged.
     ''' </summary>
     Public Function SetSweepPointList(ByVal _sweep_points As List(Of Double)) As Boolean
         Dim bRet As Boolean = False
@@ -1946,7 +1946,7 @@ Module Variable_lib
 
         bRet = SetSweepPointToMeas(Variable.SweepMeas, _sweep_points)
         If bRet Then
-            Variable.sweep_conifig = True
+            Variable.sweep_config = True
         End If
         Return bRet
 
@@ -2410,7 +2410,7 @@ Module Variable_lib
         Return retIdx
     End Function
 
-    Public Function ConvDelayTimeToConvIndex(ByVal _delaytime As String) As Integer
+    Public Function ConvDelayTimeToComboIndex(ByVal _delaytime As String) As Integer
         Dim retIdx As Integer = 0
 
         retIdx = Array.IndexOf(Variable.startdelayStr, _delaytime)
@@ -2569,7 +2569,7 @@ Module Variable_lib
     ''' Each tick subtracts one, so the wait lasts ms ticks. Windows Forms timer ticks come no
     ''' faster than the system timer allows.
     ''' </summary>
-    Public Sub TmrWaitMili(ByVal ms As Integer)
+    Public Sub TmrWaitMilli(ByVal ms As Integer)
         waittmr = New Timer
         AddHandler waittmr.Tick, AddressOf waittmr_Tick
         waittmr.Interval = 1

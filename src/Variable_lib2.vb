@@ -1,6 +1,6 @@
 Imports BatteryImpedanceMeterApplication.Functions.Val
 
-Module Varilable_lib2
+Module Variable_lib2
     '--------------------------------------------------------------------------------
     '  各種定数の宣言
     '--------------------------------------------------------------------------------

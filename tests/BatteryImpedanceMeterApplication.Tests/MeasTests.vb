@@ -68,8 +68,8 @@ Public Class MeasTests
 
             Dim texts = OnScreen(Of App.Form_MEAS)(main, "Btn_MEAS_Click", "Btn_MEAS_mode_Click", Sub(meas) Return)
             Assert.EndsWith("[No Connect]", Assert.Single(texts))
-            Assert.Equal(port, App.SerialPort.k.PortName)
-            Assert.False(App.SerialPort.k.IsOpen)
+            Assert.Equal(port, App.SerialPort.comPort.PortName)
+            Assert.False(App.SerialPort.comPort.IsOpen)
             Assert.Equal(checkIf, App.Variable.check_if)
         Finally
             Directory.SetCurrentDirectory(cwd)

@@ -23,7 +23,7 @@ Module Variable_lib
         Dim cont As String = ""
 
         '連続測定ステータス読取
-        WriteReadData(":INIT:CONT?", cont, 5000)
+        WriteReadData(":INIT:CONT?", cont, TimeoutDefault)
         bRet = CheckCommandErr()
 
         If bRet Then
@@ -70,7 +70,7 @@ Module Variable_lib
         '実測定　データ取得　FETCH?
         '測定開始、終了待ち
         'FETCH?
-        bRet = WriteReadData("*TRG;*WAI;FETC?", val, 999999999)
+        bRet = WriteReadData("*TRG;*WAI;FETC?", val, TimeoutForever)
         ' On failure val is set to 1.00000E+09 for each field of the current function: three
         ' fields for func 0 and 2, two for 1 and 3, one for 4. Any other func leaves val as
         ' received.
@@ -104,7 +104,7 @@ Module Variable_lib
     Public Function FetchMeasureEx(ByRef val As String) As Boolean
         Dim bRet As Boolean = False
 
-        bRet = WriteReadData(":FETC?", val, 999999999)
+        bRet = WriteReadData(":FETC?", val, TimeoutForever)
         '値取得後にフォーマットを調整する
         val = Functions.GetCsvFormat(val, My.Settings.DecimalOption, My.Settings.ListSeparatorOption)
 
@@ -120,7 +120,7 @@ Module Variable_lib
         '実測定　データ取得　FETCH?
         '測定開始、終了待ち
         'FETCH?
-        bRet = WriteReadData("*TRG;*WAI;FETC?", val, 999999999)
+        bRet = WriteReadData("*TRG;*WAI;FETC?", val, TimeoutForever)
         If bRet = False Then
             Select Case Variable.func
                 Case 0
@@ -142,14 +142,14 @@ Module Variable_lib
     Public Sub FetchMeasure(ByRef val As String)
 
         '実測定　データ取得　FETCH?
-        WriteReadData(":FETC?", val, 999999999)
+        WriteReadData(":FETC?", val, TimeoutForever)
 
     End Sub
 
     Public Sub FetchMeasureTemperature(ByRef val As String)
 
         '実測定　データ取得　FETCH?
-        WriteReadData(":FETC:TEMP?", val, 999999999)
+        WriteReadData(":FETC:TEMP?", val, TimeoutForever)
 
     End Sub
 #End Region
@@ -166,7 +166,7 @@ Module Variable_lib
 
         Dim str As String = ""
         'モデル判別用IDコマンド　*IDN?
-        bRet = WriteReadData("*idn?", str, 5000)
+        bRet = WriteReadData("*idn?", str, TimeoutDefault)
 
         If InitGetDataout() Then
             Variable.dataout_enable = 1
@@ -197,7 +197,7 @@ Module Variable_lib
 
                     ' This query overwrites str and bRet. If it fails, the function returns False
                     ' even though the model was recognised.
-                    bRet = WriteReadData(":FACT:ADD:RANG?", str, 5000)
+                    bRet = WriteReadData(":FACT:ADD:RANG?", str, TimeoutDefault)
                     If bRet Then
                         ' The reply must equal onoffStr(1) exactly to select range_mode 5. Any
                         ' other reply keeps 4.
@@ -235,14 +235,14 @@ Module Variable_lib
         bResult = True
 
         'レンジ確認ロジック
-        WriteReadData(":RANG?", range, 5000)
+        WriteReadData(":RANG?", range, TimeoutDefault)
         bRet = CheckCommandErr()
         If Not bRet Then
             bResult = False
         End If
         Dim r As Integer = GetRangeSub(range)
         WriteData(":RANG " + Variable.rangecmd(2))
-        WriteReadData(":RANG?", range, 5000)
+        WriteReadData(":RANG?", range, TimeoutDefault)
         bRet = CheckCommandErr()
         If Not bRet Then
             bResult = False
@@ -251,7 +251,7 @@ Module Variable_lib
         Dim r2 As Integer = GetRangeSub(range)
         If Not (r2 = 2) Then
             WriteData(":RANG " + Variable.rangecmd(5))
-            WriteReadData(":RANG?", range, 5000)
+            WriteReadData(":RANG?", range, TimeoutDefault)
             bRet = CheckCommandErr()
             r2 = GetRangeSub(range)
             If (r2 = 5) Then
@@ -783,7 +783,7 @@ Module Variable_lib
             Return True
         End If
 
-        bRet = WriteReadDataTest("QPID", model, 500)
+        bRet = WriteReadDataTest("QPID", model, TimeoutCheckConnection)
         If bRet Then
             'モデル(model)の判定
             If Not model = "BT4560" And Not model = "BT4560-50" And Not model = "XE505" Then
@@ -821,7 +821,7 @@ Module Variable_lib
         Dim model As String = ""
 
 
-        bRet = WriteReadDataTest("*IDN?", model, 999999999)
+        bRet = WriteReadDataTest("*IDN?", model, TimeoutForever)
         Return bRet
     End Function
 #End Region
@@ -862,7 +862,7 @@ Module Variable_lib
         End If
 
         '測定:RWモード読取　:FUNC
-        WriteReadData(":FUNC?", str, 5000)
+        WriteReadData(":FUNC?", str, TimeoutDefault)
         bRet = CheckCommandErr()
         If bRet Then
             ' A reply not found in funcStr stores -1. GetParaList and GetParameter then do
@@ -910,7 +910,7 @@ Module Variable_lib
         End If
 
         '測定周波数読取　:FREQ
-        WriteReadData(":FREQ?", str, 5000)
+        WriteReadData(":FREQ?", str, TimeoutDefault)
         bRet = CheckCommandErr()
         If bRet Then
             Variable.freq = Functions.StringToDouble(str, eRet)
@@ -1252,7 +1252,7 @@ Module Variable_lib
         End If
 
         '測定レンジ読取　:RANG
-        WriteReadData(":RANG?", range, 5000)
+        WriteReadData(":RANG?", range, TimeoutDefault)
         bRet = CheckCommandErr()
         If bRet Then
             ' A reply that is not one of rangecmd gives -1. That is treated as a failure, and the
@@ -1435,7 +1435,7 @@ Module Variable_lib
         End If
 
         '測定レンジ読取　:RANG
-        WriteReadData(":VOLT:RANG?", range, 5000)
+        WriteReadData(":VOLT:RANG?", range, TimeoutDefault)
         bRet = CheckCommandErr()
         If bRet Then
             Dim val As Integer = GetVRangeSub(range)
@@ -1509,7 +1509,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
         Dim speed As String = ""
 
-        WriteReadData(":SAMP:RATE? " & Variable.speedVZ(vz), speed, 5000)
+        WriteReadData(":SAMP:RATE? " & Variable.speedVZ(vz), speed, TimeoutDefault)
         bRet = CheckCommandErr()
         If bRet Then
 
@@ -1568,7 +1568,7 @@ Module Variable_lib
         Dim trig As String = ""
 
         '測定トリッガー読取　:TRIG
-        WriteReadData(":TRIG:SOUR?", trig, 5000)
+        WriteReadData(":TRIG:SOUR?", trig, TimeoutDefault)
         bRet = CheckCommandErr()
         If bRet Then
             ' A reply other than the two trigger strings leaves Variable.trig unchanged.
@@ -1613,7 +1613,7 @@ Module Variable_lib
         Dim trig As String = ""
 
         '測定トリッガー読取　:TRIG
-        WriteReadData(":TRIG:SOUR?", trig, 999999999)
+        WriteReadData(":TRIG:SOUR?", trig, TimeoutForever)
         bRet = CheckCommandErr()
         If bRet Then
             Select Case trig
@@ -1665,7 +1665,7 @@ Module Variable_lib
         Dim str As String = ""
 
         '測定平均化回数設定読取　:CALC:AVER
-        WriteReadData("CALC:AVER?", str, 5000)
+        WriteReadData("CALC:AVER?", str, TimeoutDefault)
         bRet = CheckCommandErr()
         If bRet Then
             Variable.ave_num = Functions.StringToInteger(str)
@@ -1702,7 +1702,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
         Dim trig As String = ""
         '記録データ出力　:SYST:DATA?
-        WriteReadData(":SYST:DATA?", trig, 5000)
+        WriteReadData(":SYST:DATA?", trig, TimeoutDefault)
         bRet = CheckCommandErr()
 
         If bRet Then
@@ -1804,7 +1804,7 @@ Module Variable_lib
         Dim result As String = ""
         Dim b As Boolean = False
 
-        WriteReadData(":MEAS:VAL?", result, 5000)
+        WriteReadData(":MEAS:VAL?", result, TimeoutDefault)
         bRet = CheckCommandErr()
         If bRet Then
             Variable.meas_val = Functions.StringToInteger(result, b)

@@ -76,17 +76,17 @@ Module Variable_lib
         ' received.
         If bRet = False Then
             Select Case Variable.func
-                Case 0
+                Case _FUNCTION.RXVT
                     ' The fixed result is formatted with the user's decimal and list separators,
                     ' so callers parse both paths the same way.
                     val = Functions.GetCsvFormat("1.00000E+09,1.00000E+09,1.00000E+09", My.Settings.DecimalOption, My.Settings.ListSeparatorOption)
-                Case 1
+                Case _FUNCTION.RXT
                     val = Functions.GetCsvFormat("1.00000E+09,1.00000E+09", My.Settings.DecimalOption, My.Settings.ListSeparatorOption)
-                Case 2
+                Case _FUNCTION.ZPVT
                     val = Functions.GetCsvFormat("1.00000E+09,1.00000E+09,1.00000E+09", My.Settings.DecimalOption, My.Settings.ListSeparatorOption)
-                Case 3
+                Case _FUNCTION.ZPT
                     val = Functions.GetCsvFormat("1.00000E+09,1.00000E+09", My.Settings.DecimalOption, My.Settings.ListSeparatorOption)
-                Case 4
+                Case _FUNCTION.VT
                     val = Functions.GetCsvFormat("1.00000E+09", My.Settings.DecimalOption, My.Settings.ListSeparatorOption)
             End Select
         Else
@@ -123,15 +123,15 @@ Module Variable_lib
         bRet = WriteReadData("*TRG;*WAI;FETC?", val, TimeoutForever)
         If bRet = False Then
             Select Case Variable.func
-                Case 0
+                Case _FUNCTION.RXVT
                     val = "1.00000E+09,1.00000E+09,1.00000E+09"
-                Case 1
+                Case _FUNCTION.RXT
                     val = "1.00000E+09,1.00000E+09"
-                Case 2
+                Case _FUNCTION.ZPVT
                     val = "1.00000E+09,1.00000E+09,1.00000E+09"
-                Case 3
+                Case _FUNCTION.ZPT
                     val = "1.00000E+09,1.00000E+09"
-                Case 4
+                Case _FUNCTION.VT
                     val = "1.00000E+09"
             End Select
         End If
@@ -336,31 +336,31 @@ Module Variable_lib
     Public Sub InitPara(ByVal func As Integer)
         ' A func outside 0 to 4 leaves para unchanged.
         Select Case func
-            Case 0
-                Variable.para(0) = 2
-                Variable.para(1) = 3
-                Variable.para(2) = 4
-                Variable.para(3) = 6
-            Case 1
-                Variable.para(0) = 2
-                Variable.para(1) = 3
-                Variable.para(2) = 0
-                Variable.para(3) = 6
-            Case 2
-                Variable.para(0) = 1
-                Variable.para(1) = 5
-                Variable.para(2) = 4
-                Variable.para(3) = 6
-            Case 3
-                Variable.para(0) = 1
-                Variable.para(1) = 5
-                Variable.para(2) = 0
-                Variable.para(3) = 6
-            Case 4
-                Variable.para(0) = 4
-                Variable.para(1) = 6
-                Variable.para(2) = 0
-                Variable.para(3) = 0
+            Case _FUNCTION.RXVT
+                Variable.para(0) = PARAMETER.R
+                Variable.para(1) = PARAMETER.X
+                Variable.para(2) = PARAMETER.V
+                Variable.para(3) = PARAMETER.T
+            Case _FUNCTION.RXT
+                Variable.para(0) = PARAMETER.R
+                Variable.para(1) = PARAMETER.X
+                Variable.para(2) = PARAMETER.OFF
+                Variable.para(3) = PARAMETER.T
+            Case _FUNCTION.ZPVT
+                Variable.para(0) = PARAMETER.Z
+                Variable.para(1) = PARAMETER.PH
+                Variable.para(2) = PARAMETER.V
+                Variable.para(3) = PARAMETER.T
+            Case _FUNCTION.ZPT
+                Variable.para(0) = PARAMETER.Z
+                Variable.para(1) = PARAMETER.PH
+                Variable.para(2) = PARAMETER.OFF
+                Variable.para(3) = PARAMETER.T
+            Case _FUNCTION.VT
+                Variable.para(0) = PARAMETER.V
+                Variable.para(1) = PARAMETER.T
+                Variable.para(2) = PARAMETER.OFF
+                Variable.para(3) = PARAMETER.OFF
         End Select
     End Sub
 
@@ -470,43 +470,43 @@ Module Variable_lib
 
         '結果分類(0:4point,1:3point,2:4point Cole2Plot)
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 Select Case Variable.func
-                    Case 0 'R-V
+                    Case _FUNCTION.RXVT
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "OFF"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "R"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "X"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "V"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "T"))
-                    Case 1 'R
+                    Case _FUNCTION.RXT
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "OFF"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "R"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "X"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "T"))
-                    Case 2 'Z
+                    Case _FUNCTION.ZPVT
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "OFF"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "Z"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "θ"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "V"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "T"))
-                    Case 3 'Z-θ
+                    Case _FUNCTION.ZPT
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "OFF"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "Z"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "θ"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "T"))
-                    Case 4 'V-T
+                    Case _FUNCTION.VT
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "OFF"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "V"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "T"))
                 End Select
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 Select Case Variable.func
-                    Case 0 'R-V
+                    Case _FUNCTION.RXVT
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "R"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "X"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "V"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "T"))
-                    Case 1 'R
+                    Case _FUNCTION.RXT
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "R"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "X"))
                         Variable.para_list.Add(Array.IndexOf(Variable.paracmd, "T"))
@@ -544,42 +544,42 @@ Module Variable_lib
 
         '結果分類(0:4point,1:3point,2:4point Cole2Plot)
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 Select Case Variable.func
-                    Case 0 'R-V
+                    Case _FUNCTION.RXVT
                         Variable.para(0) = Array.IndexOf(Variable.paracmd, "R")
                         Variable.para(1) = Array.IndexOf(Variable.paracmd, "X")
                         Variable.para(2) = Array.IndexOf(Variable.paracmd, "V")
                         Variable.para(3) = Array.IndexOf(Variable.paracmd, "T")
-                    Case 1 'R
+                    Case _FUNCTION.RXT
                         Variable.para(0) = Array.IndexOf(Variable.paracmd, "R")
                         Variable.para(1) = Array.IndexOf(Variable.paracmd, "X")
                         Variable.para(2) = Array.IndexOf(Variable.paracmd, "OFF")
                         Variable.para(3) = Array.IndexOf(Variable.paracmd, "T")
-                    Case 2 'Z
+                    Case _FUNCTION.ZPVT
                         Variable.para(0) = Array.IndexOf(Variable.paracmd, "Z")
                         Variable.para(1) = Array.IndexOf(Variable.paracmd, "θ")
                         Variable.para(2) = Array.IndexOf(Variable.paracmd, "V")
                         Variable.para(3) = Array.IndexOf(Variable.paracmd, "T")
-                    Case 3 'Z-θ
+                    Case _FUNCTION.ZPT
                         Variable.para(0) = Array.IndexOf(Variable.paracmd, "Z")
                         Variable.para(1) = Array.IndexOf(Variable.paracmd, "θ")
                         Variable.para(2) = Array.IndexOf(Variable.paracmd, "OFF")
                         Variable.para(3) = Array.IndexOf(Variable.paracmd, "T")
-                    Case 4 'V-T
+                    Case _FUNCTION.VT
                         Variable.para(0) = Array.IndexOf(Variable.paracmd, "V")
                         Variable.para(1) = Array.IndexOf(Variable.paracmd, "T")
                         Variable.para(2) = Array.IndexOf(Variable.paracmd, "OFF")
                         Variable.para(3) = Array.IndexOf(Variable.paracmd, "OFF")
                 End Select
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 Select Case Variable.func
-                    Case 0 'R-V
+                    Case _FUNCTION.RXVT
                         Variable.para(0) = Array.IndexOf(Variable.paracmd, "R")
                         Variable.para(1) = Array.IndexOf(Variable.paracmd, "X")
                         Variable.para(2) = Array.IndexOf(Variable.paracmd, "V")
                         Variable.para(3) = Array.IndexOf(Variable.paracmd, "T")
-                    Case 1 'R
+                    Case _FUNCTION.RXT
                         Variable.para(0) = Array.IndexOf(Variable.paracmd, "R")
                         Variable.para(1) = Array.IndexOf(Variable.paracmd, "X")
                         Variable.para(2) = Array.IndexOf(Variable.paracmd, "T")
@@ -598,26 +598,26 @@ Module Variable_lib
     Public Function GetParaStr() As String()
 
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 Select Case Variable.func
-                    Case 0 'R-V
+                    Case _FUNCTION.RXVT
                         Return Variable.paralabel_RV
-                    Case 1 'R
+                    Case _FUNCTION.RXT
                         Return Variable.paralabel_R
-                    Case 2 'Z
+                    Case _FUNCTION.ZPVT
                         Return Variable.paralabel_ZV
-                    Case 3 'Z-θ
+                    Case _FUNCTION.ZPT
                         Return Variable.paralabel_Z
-                    Case 4 'V-T
+                    Case _FUNCTION.VT
                         Return Variable.paralabel_V
                     Case Else
                         Return Variable.paralabel_All
                 End Select
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 Select Case Variable.func
-                    Case 0 'R-V
+                    Case _FUNCTION.RXVT
                         Return Variable.paralabel_RV
-                    Case 1 'R
+                    Case _FUNCTION.RXT
                         Return Variable.paralabel_R
                     Case Else
                         Return Variable.paralabel_All
@@ -856,7 +856,7 @@ Module Variable_lib
         ' Offline defaults are func 0, freq 1000, range 2 and vrange 1. They let the screens work
         ' without an instrument.
         If Not connect_instrument Then
-            Variable.func = 0
+            Variable.func = _FUNCTION.RXVT
             bRet = True
             Return bRet
         End If
@@ -2329,15 +2329,15 @@ Module Variable_lib
         Dim retIdx As Integer = 0
 
         Select Case _func
-            Case 0
+            Case _FUNCTION.RXVT
                 flabel = Array.IndexOf(Variable.paralabel_RV, Variable.paralabel_All(_para))
-            Case 1
+            Case _FUNCTION.RXT
                 flabel = Array.IndexOf(Variable.paralabel_R, Variable.paralabel_All(_para))
-            Case 2
+            Case _FUNCTION.ZPVT
                 flabel = Array.IndexOf(Variable.paralabel_ZV, Variable.paralabel_All(_para))
-            Case 3
+            Case _FUNCTION.ZPT
                 flabel = Array.IndexOf(Variable.paralabel_Z, Variable.paralabel_All(_para))
-            Case 4
+            Case _FUNCTION.VT
                 flabel = Array.IndexOf(Variable.paralabel_V, Variable.paralabel_All(_para))
         End Select
 
@@ -2363,15 +2363,15 @@ Module Variable_lib
         End If
 
         Select Case _func
-            Case 0
+            Case _FUNCTION.RXVT
                 flabel = Array.IndexOf(Variable.paralabel_All, Variable.paralabel_RV(_para_combo))
-            Case 1
+            Case _FUNCTION.RXT
                 flabel = Array.IndexOf(Variable.paralabel_All, Variable.paralabel_R(_para_combo))
-            Case 2
+            Case _FUNCTION.ZPVT
                 flabel = Array.IndexOf(Variable.paralabel_All, Variable.paralabel_ZV(_para_combo))
-            Case 3
+            Case _FUNCTION.ZPT
                 flabel = Array.IndexOf(Variable.paralabel_All, Variable.paralabel_Z(_para_combo))
-            Case 4
+            Case _FUNCTION.VT
                 flabel = Array.IndexOf(Variable.paralabel_All, Variable.paralabel_V(_para_combo))
         End Select
 
@@ -2388,9 +2388,9 @@ Module Variable_lib
         Dim retIdx As Integer = 0
 
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 retIdx = Array.IndexOf(Variable.funclabel_Parameter, Variable.funclabelStr(_func))
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 retIdx = Array.IndexOf(Variable.funclabel_Cole2Plot, Variable.funclabelStr(_func))
         End Select
 
@@ -2401,9 +2401,9 @@ Module Variable_lib
         Dim retIdx As Integer = 0
 
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 retIdx = Array.IndexOf(Variable.funclabelStr, Variable.funclabel_Parameter(_func_combo))
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 retIdx = Array.IndexOf(Variable.funclabelStr, Variable.funclabel_Cole2Plot(_func_combo))
         End Select
 

@@ -396,7 +396,7 @@ Module Variable_lib
             .draw = 0
             .start_delaytime = Functions.StringToInteger(Variable.startdelayStr(0), False)
             .sub_source = 0
-            .sweep_set_mode = 0
+            .sweep_set_mode = _SWEEPNOMMODE.START_STOP
             .draw = 0
         End With
         ' Only source 0 has point defaults. Other sources keep whatever sweep settings were
@@ -419,14 +419,14 @@ Module Variable_lib
                 Variable.Sweep.sweep_num = 41
                 Variable.Sweep.sweep1_start = 1000
                 Variable.Sweep.sweep1_stop = 0.1
-                Variable.Sweep.sweep1_scale = 0
+                Variable.Sweep.sweep1_scale = LOG_LIN.LOG
                 Variable.Sweep.sweep2_center = 505
                 Variable.Sweep.sweep2_span = 1000
                 Variable.Sweep.sweep3_start = 1050
                 Variable.Sweep.sweep3_step = -10
                 Variable.Sweep.sweep4_point = 1000
                 Variable.Sweep.sweep4_interval = 1
-                Variable.Sweep.sweep4_timeunit = 0
+                Variable.Sweep.sweep4_timeunit = TIME_UNIT.Second
                 'Sweep設定で記録されているパラメータが使用される
         End Select
     End Sub
@@ -1760,7 +1760,7 @@ Module Variable_lib
         If val < 0 Then
             val = 0
         End If
-        If unit < 0 Or unit > 2 Then
+        If unit < Variable.TIME_UNIT.Second Or unit > Variable.TIME_UNIT.Hour Then
             unit = Variable.TIME_UNIT.Second
         End If
 
@@ -1863,7 +1863,7 @@ Module Variable_lib
         End If
 
         Select Case Variable.Sweep.sweep_set_mode
-            Case 0
+            Case _SWEEPNOMMODE.START_STOP
                 If Not Variable.Sweep.sweep1_start = val1 Then
                     Variable.Sweep.sweep1_start = val1
                     bModified = True
@@ -1880,7 +1880,7 @@ Module Variable_lib
                     Variable.Sweep.sweep1_scale = scale
                     bModified = True
                 End If
-            Case 1
+            Case _SWEEPNOMMODE.CENTER_SPAN
                 If Not Variable.Sweep.sweep2_center = val1 Then
                     Variable.Sweep.sweep2_center = val1
                     bModified = True
@@ -1893,7 +1893,7 @@ Module Variable_lib
                     Variable.Sweep.sweep_num = num
                     bModified = True
                 End If
-            Case 2
+            Case _SWEEPNOMMODE.START_STEP
                 If Not Variable.Sweep.sweep3_start = val1 Then
                     Variable.Sweep.sweep3_start = val1
                     bModified = True
@@ -1906,7 +1906,7 @@ Module Variable_lib
                     Variable.Sweep.sweep_num = num
                     bModified = True
                 End If
-            Case 3
+            Case _SWEEPNOMMODE.INTERVAL
                 If Not Variable.Sweep.sweep4_point = val1 Then
                     Variable.Sweep.sweep4_point = val1
                     bModified = True
@@ -2004,10 +2004,10 @@ Module Variable_lib
         Dim i As Integer
 
         Select Case _mode
-            Case 0
+            Case _SWEEPNOMMODE.START_STOP
 
                 Select Case Variable.Sweep.sweep1_scale
-                    Case 1
+                    Case LOG_LIN.LINEAR
 
                         Dim val_step As Double
 
@@ -2027,7 +2027,7 @@ Module Variable_lib
                                 listNew.Add(Variable.Sweep.sweep1_start + val_step * i)
                             End If
                         Next
-                    Case 0
+                    Case LOG_LIN.LOG
 
                         Dim val_start_n As Double
                         Dim val_stop_n As Double
@@ -2050,7 +2050,7 @@ Module Variable_lib
                         Next
                 End Select
 
-            Case 1
+            Case _SWEEPNOMMODE.CENTER_SPAN
                 Dim val_start As Double
                 Dim val_stop As Double
                 Dim step_span As Double
@@ -2073,7 +2073,7 @@ Module Variable_lib
                 listNew.Sort()
                 '降順にリバース
                 listNew.Reverse()
-            Case 2
+            Case _SWEEPNOMMODE.START_STEP
                 Dim val_last As Double
 
                 ' With the defaults of start 1050, step -10 and 41 points, the last point is 1050
@@ -2089,7 +2089,7 @@ Module Variable_lib
                         listNew.Add(Variable.Sweep.sweep3_start + Variable.Sweep.sweep3_step * i)
                     End If
                 Next
-            Case 3
+            Case _SWEEPNOMMODE.INTERVAL
                 For i = 0 To (Variable.Sweep.sweep_num - 1)
                     ' The time-interval sweep measures the same frequency sweep_num times.
                     listNew.Add(Variable.Sweep.sweep4_point)
@@ -2118,7 +2118,7 @@ Module Variable_lib
                 Select Case _mode
                     ' The time-interval sweep repeats one frequency on purpose, so it is snapped
                     ' but neither range-filtered nor de-duplicated.
-                    Case 3
+                    Case _SWEEPNOMMODE.INTERVAL
                         For i = 0 To (_sweep_points.Count - 1)
                             '近似値に置き換え
                             _sweep_points(i) = GetApproxValue(Variable.ConfigurableFreq1000_BT4560, _sweep_points(i))
@@ -2275,7 +2275,7 @@ Module Variable_lib
         Dim bRet As Boolean = True
 
         ' Point values are not checked for the time-interval sweep.
-        If para = -1 And Variable.Sweep.sweep_set_mode = 3 Then
+        If para = _SWEEPPARA.POINT And Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
             Return True
         End If
 
@@ -2285,31 +2285,31 @@ Module Variable_lib
         Dim val As Double
         For i = 0 To count - 1
             Select Case para
-                Case -1 'Point
+                Case _SWEEPPARA.POINT
                     val = _sweep_meas(i).point
                     If val <= 0 Then
                         bRet = False
                         Exit For
                     End If
-                Case 0
+                Case _SWEEPPARA.PARA1
                     val = _sweep_meas(i).para1
                     If val <= 0 Then
                         bRet = False
                         Exit For
                     End If
-                Case 1
+                Case _SWEEPPARA.PARA2
                     val = _sweep_meas(i).para2
                     If val <= 0 Then
                         bRet = False
                         Exit For
                     End If
-                Case 2
+                Case _SWEEPPARA.PARA3
                     val = _sweep_meas(i).para3
                     If val <= 0 Then
                         bRet = False
                         Exit For
                     End If
-                Case 3
+                Case _SWEEPPARA.PARA4
                     val = _sweep_meas(i).para4
                     If val <= 0 Then
                         bRet = False

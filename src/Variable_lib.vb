@@ -370,11 +370,11 @@ Module Variable_lib
 
     Public Sub InitBasicSetup()
         Variable.freq = 1000
-        Variable.speed_v = 1
-        Variable.speed_z = 1
+        Variable.speed_v = _SPEED.MED
+        Variable.speed_z = _SPEED.MED
         ' Matches the range that GetRange assumes when offline.
         Variable.range = GetInitRange()
-        Variable.trig = 0
+        Variable.trig = _TRIG.IMM
         Variable.ave_num = 1         'アベレージ
         Variable.repeat_count = 1
         Variable.repeat_interval = 1
@@ -1485,7 +1485,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
 
         Dim bSpeed As Integer
-        If vz = 0 Then
+        If vz = _SPEED_PARAM.V Then
             bSpeed = Variable.speed_v
         Else
             bSpeed = Variable.speed_z
@@ -1516,22 +1516,22 @@ Module Variable_lib
             ' A reply matching none of the three speed strings leaves the cached speed unchanged.
             Select Case speed
                 Case Variable.speedStr(0)
-                    If vz = 0 Then
-                        Variable.speed_v = 0
+                    If vz = _SPEED_PARAM.V Then
+                        Variable.speed_v = _SPEED.FAST
                     Else
-                        Variable.speed_z = 0
+                        Variable.speed_z = _SPEED.FAST
                     End If
                 Case Variable.speedStr(1)
-                    If vz = 0 Then
-                        Variable.speed_v = 1
+                    If vz = _SPEED_PARAM.V Then
+                        Variable.speed_v = _SPEED.MED
                     Else
-                        Variable.speed_z = 1
+                        Variable.speed_z = _SPEED.MED
                     End If
                 Case Variable.speedStr(2)
-                    If vz = 0 Then
-                        Variable.speed_v = 2
+                    If vz = _SPEED_PARAM.V Then
+                        Variable.speed_v = _SPEED.SLOW
                     Else
-                        Variable.speed_z = 2
+                        Variable.speed_z = _SPEED.SLOW
                     End If
             End Select
 
@@ -1574,9 +1574,9 @@ Module Variable_lib
             ' A reply other than the two trigger strings leaves Variable.trig unchanged.
             Select Case trig
                 Case Variable.trigStr(0)
-                    Variable.trig = 0
+                    Variable.trig = _TRIG.IMM
                 Case Variable.trigStr(1)
-                    Variable.trig = 1
+                    Variable.trig = _TRIG.EXT
             End Select
 
         Else
@@ -1618,9 +1618,9 @@ Module Variable_lib
         If bRet Then
             Select Case trig
                 Case Variable.trigStr(0)
-                    Variable.trig = 0
+                    Variable.trig = _TRIG.IMM
                 Case Variable.trigStr(1)
-                    Variable.trig = 1
+                    Variable.trig = _TRIG.EXT
             End Select
 
         Else
@@ -2246,8 +2246,8 @@ Module Variable_lib
         GetRange()
         GetVRange()
         GetFreq()
-        GetSpeed(0)
-        GetSpeed(1)
+        GetSpeed(_SPEED_PARAM.V)
+        GetSpeed(_SPEED_PARAM.Z)
         GetAveNum()
     End Sub
 
@@ -2261,8 +2261,8 @@ Module Variable_lib
         GetRange()
         GetVRange()
         GetFreq()
-        GetSpeed(0)
-        GetSpeed(1)
+        GetSpeed(_SPEED_PARAM.V)
+        GetSpeed(_SPEED_PARAM.Z)
         GetAveNum()
     End Sub
 

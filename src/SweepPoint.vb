@@ -7,7 +7,7 @@ Module SweepPoint
     Public Function SetValueStepFreq(ByVal val As Double) As String
         Dim Ret_value As String = ""
         Select Case Model
-            Case 0
+            Case _MODEL.BT4560
                 ' Values at or above the top band (10 MHz for Model 0) return an empty string.
                 ' Negative values fall into this lowest band.
                 If val < 1000 Then

@@ -180,7 +180,7 @@ Module Variable_lib
             Dim index As Integer = str.IndexOf("BT4560")
 
             If index >= 0 Then
-                Variable.Model = 0
+                Variable.Model = _MODEL.BT4560
 
                 index = str.IndexOf("BT4560-50")
                 If index >= 0 Then
@@ -206,14 +206,14 @@ Module Variable_lib
                         End If
                     End If
                 Else
-                    Variable.Model = 1
+                    Variable.Model = _MODEL.OTHER
                     bRet = False
                 End If
             End If
 
             ' Only the base model with range_mode 0 needs the live range probe. The other modes
             ' are fixed by the identity reply.
-            If Variable.Model = 0 And Variable.range_mode = 0 Then
+            If Variable.Model = _MODEL.BT4560 And Variable.range_mode = 0 Then
                 CheckRangeMode()
             End If
         End If
@@ -318,7 +318,7 @@ Module Variable_lib
     End Function
 
     Public Sub InitModel()
-        Variable.Model = 1
+        Variable.Model = _MODEL.OTHER
     End Sub
 
     Public Sub InitMode()
@@ -730,7 +730,7 @@ Module Variable_lib
         Dim temp As Double
         ConfigurableFreq1000_BT4560.Clear()
         Select Case Variable.Model
-            Case 0
+            Case _MODEL.BT4560
                 temp = 0.01
                 For i = 1 To 99
                     ' temp is accumulated by repeated Double addition and drifts slightly.
@@ -762,7 +762,7 @@ Module Variable_lib
 
                 ' After the last loop temp has reached 10000, so this adds the top of the range.
                 ConfigurableFreq1000_BT4560.Add(CInt(Math.Round((temp * 1000), 0, MidpointRounding.AwayFromZero)))
-            Case 1
+            Case _MODEL.OTHER
 
         End Select
 
@@ -971,7 +971,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
 
         Select Case model
-            Case 0
+            Case _MODEL.BT4560
                 'BT4560の範囲0.01Hz～10000Hz(3桁)
                 If Variable.range_mode = 0 Or Variable.range_mode = 1 Then
                     If 0.01 <= val And val <= 10000 Then
@@ -1000,7 +1000,7 @@ Module Variable_lib
         valStep = Math.Abs(val)
 
         Select Case model
-            Case 0
+            Case _MODEL.BT4560
                 'BT4560の範囲0.01Hz～1050Hz(3桁)
                 If 0.01 <= valStep And valStep <= 1050 Then
                     bRet = True
@@ -1019,7 +1019,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
 
         Select Case model
-            Case 0
+            Case _MODEL.BT4560
                 'BT4560の範囲:-5.1V～5.1V(9桁)
                 If -5.1 <= val And val <= 5.1 Then
                     bRet = True
@@ -1041,7 +1041,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
 
         Select Case model
-            Case 0
+            Case _MODEL.BT4560
                 Select Case _range
                     Case 0
                         'BT4560の範囲　0Ω < Z ≦ 3.6Ω(レンジ＝1) (9桁)
@@ -1083,7 +1083,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
 
         Select Case model
-            Case 0
+            Case _MODEL.BT4560
                 'BT4560の範囲:-180°～180° (9桁)
                 If -180 <= val And val <= 180 Then
                     bRet = True
@@ -1104,7 +1104,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
 
         Select Case model
-            Case 0
+            Case _MODEL.BT4560
                 If bSensor = False Then
                     'BT4560の範囲:0℃～40℃ (9桁)
                     If 0 <= val And val <= 40 Then
@@ -1137,7 +1137,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
 
         Select Case model
-            Case 0
+            Case _MODEL.BT4560
                 Select Case _range
                     Case 0
                         'BT4560の範囲:-0.1Ω～3.6Ω(レンジ＝1) (9桁)
@@ -1182,7 +1182,7 @@ Module Variable_lib
         Dim bRet As Boolean = False
 
         Select Case model
-            Case 0
+            Case _MODEL.BT4560
                 Select Case _range
                     Case 0
                         'BT4560の範囲:-3.6Ω～3.6Ω(レンジ＝1) (9桁)
@@ -1341,7 +1341,7 @@ Module Variable_lib
     ''' </summary>
     Public Function GetRangeStr(ByVal no As Integer) As String
 
-        If Not Variable.Model = 0 Then
+        If Not Variable.Model = _MODEL.BT4560 Then
             Return ""
         End If
 
@@ -1357,7 +1357,7 @@ Module Variable_lib
     End Function
 
     Public Function GetAllRangeStr() As String()
-        If Not Variable.Model = 0 Then
+        If Not Variable.Model = _MODEL.BT4560 Then
             Return Nothing
         End If
 
@@ -1373,7 +1373,7 @@ Module Variable_lib
     End Function
 
     Public Function GetAllRangeStr2(ByVal model As Integer) As String()
-        If Not model = 0 Then
+        If Not model = _MODEL.BT4560 Then
             Return Nothing
         End If
 
@@ -2114,7 +2114,7 @@ Module Variable_lib
         Dim listNew As List(Of Double) = New List(Of Double)
 
         Select Case Variable.Model
-            Case 0
+            Case _MODEL.BT4560
                 Select Case _mode
                     ' The time-interval sweep repeats one frequency on purpose, so it is snapped
                     ' but neither range-filtered nor de-duplicated.
@@ -2150,7 +2150,7 @@ Module Variable_lib
                         _sweep_points.Clear()
                         _sweep_points = listNew.ToList
                 End Select
-            Case 1
+            Case _MODEL.OTHER
 
         End Select
 

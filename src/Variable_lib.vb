@@ -186,14 +186,14 @@ Module Variable_lib
                 If index >= 0 Then
                     Variable.range_mode = 1
                 Else
-                    Variable.range_mode = 0
+                    Variable.range_mode = _RANGE_MODE.NORMAL
                 End If
 
             Else
                 index = str.IndexOf("XE505")
                 If index >= 0 Then
                     Variable.Model = 0
-                    Variable.range_mode = 4
+                    Variable.range_mode = _RANGE_MODE.SP_100V
 
                     ' This query overwrites str and bRet. If it fails, the function returns False
                     ' even though the model was recognised.
@@ -202,7 +202,7 @@ Module Variable_lib
                         ' The reply must equal onoffStr(1) exactly to select range_mode 5. Any
                         ' other reply keeps 4.
                         If str = Variable.onoffStr(1) Then
-                            Variable.range_mode = 5
+                            Variable.range_mode = _RANGE_MODE.SP_100V_EXTR
                         End If
                     End If
                 Else
@@ -213,7 +213,7 @@ Module Variable_lib
 
             ' Only the base model with range_mode 0 needs the live range probe. The other modes
             ' are fixed by the identity reply.
-            If Variable.Model = _MODEL.BT4560 And Variable.range_mode = 0 Then
+            If Variable.Model = _MODEL.BT4560 And Variable.range_mode = _RANGE_MODE.NORMAL Then
                 CheckRangeMode()
             End If
         End If
@@ -241,7 +241,7 @@ Module Variable_lib
             bResult = False
         End If
         Dim r As Integer = GetRangeSub(range)
-        WriteData(":RANG " + Variable.rangecmd(2))
+        WriteData(":RANG " + Variable.rangecmd(_RANGE_VAL.mohm_100))
         WriteReadData(":RANG?", range, TimeoutDefault)
         bRet = CheckCommandErr()
         If Not bRet Then
@@ -249,17 +249,17 @@ Module Variable_lib
         End If
 
         Dim r2 As Integer = GetRangeSub(range)
-        If Not (r2 = 2) Then
-            WriteData(":RANG " + Variable.rangecmd(5))
+        If Not (r2 = _RANGE_VAL.mohm_100) Then
+            WriteData(":RANG " + Variable.rangecmd(_RANGE_VAL.ohm_3))
             WriteReadData(":RANG?", range, TimeoutDefault)
             bRet = CheckCommandErr()
             r2 = GetRangeSub(range)
-            If (r2 = 5) Then
+            If (r2 = _RANGE_VAL.ohm_3) Then
                 Variable.range_mode = 3
-            ElseIf (r2 = 4) Then
+            ElseIf (r2 = _RANGE_VAL.mohm_300) Then
                 Variable.range_mode = 2
             Else
-                Variable.range_mode = 0
+                Variable.range_mode = _RANGE_MODE.NORMAL
             End If
         End If
         ' Puts back the range that was active before the probe so the user's setting is not
@@ -1246,7 +1246,7 @@ Module Variable_lib
         Dim range As String = ""
 
         If Not connect_instrument Then
-            Variable.range = 2
+            Variable.range = _RANGE_VAL.mohm_100
             bRet = True
             Return bRet
         End If
@@ -1331,7 +1331,7 @@ Module Variable_lib
     End Function
 
     Public Function GetInitRange() As Integer
-        Dim iRet As Integer = 2
+        Dim iRet As Integer = _RANGE_VAL.mohm_100
         Return iRet
     End Function
 
@@ -1394,7 +1394,7 @@ Module Variable_lib
     ''' </summary>
     Public Function SetVRange(ByVal val As Integer) As Boolean
 
-        If Not (Variable.range_mode = 4 Or Variable.range_mode = 5) Then
+        If Not (Variable.range_mode = _RANGE_MODE.SP_100V Or Variable.range_mode = _RANGE_MODE.SP_100V_EXTR) Then
             Return True
         End If
 
@@ -1420,7 +1420,7 @@ Module Variable_lib
 
         ' Outside range_mode 4 and 5 the voltage range index is pinned to 0. Offline, it defaults
         ' to 1.
-        If Not (Variable.range_mode = 4 Or Variable.range_mode = 5) Then
+        If Not (Variable.range_mode = _RANGE_MODE.SP_100V Or Variable.range_mode = _RANGE_MODE.SP_100V_EXTR) Then
             Variable.vrange = 0
             Return True
         End If

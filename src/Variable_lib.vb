@@ -1331,8 +1331,7 @@ Module Variable_lib
     End Function
 
     Public Function GetInitRange() As Integer
-        Dim iRet As Integer = _RANGE_VAL.mohm_100
-        Return iRet
+        Return _RANGE_VAL.mohm_100
     End Function
 
     ''' <summary>
@@ -2326,7 +2325,6 @@ Module Variable_lib
 
     Public Function ConvParaToComboIndex(ByVal _func As Integer, ByVal _para As Integer) As Integer
         Dim flabel As Integer = 0
-        Dim retIdx As Integer = 0
 
         Select Case _func
             Case _FUNCTION.RXVT
@@ -2345,9 +2343,8 @@ Module Variable_lib
         If flabel < 0 Then
             flabel = 0
         End If
-        retIdx = flabel
 
-        Return retIdx
+        Return flabel
     End Function
 
     ''' <summary>
@@ -2356,7 +2353,6 @@ Module Variable_lib
     ''' </summary>
     Public Function ConvComboIndexToPara(ByVal _func As Integer, ByVal _para_combo As Integer) As Integer
         Dim flabel As Integer = 0
-        Dim retIdx As Integer = 0
 
         If _para_combo < 0 Then
             _para_combo = 0
@@ -2375,9 +2371,7 @@ Module Variable_lib
                 flabel = Array.IndexOf(Variable.paralabel_All, Variable.paralabel_V(_para_combo))
         End Select
 
-        retIdx = flabel
-
-        Return retIdx
+        Return flabel
     End Function
 
     ''' <summary>

@@ -1281,48 +1281,48 @@ Module Variable_lib
     Private Function GetRangeSub(ByVal strVal As String) As Integer
         Dim intRet As Integer = -1
         Dim bRet As Boolean
-        Dim intVal As Double
-        Dim intStr As Double
-        intVal = Functions.StringToDouble(strVal, bRet)
+        Dim replyValue As Double
+        Dim rangeValue As Double
+        replyValue = Functions.StringToDouble(strVal, bRet)
 
-        intStr = Functions.StringToDouble(Variable.rangecmd(0), bRet)
-        If intVal = intStr Then
+        rangeValue = Functions.StringToDouble(Variable.rangecmd(0), bRet)
+        If replyValue = rangeValue Then
             intRet = 0
             Return intRet
         End If
 
-        intStr = Functions.StringToDouble(Variable.rangecmd(1), bRet)
-        If intVal = intStr Then
+        rangeValue = Functions.StringToDouble(Variable.rangecmd(1), bRet)
+        If replyValue = rangeValue Then
             intRet = 1
             Return intRet
         End If
 
-        intStr = Functions.StringToDouble(Variable.rangecmd(2), bRet)
-        If intVal = intStr Then
+        rangeValue = Functions.StringToDouble(Variable.rangecmd(2), bRet)
+        If replyValue = rangeValue Then
             intRet = 2
             Return intRet
         End If
 
-        intStr = Functions.StringToDouble(Variable.rangecmd(3), bRet)
-        If intVal = intStr Then
+        rangeValue = Functions.StringToDouble(Variable.rangecmd(3), bRet)
+        If replyValue = rangeValue Then
             intRet = 3
             Return intRet
         End If
 
-        intStr = Functions.StringToDouble(Variable.rangecmd(4), bRet)
-        If intVal = intStr Then
+        rangeValue = Functions.StringToDouble(Variable.rangecmd(4), bRet)
+        If replyValue = rangeValue Then
             intRet = 4
             Return intRet
         End If
 
-        intStr = Functions.StringToDouble(Variable.rangecmd(5), bRet)
-        If intVal = intStr Then
+        rangeValue = Functions.StringToDouble(Variable.rangecmd(5), bRet)
+        If replyValue = rangeValue Then
             intRet = 5
             Return intRet
         End If
 
-        intStr = Functions.StringToDouble(Variable.rangecmd(6), bRet)
-        If intVal = intStr Then
+        rangeValue = Functions.StringToDouble(Variable.rangecmd(6), bRet)
+        If replyValue = rangeValue Then
             intRet = 6
             Return intRet
         End If
@@ -1456,19 +1456,19 @@ Module Variable_lib
     Private Function GetVRangeSub(ByVal strVal As String) As Integer
         Dim intRet As Integer = -1
         Dim bRet As Boolean
-        Dim intVal As Double
-        Dim intStr As Double
+        Dim replyValue As Double
+        Dim rangeValue As Double
 
-        intVal = Functions.StringToDouble(strVal, bRet)
+        replyValue = Functions.StringToDouble(strVal, bRet)
 
-        intStr = Functions.StringToDouble(Variable.rangeVcmd(0), bRet)
-        If intVal = intStr Then
+        rangeValue = Functions.StringToDouble(Variable.rangeVcmd(0), bRet)
+        If replyValue = rangeValue Then
             intRet = 0
             Return intRet
         End If
 
-        intStr = Functions.StringToDouble(Variable.rangeVcmd(1), bRet)
-        If intVal = intStr Then
+        rangeValue = Functions.StringToDouble(Variable.rangeVcmd(1), bRet)
+        If replyValue = rangeValue Then
             intRet = 1
             Return intRet
         End If
@@ -1483,14 +1483,14 @@ Module Variable_lib
     Public Function SetSpeed(ByVal vz As Integer, ByVal val As Integer) As Boolean
         Dim bRet As Boolean = False
 
-        Dim bSpeed As Integer
+        Dim currentSpeed As Integer
         If vz = _SPEED_PARAM.V Then
-            bSpeed = Variable.speed_v
+            currentSpeed = Variable.speed_v
         Else
-            bSpeed = Variable.speed_z
+            currentSpeed = Variable.speed_z
         End If
 
-        If Not bSpeed = val Then
+        If Not currentSpeed = val Then
             WriteData(":SAMP:RATE " & Variable.speedVZ(vz) & "," & Variable.speedStr(val))
             bRet = CheckCommandErr()
             If bRet Then
@@ -1699,13 +1699,13 @@ Module Variable_lib
 
     Public Function GetDataout() As Boolean
         Dim bRet As Boolean = False
-        Dim trig As String = ""
+        Dim dataout As String = ""
         '記録データ出力　:SYST:DATA?
-        WriteReadData(":SYST:DATA?", trig, TimeoutDefault)
+        WriteReadData(":SYST:DATA?", dataout, TimeoutDefault)
         bRet = CheckCommandErr()
 
         If bRet Then
-            Select Case trig
+            Select Case dataout
                 Case Variable.onoffStr(0)
                     Variable.data_out = 0
                 Case Variable.onoffStr(1)

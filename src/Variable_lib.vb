@@ -397,7 +397,6 @@ Module Variable_lib
             .start_delaytime = Functions.StringToInteger(Variable.startdelayStr(0), False)
             .sub_source = 0
             .sweep_set_mode = _SWEEPNOMMODE.START_STOP
-            .draw = 0
         End With
         ' Only source 0 has point defaults. Other sources keep whatever sweep settings were
         ' recorded.

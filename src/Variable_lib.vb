@@ -721,7 +721,7 @@ Module Variable_lib
     ''' Builds the ascending list of frequencies the instrument accepts, stored as integer
     ''' millihertz (Hz x 1000). The steps are 0.01 to 0.99 Hz by 0.01 (99 values), 1.0 to 9.9 by 0.1
     ''' (90), 10 to 99 by 1 (90), 100 to 990 by 10 (90), 1000 to 9990 by 10 (900), and then 10000,
-    ''' which gives 1370 entries. Any Model other than 0 leaves the list empty, and GetApproxValue
+    ''' which gives 1270 entries. Any Model other than 0 leaves the list empty, and GetApproxValue
     ''' cannot then be used.
     ''' </summary>
     Public Function SetConfigurableFreq(ByVal val As Integer) As Boolean

@@ -27,11 +27,11 @@ Public Class Form_Comm
             ' Both lookups lowercase the typed text first, so entries in cmd_sp_query and
             ' cmd_without_timeout only match if they are lowercase.
             If cmd_without_timeout.Contains(Cbx_COMM.Text.ToLower) Then    '不需要超时判断
-                timeout = 5000
+                timeout = TimeoutDefault
             Else                                    '设置超时时间
                 ' Queries outside cmd_without_timeout get a 999999999 wait, so Btn_Stop is left
                 ' enabled to end it.
-                timeout = 999999999
+                timeout = TimeoutForever
             End If
             '发送指令
             WriteReadData(Cbx_COMM.Text, str_data_rec, timeout)
@@ -78,7 +78,7 @@ Public Class Form_Comm
         Dim commands As String = ":abor" + vbCrLf + ":trig:sour ext" + vbCrLf + "*opc?"
         Dim str_receive_data As String = ""
         CheckCommandErr()
-        Form_Main.Test_SendAndReceiveData(commands, str_receive_data, 5000)
+        Form_Main.Test_SendAndReceiveData(commands, str_receive_data, TimeoutDefault)
         CheckCommandErr()
     End Sub
 End Class

@@ -496,7 +496,7 @@ Public Class Form_MEAS_Sweep
         tmp_now = Date.Now
         ' The standard *idn? reply is comma-separated. Fields 1 to 3 are used and field 0 is
         ' skipped. If the query fails, the date line is not written either.
-        flag_check = InterfaceLib.WriteReadData("*idn?", str_inst, 5000)
+        flag_check = InterfaceLib.WriteReadData("*idn?", str_inst, Variable.TimeoutDefault)
         If flag_check = False Then
             Exit Sub
         End If
@@ -528,7 +528,7 @@ Public Class Form_MEAS_Sweep
 
         ' On failure none of the MODEL, Serial NO. or Ver lines are written. The caller still adds
         ' the blank line and the date.
-        flag_check = InterfaceLib.WriteReadData("*idn?", strInst, 5000)             ' get the device setting as the string
+        flag_check = InterfaceLib.WriteReadData("*idn?", strInst, Variable.TimeoutDefault)             ' get the device setting as the string
         If flag_check = False Then
             Exit Sub
         End If

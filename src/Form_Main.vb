@@ -393,7 +393,7 @@ Public Class Form_Main
                 End If
                 ' A timeout of 999999999 turns off the time limit. The loop then ends only on a
                 ' complete line or on the stop flag.
-                If timeout <> 999999999 Then
+                If timeout <> Variable.TimeoutForever Then
                     If sw.ElapsedMilliseconds >= timeout Then   'タイムアウト
                         ' Only this variant shows a message on timeout. The Test_ variant, used
                         ' while probing ports, fails silently.
@@ -469,7 +469,7 @@ Public Class Form_Main
                         Exit Do
                     End If
                 End If
-                If timeout <> 999999999 Then
+                If timeout <> Variable.TimeoutForever Then
                     If sw.ElapsedMilliseconds >= timeout Then   'タイムアウト
                         ' No message here, so probing a port without the instrument shows no
                         ' message box.
@@ -519,7 +519,7 @@ Public Class Form_Main
             If result_flag And strID.IndexOf("BT4560") >= 0 Then               'InstrumentあってるかID
                 ' The result of this exchange is ignored. The port counts as found once the ID has
                 ' matched.
-                Test_SendAndReceiveData(strvABRTTRG, strABRTTRG, 1000)
+                Test_SendAndReceiveData(strvABRTTRG, strABRTTRG, Variable.TimeoutShort)
                 result_flag = True            'BT4560有り
             Else
                 result_flag = False
@@ -573,7 +573,7 @@ Public Class Form_Main
                     ' A reply containing BT4560 is accepted, and so is a reply exactly equal to
                     ' XE505.
                     If strID.IndexOf("BT4560") >= 0 Or strID = "XE505" Then               'InstrumentあってるかID
-                        Test_SendAndReceiveData(strvABRTTRG, strABRTTRG, 1000)
+                        Test_SendAndReceiveData(strvABRTTRG, strABRTTRG, Variable.TimeoutShort)
                         ' Leaving the loop here skips the close below, so the port stays open at
                         ' the speed that answered.
                         Exit For

@@ -560,8 +560,8 @@ Public Class Form_MEAS
     Private Sub Form_MEAS_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         'トリガー設定を変更した場合元に戻す
         SetTrig(trigger)
-        ' The serial port is closed for every check_if value except 2.
-        If check_if <> 2 Then
+        ' The serial port is closed for every check_if value except LAN.
+        If check_if <> _IF.LAN Then
             SerialPort_Close()
         End If
         Tmr_meas.Stop()

@@ -187,20 +187,20 @@ Public Class Form_Main
         Variable.IFPortName = "No Connect"
         If Rbtn_RS.Checked Then
             result_flag = RS_Open()
-            ' check_if records the interface even when the open failed: 0 serial, 1 USB, 2 LAN.
-            Variable.check_if = 0
+            ' check_if records the interface even when the open failed.
+            Variable.check_if = Variable._IF.RS232C
             If result_flag Then
                 Variable.IFPortName = Cbx_RS_port.Text
             End If
         ElseIf Rbtn_USB.Checked Then
             result_flag = USB_Open()
-            Variable.check_if = 1
+            Variable.check_if = Variable._IF.USB
             If result_flag Then
                 Variable.IFPortName = Cbx_USB_port.Text
             End If
         ElseIf Rbtn_LAN.Checked Then
             result_flag = LAN_Open()
-            Variable.check_if = 2
+            Variable.check_if = Variable._IF.LAN
             If result_flag Then
                 Variable.IFPortName = Tbx_LAN_address.Text
             End If
@@ -695,7 +695,7 @@ Public Class Form_Main
         Dim slist_pnp2 As List(Of KeyValuePair(Of String, Integer))
         Dim intCount As Integer = 0
         Dim bolChange As Boolean = False
-        Dim interface_num As Integer = 1     '1:USB 0:RS
+        Dim interface_num As Integer = Variable._IF.USB
 
         ' Both lists are rebuilt from scratch. Earlier selections are lost and restored from
         ' My.Settings below.
@@ -766,11 +766,11 @@ Public Class Form_Main
         ' Unknown values select USB. The button is checked even if it was disabled above for lack
         ' of ports.
         Select Case My.Settings.SerialPort              'com method
-            Case 0
+            Case Variable._IF.RS232C
                 Rbtn_RS.Checked = True
-            Case 1
+            Case Variable._IF.USB
                 Rbtn_USB.Checked = True
-            Case 2
+            Case Variable._IF.LAN
                 Rbtn_LAN.Checked = True
             Case Else
                 Rbtn_USB.Checked = True
@@ -791,15 +791,15 @@ Public Class Form_Main
         Dim slist_pnp2 As List(Of KeyValuePair(Of String, Integer))
         Dim intCount As Integer = 0
         Dim bolChange As Boolean = False
-        Dim interface_num As Integer = 1     '1:USB 0:RS
+        Dim interface_num As Integer = Variable._IF.USB
 
         ' The current serial or USB choice is kept. LAN, or no choice, becomes USB.
         If Rbtn_USB.Checked Then
-            interface_num = 1
+            interface_num = Variable._IF.USB
         ElseIf Rbtn_RS.Checked Then
-            interface_num = 0
+            interface_num = Variable._IF.RS232C
         Else
-            interface_num = 1
+            interface_num = Variable._IF.USB
         End If
 
         Cbx_RS_port.Items.Clear()
@@ -862,11 +862,11 @@ Public Class Form_Main
         End If
 
         Select Case interface_num
-            Case 0
+            Case Variable._IF.RS232C
                 Rbtn_RS.Checked = True
-            Case 1
+            Case Variable._IF.USB
                 Rbtn_USB.Checked = True
-            Case 2
+            Case Variable._IF.LAN
                 Rbtn_LAN.Checked = True
             Case Else
                 Rbtn_USB.Checked = True
@@ -1037,23 +1037,23 @@ Public Class Form_Main
         If Rbtn_RS.Checked Then
             ' SelectedItem is Nothing when the list is empty, and an empty name is stored then.
             com_name = CStr(Cbx_RS_port.SelectedItem)
-            My.Settings.SerialPort = 0
+            My.Settings.SerialPort = Variable._IF.RS232C
             My.Settings.NameCom = If(IsNothing(com_name), "", com_name)
             ' The speed index is saved only for the serial interface.
             My.Settings.SpeedCom = Cbx_RS_speed.SelectedIndex
         ElseIf Rbtn_USB.Checked Then
             com_name = CStr(Cbx_USB_port.SelectedItem)
-            My.Settings.SerialPort = 1
+            My.Settings.SerialPort = Variable._IF.USB
             My.Settings.NameCom = If(IsNothing(com_name), "", com_name)
         ElseIf Rbtn_LAN.Checked Then
-            My.Settings.SerialPort = 2
+            My.Settings.SerialPort = Variable._IF.LAN
             My.Settings.IPaddress = Tbx_LAN_address.Text
             ' An empty or non-numeric port box keeps the stored port number.
             Dim port As Integer
             If Integer.TryParse(Tbx_LAN_port.Text, port) Then My.Settings.LANPort = port
         Else
             ' With no button checked, USB is stored.
-            My.Settings.SerialPort = 1
+            My.Settings.SerialPort = Variable._IF.USB
         End If
     End Sub
 

@@ -135,10 +135,10 @@ Public Class Form_MEAS
 
         ' range_mode 0 or 1 shows 5V, 2 shows 10V, 3 shows 20V, and 4 or 5 looks up vrange. Any
         ' other value leaves the previous text in place.
-        If range_mode = 0 OrElse range_mode = 1 Then Tbx_MEAS_RANGE_V.Text = "5V" _
-            Else If range_mode = 2 Then Tbx_MEAS_RANGE_V.Text = "10V" _
-            Else If range_mode = 3 Then Tbx_MEAS_RANGE_V.Text = "20V" _
-            Else If range_mode = 4 Or range_mode = 5 Then Tbx_MEAS_RANGE_V.Text = rangeVStr(vrange)
+        If range_mode = _RANGE_MODE.NORMAL OrElse range_mode = _RANGE_MODE.STD_LAN Then Tbx_MEAS_RANGE_V.Text = "5V" _
+            Else If range_mode = _RANGE_MODE.SP_10V Then Tbx_MEAS_RANGE_V.Text = "10V" _
+            Else If range_mode = _RANGE_MODE.SP_20V Then Tbx_MEAS_RANGE_V.Text = "20V" _
+            Else If range_mode = _RANGE_MODE.SP_100V Or range_mode = _RANGE_MODE.SP_100V_EXTR Then Tbx_MEAS_RANGE_V.Text = rangeVStr(vrange)
         Tbx_MEAS_AVG.Text = ave_num.ToString("F0", Globalization.CultureInfo.InvariantCulture)
         Tbx_MEAS_SPEED_V.Text = speedStr(speed_v)
         Tbx_MEAS_SPEED_Z.Text = speedStr(speed_z)

@@ -58,25 +58,25 @@ Public Class Form_MEAS_Set
         ' Each range mode offers a different slice of rangeStr, so a combo index is only
         ' meaningful for the current mode and goes through ConvertRangeToCmbIndex and
         ' ConvertCmbIndexToRange. A mode outside 0 to 5 leaves the range combos empty.
-        If range_mode = 0 OrElse range_mode = 1 Then
+        If range_mode = _RANGE_MODE.NORMAL OrElse range_mode = _RANGE_MODE.STD_LAN Then
             Cbx_MEAS_RANGE.Items.Add(rangeStr(0))
             Cbx_MEAS_RANGE.Items.Add(rangeStr(1))
             Cbx_MEAS_RANGE.Items.Add(rangeStr(2))
             Cbx_MEAS_RANGE_V.Items.Add("5V")
-        ElseIf range_mode = 2 Then
+        ElseIf range_mode = _RANGE_MODE.SP_10V Then
             Cbx_MEAS_RANGE.Items.Add(rangeStr(3))
             Cbx_MEAS_RANGE.Items.Add(rangeStr(4))
             Cbx_MEAS_RANGE_V.Items.Add("10V")
-        ElseIf range_mode = 3 Then
+        ElseIf range_mode = _RANGE_MODE.SP_20V Then
             Cbx_MEAS_RANGE.Items.Add(rangeStr(3))
             Cbx_MEAS_RANGE.Items.Add(rangeStr(4))
             Cbx_MEAS_RANGE.Items.Add(rangeStr(5))
             Cbx_MEAS_RANGE_V.Items.Add("20V")
-        ElseIf range_mode = 4 Then
+        ElseIf range_mode = _RANGE_MODE.SP_100V Then
             Cbx_MEAS_RANGE.Items.Add(rangeStr(4))
             Cbx_MEAS_RANGE.Items.Add(rangeStr(5))
             Cbx_MEAS_RANGE_V.Items.AddRange(rangeVStr)
-        ElseIf range_mode = 5 Then
+        ElseIf range_mode = _RANGE_MODE.SP_100V_EXTR Then
             Cbx_MEAS_RANGE.Items.Add(rangeStr(4))
             Cbx_MEAS_RANGE.Items.Add(rangeStr(5))
             Cbx_MEAS_RANGE.Items.Add(rangeStr(6))
@@ -185,7 +185,7 @@ Public Class Form_MEAS_Set
     Private Sub InitRange()
         Cbx_MEAS_RANGE.SelectedIndex = ConvertRangeToCmbIndex(range)
         Cbx_MEAS_RANGE.Enabled = True
-        If range_mode = 4 Or range_mode = 5 Then
+        If range_mode = _RANGE_MODE.SP_100V Or range_mode = _RANGE_MODE.SP_100V_EXTR Then
             ' vrange must be a valid index into rangeVStr.
             Cbx_MEAS_RANGE_V.SelectedIndex = vrange
             Cbx_MEAS_RANGE_V.Enabled = True
@@ -243,7 +243,7 @@ Public Class Form_MEAS_Set
 
         ' Only range modes 4 and 5 offer a selectable voltage range; the other modes show one
         ' fixed, disabled entry that is never sent.
-        If range_mode = 4 Or range_mode = 5 Then
+        If range_mode = _RANGE_MODE.SP_100V Or range_mode = _RANGE_MODE.SP_100V_EXTR Then
             ret = SetVRange(Cbx_MEAS_RANGE_V.SelectedIndex)
         End If
 

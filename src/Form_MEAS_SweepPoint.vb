@@ -168,7 +168,7 @@ Public Class Form_MEAS_SweepPoint
     Private Function SetValueStepFreq(ByVal val As Double) As String
         Dim Ret_value As String = ""
         Select Case Model
-            Case 0
+            Case _MODEL.BT4560
                 If val < 1000 Then
                     '' 1000未満
                     val = ToHalfAdjust(val, 2)

@@ -83,8 +83,8 @@ Public Class Form_Main
         ' mode screen still opens.
         If result_flag = False Then        'インスツルメントが応答しない場合はオフライン設定
             Variable.connect_instrument = False
-            Variable.Model = 0
-            Variable.range_mode = 0
+            Variable.Model = Variable._MODEL.BT4560
+            Variable.range_mode = Variable._RANGE_MODE.NORMAL
             result_flag = True
         End If
 
@@ -95,7 +95,7 @@ Public Class Form_Main
                 Variable_lib.SetConfigurableFreq(Variable.Model)        'MEASモードのCONFIG-RANGEのFREQUENCYにモデル上限を設定
                 '*** Modeチェック ***
                 Select Case Variable.mode
-                    Case 0
+                    Case Variable._MODE.MEAS
                         result = Form_MEAS.ShowDialog(Me)
                         ' Disposing the default instance makes the next access build a new form
                         ' with fresh state.
@@ -105,7 +105,7 @@ Public Class Form_Main
                         If (result = Windows.Forms.DialogResult.Abort) Then
                             Btn_MEAS_meascancel_Click(Nothing, Nothing)
                         End If
-                    Case 1
+                    Case Variable._MODE.ANALYZE
                         result = Form_Analyzer.ShowDialog(Me)
                         Form_Analyzer.Dispose()
                         If (result = Windows.Forms.DialogResult.Abort) Then
@@ -224,8 +224,8 @@ Public Class Form_Main
                 If result_flag Then
                     ' range_mode values other than 1 and below 4 disable the LAN button. A value
                     ' of 1, or 4 and above, leaves it unchanged.
-                    If Variable.range_mode <> 1 Then             'MEAS Auto以外の測定ModeでLAN Offに変更
-                        If Variable.range_mode < 4 Then
+                    If Variable.range_mode <> Variable._RANGE_MODE.STD_LAN Then             'MEAS Auto以外の測定ModeでLAN Offに変更
+                        If Variable.range_mode < Variable._RANGE_MODE.SP_100V Then
                             Lan_Disable()
                         End If
                     End If
@@ -881,7 +881,7 @@ Public Class Form_Main
     '* 機能説明           : 
     '*******************************************************************************************************************
     Private Sub Btn_MEAS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Meas.Click
-        StartApp(0)     'MEAS起動
+        StartApp(Variable._MODE.MEAS)     'MEAS起動
     End Sub
 
     '*******************************************************************************************************************
@@ -892,7 +892,7 @@ Public Class Form_Main
     '* 機能説明           : 
     '*******************************************************************************************************************
     Private Sub Btn_Analyzer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Analyzer.Click
-        StartApp(1)    'Analyzer起動
+        StartApp(Variable._MODE.ANALYZE)    'Analyzer起動
     End Sub
 
     '*******************************************************************************************************************

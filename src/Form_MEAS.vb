@@ -58,7 +58,7 @@ Public Class Form_MEAS
         oldCursor = Me.Cursor
         Me.Cursor = Cursors.Arrow
         If CheckConnection() = True Then
-            mode_anal = 1
+            mode_anal = _MODE_ANALYZE.PARAMETER
             CheckCommandErr()
             SetHeader(0)
             If dataout_enable = 1 Then SetDataout(0)   'dataoutがONの場合はOFFにする
@@ -66,7 +66,7 @@ Public Class Form_MEAS
             SetMeasVal(1) '測定モードをSinglParam
             ' Offline defaults keep the label lookups below inside their arrays.
             If connect_instrument = False Then
-                func = 0
+                func = _FUNCTION.RXVT
                 range = 2
                 freq = 1000
             End If
@@ -242,16 +242,16 @@ Public Class Form_MEAS
 
                 For i = 0 To maxparam
                     ' A para value of 0 means the slot is switched off and shows blank.
-                    If para(i) <> 0 Then
+                    If para(i) <> PARAMETER.OFF Then
                         Try
-                            If para(i) = 6 Then    'TEMP
+                            If para(i) = PARAMETER.T Then
                                 Dim index As Integer = GetValueIndex(True, func, para(i))
                                 If index >= 0 Then
                                     ret2 = GetValue2Status(True, temp_strBuff(index))
                                     val_str(i) = ConvertMeasureValue(ret2, temp_strBuff(index), para(i))
                                     ' The unit is appended only for status 0. Any other status
                                     ' shows the converted text alone.
-                                    If ret2 = 0 Then val_str(i) += GetParaUnitStr(para(i))
+                                    If ret2 = STATUS_TEMP.NORMAL Then val_str(i) += GetParaUnitStr(para(i))
                                 Else
                                     val_str(i) = ""
                                     ' Debug.Assert fires only in debug builds. In a release build
@@ -265,7 +265,7 @@ Public Class Form_MEAS
                                 If index >= 0 Then
                                     ret2 = GetValue2Status(False, strBuff(index))
                                     val_str(i) = ConvertMeasureValue(ret2, strBuff(index), para(i))
-                                    If ret2 = 0 Then val_str(i) += GetParaUnitStr(para(i))
+                                    If ret2 = STATUS_MEAS.NORMAL Then val_str(i) += GetParaUnitStr(para(i))
                                 Else
                                     val_str(i) = ""
                                     Debug.Assert(False, "Failed to get index in the following Function." + vbCrLf +
@@ -325,7 +325,7 @@ Public Class Form_MEAS
             Dim ret As Boolean
             EnableResponse()
             ' With all four parameters off there is nothing to record, so the screen is refused.
-            ret = (para(0) = 0 And para(1) = 0 And para(2) = 0 And para(3) = 0)
+            ret = (para(0) = PARAMETER.OFF And para(1) = PARAMETER.OFF And para(2) = PARAMETER.OFF And para(3) = PARAMETER.OFF)
 
             If ret = True Then
                 MsgBox(My.Resources.Allparaoff)
@@ -347,7 +347,7 @@ Public Class Form_MEAS
         Else
             Dim ret As Boolean
             EnableResponse()
-            ret = (para(0) = 0 And para(1) = 0 And para(2) = 0 And para(3) = 0)
+            ret = (para(0) = PARAMETER.OFF And para(1) = PARAMETER.OFF And para(2) = PARAMETER.OFF And para(3) = PARAMETER.OFF)
 
             If ret = True Then
                 MsgBox(My.Resources.Allparaoff)
@@ -369,7 +369,7 @@ Public Class Form_MEAS
             Dim ret As Boolean
             EnableResponse()
 
-            ret = (para(0) = 0 And para(1) = 0 And para(2) = 0 And para(3) = 0)
+            ret = (para(0) = PARAMETER.OFF And para(1) = PARAMETER.OFF And para(2) = PARAMETER.OFF And para(3) = PARAMETER.OFF)
 
             If ret = True Then
                 MsgBox(My.Resources.Allparaoff)

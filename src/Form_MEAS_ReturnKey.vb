@@ -175,15 +175,15 @@ Public Class Form_MEAS_ReturnKey
             & "TIME"
 
         Select Case Variable.Func
-            Case 0  'R-V
+            Case Variable._FUNCTION.RXVT
                 paraname = Variable.paralabel_RV
-            Case 1  'R
+            Case Variable._FUNCTION.RXT
                 paraname = Variable.paralabel_R
-            Case 2  'Z-V
+            Case Variable._FUNCTION.ZPVT
                 paraname = Variable.paralabel_ZV
-            Case 3  'Z
+            Case Variable._FUNCTION.ZPT
                 paraname = Variable.paralabel_Z
-            Case 4  'V
+            Case Variable._FUNCTION.VT
                 paraname = Variable.paralabel_V
             ' Any Func value outside 0 to 4 uses the full label set.
             Case Else ' ALL

@@ -89,7 +89,7 @@ Public Class Form_MEAS_Set
         ' A func outside 0 to 4 keeps the visibility set in the designer. The averaging box is
         ' hidden for every function shown here.
         Select Case func
-            Case 0
+            Case _FUNCTION.RXVT
                 Lbl_MEAS_RANGE.Visible = True
                 Cbx_MEAS_RANGE.Visible = True
                 Lbl_MEAS_AVG.Visible = False
@@ -103,7 +103,7 @@ Public Class Form_MEAS_Set
                 Tbx_MEAS_FREQ.Visible = True
                 Lbl_MEAS_RANGE_V.Visible = True
                 Cbx_MEAS_RANGE_V.Visible = True
-            Case 1
+            Case _FUNCTION.RXT
                 Lbl_MEAS_RANGE.Visible = True
                 Cbx_MEAS_RANGE.Visible = True
                 Lbl_MEAS_AVG.Visible = False
@@ -117,7 +117,7 @@ Public Class Form_MEAS_Set
                 Tbx_MEAS_FREQ.Visible = True
                 Lbl_MEAS_RANGE_V.Visible = False
                 Cbx_MEAS_RANGE_V.Visible = False
-            Case 2
+            Case _FUNCTION.ZPVT
                 Lbl_MEAS_RANGE.Visible = True
                 Cbx_MEAS_RANGE.Visible = True
                 Lbl_MEAS_AVG.Visible = False
@@ -131,7 +131,7 @@ Public Class Form_MEAS_Set
                 Tbx_MEAS_FREQ.Visible = True
                 Lbl_MEAS_RANGE_V.Visible = True
                 Cbx_MEAS_RANGE_V.Visible = True
-            Case 3
+            Case _FUNCTION.ZPT
                 Lbl_MEAS_RANGE.Visible = True
                 Cbx_MEAS_RANGE.Visible = True
                 Lbl_MEAS_AVG.Visible = False
@@ -145,7 +145,7 @@ Public Class Form_MEAS_Set
                 Tbx_MEAS_FREQ.Visible = True
                 Lbl_MEAS_RANGE_V.Visible = False
                 Cbx_MEAS_RANGE_V.Visible = False
-            Case 4
+            Case _FUNCTION.VT
                 Lbl_MEAS_RANGE.Visible = False
                 Cbx_MEAS_RANGE.Visible = False
                 Lbl_MEAS_AVG.Visible = False
@@ -235,9 +235,9 @@ Public Class Form_MEAS_Set
             Exit Sub
         End If
 
-        ' Function 4 hides the impedance range and impedance speed in InitFrame, so those are not
+        ' Function VT hides the impedance range and impedance speed in InitFrame, so those are not
         ' sent for it.
-        If func <> 4 Then
+        If func <> _FUNCTION.VT Then
             ret = SetRange(ConvertCmbIndexToRange(Cbx_MEAS_RANGE.SelectedIndex))
         End If
 
@@ -249,14 +249,13 @@ Public Class Form_MEAS_Set
 
         ret = SetFreq(StringToDouble(Tbx_MEAS_FREQ.Text, existData))
 
-        If func <> 4 Then
-            ret = SetSpeed(1, Cbx_MEAS_SPEED_Z.SelectedIndex)
+        If func <> _FUNCTION.VT Then
+            ret = SetSpeed(_SPEED_PARAM.Z, Cbx_MEAS_SPEED_Z.SelectedIndex)
         End If
 
-        ' These are the functions for which InitFrame shows the voltage speed. The first argument
-        ' is 1 for the impedance speed and 0 for the voltage speed.
-        If func = 0 Or func = 2 Or func = 4 Then
-            ret = SetSpeed(0, Cbx_MEAS_SPEED_V.SelectedIndex)
+        ' These are the functions for which InitFrame shows the voltage speed.
+        If func = _FUNCTION.RXVT Or func = _FUNCTION.ZPVT Or func = _FUNCTION.VT Then
+            ret = SetSpeed(_SPEED_PARAM.V, Cbx_MEAS_SPEED_V.SelectedIndex)
         End If
 
         Me.Cursor = oldCursor

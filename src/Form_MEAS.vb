@@ -41,13 +41,13 @@ Public Class Form_MEAS
             CheckCommandErr()
             ' Stop any measurement still running before the settings are read back and changed.
             WriteData(":ABOR")  '一度動作中の測定を止める
-            SetHeader(0)    '応答ヘッダー無し
-            ' The trigger mode must be read before SetTrig(1) below overwrites it, because
+            SetHeader(_OFF)    '応答ヘッダー無し
+            ' The trigger mode must be read before SetTrig below overwrites it, because
             ' FormClosing restores it from trigger.
             GetTrig() 'PCトリガーモードの読み出し(終了時に使用するため)
             trigger = trig
-            SetContinuous(1)    '測定モードをSingleに変更
-            SetTrig(1)
+            SetContinuous(CONTINUOUS._ON)    '測定モードをSingleに変更
+            SetTrig(_TRIG.EXT)
             Init_MEAS()
         End If
 
@@ -60,8 +60,8 @@ Public Class Form_MEAS
         If CheckConnection() = True Then
             mode_anal = _MODE_ANALYZE.PARAMETER
             CheckCommandErr()
-            SetHeader(0)
-            If dataout_enable = 1 Then SetDataout(0)   'dataoutがONの場合はOFFにする
+            SetHeader(_OFF)
+            If dataout_enable = 1 Then SetDataout(_OFF)   'dataoutがONの場合はOFFにする
             SyncMEASset()
             SetMeasVal(1) '測定モードをSinglParam
             ' Offline defaults keep the label lookups below inside their arrays.
@@ -190,8 +190,8 @@ Public Class Form_MEAS
             If Check_Connect_forMeas() = False Then Exit Sub
             Me.Cursor = Cursors.Arrow
 
-            SetContinuous(1)    '測定モードをSingleに変更
-            SetTrig(1)
+            SetContinuous(CONTINUOUS._ON)    '測定モードをSingleに変更
+            SetTrig(_TRIG.EXT)
             EnabledMeas()
             StartTestMeasurementToolStripMenuItem.Enabled = False
             ' Settings are read back before triggering so the labels and para match the instrument
@@ -445,8 +445,8 @@ Public Class Form_MEAS
             Else
                 flag_measure = True
                 ' Trigger and single mode are set again on every tick before measuring.
-                SetTrig(1)
-                SetContinuous(1)
+                SetTrig(_TRIG.EXT)
+                SetContinuous(CONTINUOUS._ON)
                 TrgMeas()
                 flag_measure = False
             End If

@@ -24,12 +24,12 @@ Public Class Form_MEAS_Interval
         Me.Icon = My.Resources.BatteryImpedanceMeter
         Call FormNameAddIFPort.UpdateFormName()
 
-        ' Read before SetTrig(1), so closing restores the instrument's own trigger.
+        ' Read before SetTrig, so closing restores the instrument's own trigger.
         Call Variable_lib.GetTrig()
         trigger = Variable.trig
 
-        Call Variable_lib.SetContinuous(1)              ' continuous mode
-        Call Variable_lib.SetTrig(1)                    ' external trigger: each reading is *TRG
+        Call Variable_lib.SetContinuous(CONTINUOUS._ON)
+        Call Variable_lib.SetTrig(_TRIG.EXT)                    ' external trigger: each reading is *TRG
 
         Me.Cbx_MEAS_startdelay.Items.Clear()
         Me.Cbx_MEAS_startdelay.Items.AddRange(Variable.startdelayStr)

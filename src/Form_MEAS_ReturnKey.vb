@@ -22,10 +22,10 @@ Public Class Form_MEAS_ReturnKey
         ' GetTrig must run first so Variable.trig holds the instrument's own trigger setting; it
         ' is restored when the form closes.
         trigger = Variable.trig
-        ' From here on the instrument is forced to continuous mode with trigger setting 1 while
+        ' From here on the instrument is forced to continuous mode with the external trigger while
         ' this dialog is open.
-        SetContinuous(1)
-        SetTrig(1)
+        SetContinuous(CONTINUOUS._ON)
+        SetTrig(_TRIG.EXT)
         InitPara()
     End Sub
 
@@ -45,13 +45,11 @@ Public Class Form_MEAS_ReturnKey
         My.Forms.Form_MEAS.Init_MEAS()
         Try
             If Rbtn_MEAS_excelnew.Checked Then
-                ' Stream kinds are 0 for a new spreadsheet, 1 for an existing spreadsheet and 2
-                ' for CSV.
-                openflag = OutputData.OpenStream(0)
+                openflag = OutputData.OpenStream(OUTPUT_MODE.EXCEL_new)
             ElseIf Rbtn_MEAS_excel.Checked Then
-                openflag = OutputData.OpenStream(1)
+                openflag = OutputData.OpenStream(OUTPUT_MODE.EXCEL)
             ElseIf Rbtn_MEAS_csv.Checked Then
-                openflag = OutputData.OpenStream(2)
+                openflag = OutputData.OpenStream(OUTPUT_MODE.CSV)
             End If
         Catch ex As Exception
             MsgBox(My.Resources.FileErrCloseSameFile)
@@ -80,7 +78,7 @@ Public Class Form_MEAS_ReturnKey
     Private Sub Btn_MEAS_measstop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_MEAS_measstop.Click
 
         OutputData.CloseStream()
-        SetTrigWait(1)
+        SetTrigWait(_TRIG.EXT)
         MsgBox(My.Resources.EndMeas)
         BtnEnable()
 
@@ -104,9 +102,9 @@ Public Class Form_MEAS_ReturnKey
         OutputHeader()
 
         If MEAS_Rbtn_int.Checked Then
-            SetTrig(0)
+            SetTrig(_TRIG.IMM)
         ElseIf MEAS_Rbtn_ext.Checked Then
-            SetTrig(1)
+            SetTrig(_TRIG.EXT)
         End If
     End Sub
 
@@ -124,7 +122,7 @@ Public Class Form_MEAS_ReturnKey
         GetMeasVal()
         ' The instrument's value is kept here and put back at the end.
         Dim measval As Integer = Variable.meas_val
-        SetContinuous(1)
+        SetContinuous(CONTINUOUS._ON)
         SetMeasVal(1)
 
         Dim dt As DateTime = DateTime.Now

@@ -40,12 +40,12 @@ Public Class Form_MEAS_Sweep
         ' store the current setting value
         ' get the trigger value before the form 
         Call Variable_lib.GetTrig()
-        ' Must be read before SetTrig(1) below, or the value restored on closing would be the bus
+        ' Must be read before SetTrig below, or the value restored on closing would be the bus
         ' mode set here.
         trigger = Variable.trig
 
-        Call Variable_lib.SetContinuous(1)              ' set on the continuous mode 
-        Call Variable_lib.SetTrig(1)                            ' set the auto bus mode 
+        Call Variable_lib.SetContinuous(Variable.CONTINUOUS._ON)
+        Call Variable_lib.SetTrig(Variable._TRIG.EXT)
 
         Call Me.InitPara()
         Call Me.UpdateLabel()
@@ -372,8 +372,8 @@ Public Class Form_MEAS_Sweep
         Call Variable_lib.GetMeasVal()
         ret = Variable.meas_val
 
-        Call Variable_lib.SetTrig(1)                        ' set the bus setting for measurement
-        Call Variable_lib.SetContinuous(1)
+        Call Variable_lib.SetTrig(Variable._TRIG.EXT)                        ' set the bus setting for measurement
+        Call Variable_lib.SetContinuous(Variable.CONTINUOUS._ON)
 
         Call Variable_lib.SetMeasVal(1)
         ' ZView time is measured from the start of this run, not the whole sweep. It is rounded up
@@ -729,7 +729,7 @@ Public Class Form_MEAS_Sweep
     End Sub
 
     Private Sub Form_MEAS_Sweep_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Runs on every close, including Cancel, after the trigger was forced to 1 at load and in
+        ' Runs on every close, including Cancel, after the trigger was forced to EXT at load and in
         ' each run. A run in progress stops as with Stop, so no later run forces it again.
         flag_meascheck = False
         Variable_lib.TmrStop()

@@ -96,7 +96,7 @@ Public Class Form_MEAS_SweepPoint
         Else
             Str_LIST = ""
             Select Case Me.Cbx_MEAS_sweep_scale.SelectedIndex
-                Case 1
+                Case LOG_LIN.LINEAR
                     ' Points are equally spaced. For example, 10 to 100 with 4 points gives a step
                     ' of 30 and the points 10, 40, 70, 100. A STOP below START gives a negative
                     ' step and a descending list.
@@ -109,7 +109,7 @@ Public Class Form_MEAS_SweepPoint
                         End If
                         Str_LIST = Str_LIST + StrTmp_Applied
                     Next
-                Case 0
+                Case LOG_LIN.LOG
                     ' Points are equally spaced in ratio. For example, 1 to 1000 with 4 points
                     ' gives 1, 10, 100, 1000. Math.Log needs both limits above zero: zero gives
                     ' negative infinity and a negative value gives NaN.

@@ -200,16 +200,8 @@ Public Class Form_MEAS_Sweep
     End Sub
     '
     Private Function GetStartDelay() As Integer
-        Dim SDstr As String
-        Dim flag_chk As Boolean
-        Dim rtn As Integer
-
-        rtn = 0
         ' Relies on InitSource having selected an item. The conversion flag is not checked.
-        SDstr = Me.Cbx_MEAS_startdelay.SelectedItem.ToString()
-        flag_chk = False
-        rtn = Functions.StringToInteger(SDstr, flag_chk)
-        Return rtn
+        Return Functions.StringToInteger(Me.Cbx_MEAS_startdelay.SelectedItem.ToString())
 
     End Function
     '

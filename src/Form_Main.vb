@@ -356,8 +356,7 @@ Public Class Form_Main
         Dim rcvpos As Integer = -1
         Dim buff As String
         Dim sw As New Stopwatch
-        Dim sepword As String = vbLf
-        Dim sepchars As Char() = sepword.ToCharArray()
+        Dim sepchars As Char() = vbLf.ToCharArray()
         Dim timeoutcnt As Integer = 100
 
         result_flag = SendData(snddata)             'データ送信
@@ -443,8 +442,7 @@ Public Class Form_Main
         Dim rcvpos As Integer = -1
         Dim buff As String
         Dim sw As New Stopwatch
-        Dim sepword As String = vbLf
-        Dim sepchars As Char() = sepword.ToCharArray()
+        Dim sepchars As Char() = vbLf.ToCharArray()
 
         result_flag = Test_SendData(snddata)             'データ送信
         If result_flag = True Then
@@ -538,9 +536,7 @@ Public Class Form_Main
     '* 機能説明           :
     '*******************************************************************************************************************
     Private Function RS_Close() As Boolean
-        Dim result_flag As Boolean = False
-        result_flag = SerialPort.SerialPort_Close()
-        Return result_flag
+        Return SerialPort.SerialPort_Close()
     End Function
 
     '*******************************************************************************************************************
@@ -602,9 +598,7 @@ Public Class Form_Main
     '* 機能説明           :
     '*******************************************************************************************************************
     Private Function USB_Close() As Boolean
-        Dim result_flag As Boolean = False
-        result_flag = SerialPort.SerialPort_Close()
-        Return result_flag
+        Return SerialPort.SerialPort_Close()
     End Function
 
     '*******************************************************************************************************************
@@ -633,10 +627,8 @@ Public Class Form_Main
     '* 機能説明           : 
     '*******************************************************************************************************************
     Private Function LAN_Open() As Boolean
-        Dim result_flag As Boolean = False
         ' The port is passed as the raw text of the box.
-        result_flag = LAN.LANPort_Open(Tbx_LAN_address.Text, Tbx_LAN_port.Text)
-        Return result_flag
+        Return LAN.LANPort_Open(Tbx_LAN_address.Text, Tbx_LAN_port.Text)
     End Function
 
     '*******************************************************************************************************************
@@ -647,9 +639,7 @@ Public Class Form_Main
     '* 機能説明           :
     '*******************************************************************************************************************
     Private Function LAN_Close() As Boolean
-        Dim result_flag As Boolean = False
-        result_flag = LAN.LANPort_Close()
-        Return result_flag
+        Return LAN.LANPort_Close()
     End Function
 
     '*******************************************************************************************************************
@@ -660,9 +650,7 @@ Public Class Form_Main
     '* 機能説明           :
     '*******************************************************************************************************************
     Private Function LAN_SendData(ByVal snddata As String) As Boolean
-        Dim result_flag As Boolean = False
-        result_flag = LAN.LANPort_SendData(snddata)
-        Return result_flag
+        Return LAN.LANPort_SendData(snddata)
     End Function
 
     '*******************************************************************************************************************
@@ -674,9 +662,7 @@ Public Class Form_Main
     '*******************************************************************************************************************
 
     Private Function LAN_ReceiveData(ByRef rcvdata As String) As Boolean      '受信
-        Dim result_flag As Boolean = False
-        result_flag = LAN.LANPort_ReceiveData(rcvdata)
-        Return result_flag
+        Return LAN.LANPort_ReceiveData(rcvdata)
     End Function
 
     '*******************************************************************************************************************
@@ -1003,7 +989,7 @@ Public Class Form_Main
             ' Manuals are looked up in a Manuals folder beside the executable.
             appliPath = IO.Path.GetDirectoryName(Application.ExecutablePath)
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Exit Sub
         End Try
 
@@ -1026,7 +1012,7 @@ Public Class Form_Main
                 ' missing file or viewer ends in the message below.
                 objProc = Process.Start(usrManualPath)           '指定したファイルを開く
             Catch ex As Exception
-                MsgBox(ex.Message.ToString)           'エラー発生時に表示
+                MsgBox(ex.Message)           'エラー発生時に表示
             End Try
         End If
     End Sub

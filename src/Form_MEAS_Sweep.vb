@@ -348,7 +348,7 @@ Public Class Form_MEAS_Sweep
         Dim k As Integer
         Dim outputstr As String
         Dim flag_chk As Boolean
-        Dim ret As Integer
+        Dim meas_val_bk As Integer
 
         Dim sw As Stopwatch = New Stopwatch()
         Dim elapsed_time As Double
@@ -362,7 +362,7 @@ Public Class Form_MEAS_Sweep
         ' get measure time count
 
         Call Variable_lib.GetMeasVal()
-        ret = Variable.meas_val
+        meas_val_bk = Variable.meas_val
 
         Call Variable_lib.SetTrig(Variable._TRIG.EXT)                        ' set the bus setting for measurement
         Call Variable_lib.SetContinuous(Variable.CONTINUOUS._ON)
@@ -450,7 +450,7 @@ Public Class Form_MEAS_Sweep
 
         Next
         sw.Stop()
-        Call Variable_lib.SetMeasVal(ret)
+        Call Variable_lib.SetMeasVal(meas_val_bk)
 
         TrgMeas = rtn
 

@@ -695,16 +695,16 @@ Public Class Form_Main
         slist_pnp = (From v In list_pnp Order By v.Key).ToList
         slist_pnp2 = (From v As KeyValuePair(Of String, Integer) In list_pnp2 Order By v.Key).ToList
 
-        Dim chrlist_pnp As Integer = slist_pnp.Count
-        Dim chrlist_pnp2 As Integer = slist_pnp2.Count
+        Dim count_pnp As Integer = slist_pnp.Count
+        Dim count_pnp2 As Integer = slist_pnp2.Count
 
         ' Even with no serial port, the speed combo gets index 0, so its Text is never empty.
-        If chrlist_pnp = 0 Then              '接続可能なRS232Cが無い
+        If count_pnp = 0 Then              '接続可能なRS232Cが無い
             Cbx_RS_speed.SelectedIndex = 0
             Rbtn_RS.Enabled = False
             Cbx_RS_port.Enabled = False
             Cbx_RS_speed.Enabled = False
-            chrlist_pnp = 0
+            count_pnp = 0
         Else
             For Each d In slist_pnp
                 Cbx_RS_port.Items.Add(d.Key)
@@ -714,7 +714,7 @@ Public Class Form_Main
             Cbx_RS_speed.Enabled = True
         End If
 
-        If chrlist_pnp2 = 0 Then              '接続可能なUSBが無い
+        If count_pnp2 = 0 Then              '接続可能なUSBが無い
             Rbtn_USB.Enabled = False
             Cbx_USB_port.Enabled = False
         Else
@@ -738,14 +738,14 @@ Public Class Form_Main
 
         Cbx_RS_speed.SelectedIndex = speedport
         ' SelectedIndex is set only on a non-empty list, because index 0 on an empty combo throws.
-        If chrlist_pnp > 0 Then
+        If count_pnp > 0 Then
             Cbx_RS_port.SelectedIndex = nameport
         End If
 
         nameport = Cbx_USB_port.FindStringExact(My.Settings.NameCom)            'comName
         If nameport < 0 Then nameport = 0
 
-        If chrlist_pnp2 > 0 Then
+        If count_pnp2 > 0 Then
             Cbx_USB_port.SelectedIndex = nameport
         End If
 
@@ -796,15 +796,15 @@ Public Class Form_Main
         slist_pnp = (From v In list_pnp Order By v.Key).ToList
         slist_pnp2 = (From v As KeyValuePair(Of String, Integer) In list_pnp2 Order By v.Key).ToList
 
-        Dim chrlist_pnp As Integer = slist_pnp.Count
-        Dim chrlist_pnp2 As Integer = slist_pnp2.Count
+        Dim count_pnp As Integer = slist_pnp.Count
+        Dim count_pnp2 As Integer = slist_pnp2.Count
 
-        If chrlist_pnp = 0 Then              '接続可能なRS232Cが無い
+        If count_pnp = 0 Then              '接続可能なRS232Cが無い
             Cbx_RS_speed.SelectedIndex = 0
             Rbtn_RS.Enabled = False
             Cbx_RS_port.Enabled = False
             Cbx_RS_speed.Enabled = False
-            chrlist_pnp = 0
+            count_pnp = 0
         Else
             For Each d In slist_pnp
                 Cbx_RS_port.Items.Add(d.Key)
@@ -814,7 +814,7 @@ Public Class Form_Main
             Cbx_RS_speed.Enabled = True
         End If
 
-        If chrlist_pnp2 = 0 Then              '接続可能なUSBが無い
+        If count_pnp2 = 0 Then              '接続可能なUSBが無い
             Rbtn_USB.Enabled = False
             Cbx_USB_port.Enabled = False
         Else
@@ -836,14 +836,14 @@ Public Class Form_Main
         If speedport < 0 Or speedport > 2 Then speedport = 0
 
         Cbx_RS_speed.SelectedIndex = speedport
-        If chrlist_pnp > 0 Then
+        If count_pnp > 0 Then
             Cbx_RS_port.SelectedIndex = nameport
         End If
 
         nameport = Cbx_USB_port.FindStringExact(My.Settings.NameCom)
         If nameport < 0 Then nameport = 0
 
-        If chrlist_pnp2 > 0 Then
+        If count_pnp2 > 0 Then
             Cbx_USB_port.SelectedIndex = nameport
         End If
 

@@ -229,7 +229,6 @@ Public Class Form_MEAS_ReturnKey
                 MaxLineNumber = &H100000
             ElseIf Rbtn_MEAS_csv.Checked = True Then
                 MaxLineNumber = 0
-            Else
             End If
         End If
     End Sub

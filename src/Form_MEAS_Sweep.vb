@@ -648,7 +648,6 @@ Public Class Form_MEAS_Sweep
         Me.Gbx_MEAS_output.Enabled = True
         Me.Gbx_MEAS_sweeppoint.Enabled = True
         Me.Btn_MEAS_measstart.Enabled = True
-        Me.Btn_MEAS_measstart.Enabled = True
         Me.Btn_MEAS_measstop.Enabled = False
         Me.Btn_MEAS_meascancel.Enabled = True
     End Sub
@@ -661,7 +660,6 @@ Public Class Form_MEAS_Sweep
         Me.Gbx_MEAS_source.Enabled = False
         Me.Gbx_MEAS_output.Enabled = False
         Me.Gbx_MEAS_sweeppoint.Enabled = False
-        Me.Btn_MEAS_measstart.Enabled = False
         Me.Btn_MEAS_measstart.Enabled = False
         Me.Btn_MEAS_measstop.Enabled = True
         Me.Btn_MEAS_meascancel.Enabled = False

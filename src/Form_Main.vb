@@ -704,7 +704,6 @@ Public Class Form_Main
             Rbtn_RS.Enabled = False
             Cbx_RS_port.Enabled = False
             Cbx_RS_speed.Enabled = False
-            count_pnp = 0
         Else
             For Each d In slist_pnp
                 Cbx_RS_port.Items.Add(d.Key)
@@ -804,7 +803,6 @@ Public Class Form_Main
             Rbtn_RS.Enabled = False
             Cbx_RS_port.Enabled = False
             Cbx_RS_speed.Enabled = False
-            count_pnp = 0
         Else
             For Each d In slist_pnp
                 Cbx_RS_port.Items.Add(d.Key)

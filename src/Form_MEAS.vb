@@ -63,7 +63,7 @@ Public Class Form_MEAS
             SetHeader(_OFF)
             If dataout_enable = 1 Then SetDataout(_OFF)   'dataoutがONの場合はOFFにする
             SyncMEASset()
-            SetMeasVal(1) '測定モードをSinglParam
+            SetMeasVal(1) '測定モードをSingleParam
             ' Offline defaults keep the label lookups below inside their arrays.
             If connect_instrument = False Then
                 func = _FUNCTION.RXVT

@@ -3,7 +3,7 @@ Public Class Form_MEAS_Sweep
     ''' Holds the trigger setting read at load; FormClosing writes it back, so this window's trigger
     ''' changes do not outlive it.
     ''' </summary>
-    Dim trigger As Integer                                     ' store the inital trigger state 
+    Dim trigger As Integer                                     ' store the initial trigger state 
     ''' <summary>
     ''' Set True just before the start delay and cleared by Stop or by any failure; every wait and
     ''' loop step checks it afterwards.
@@ -144,7 +144,7 @@ Public Class Form_MEAS_Sweep
         Me.Lbl_MEAS_meascounts.Text = "0"
 
         flag_meascheck = False
-        ' ZView output switches to MEAS_RV before the MEAS_V check below, so ZView takes the
+        ' ZView output switches to RXVT before the VT check below, so ZView takes the
         ' function from this line, not from the current setting.
         Call Form_MEAS.Init_MEAS()
         If Me.Rbtn_MEAS_zview.Checked = True Then

@@ -96,16 +96,16 @@ Public Class Form_Accur
     Private Function GetParaStr(ByVal indexCbx As Integer) As String()
         Dim ret(1) As String
         Select Case indexCbx
-            Case 0 'R-X
+            Case ACCUR_PARAMETER.R_X
                 ret(0) = "R"
                 ret(1) = "X"
-            Case 1 'Z-θ
+            Case ACCUR_PARAMETER.Z_PH
                 ret(0) = "Z"
                 ret(1) = ChrW(&H3B8)    'θ
-            Case 2 'Vrms
+            Case ACCUR_PARAMETER.V
                 ret(0) = "V"
                 ret(1) = ""
-            Case 3 'Trace
+            Case ACCUR_PARAMETER.T
                 ret(0) = "T"
                 ret(1) = ""
             Case Else
@@ -177,16 +177,16 @@ Public Class Form_Accur
     '初期設定
     Private Sub InitSetting()
         'Model
-        Variable.Model = 0 'BT4560
+        Variable.Model = _MODEL.BT4560
         ' Set directly because the CanFocus guard keeps Cbx_Model_SelectedIndexChanged from doing
         ' it during load.
-        Cbx_Model.SelectedIndex = 0 'BT4560
+        Cbx_Model.SelectedIndex = _MODEL.BT4560
         'Trace
         Cbx_Para.Items.Clear()
         ' The items are replaced so that indices 0–3 match the R-X, Z-θ, V and T cases used in
         ' every Select Case.
         Cbx_Para.Items.AddRange(ParaCbxStr)
-        Cbx_Para.SelectedIndex = 0 'R-X
+        Cbx_Para.SelectedIndex = ACCUR_PARAMETER.R_X
         'Freq
         Lbl_Freq.Text = "FREQ (Hz)"
         ' Starts at INIT_FREQ_IM7580 and is formatted with the invariant culture, so it shows
@@ -194,7 +194,7 @@ Public Class Form_Accur
         Tbx_Freq.Text = INIT_FREQ_IM7580.ToString("F2", CultureInfo.InvariantCulture) 'Hz
 
         'Range[0:M1,1:M10,2:M100]
-        Dim arrStrings As String() = Variable_lib.GetAllRangeStr2(0)
+        Dim arrStrings As String() = Variable_lib.GetAllRangeStr2(_MODEL.BT4560)
         Cbx_Range.Items.Clear()
         ' Only the first three strings are used. Their order must match range indices 0–2 of
         ' Z_Tbl_Alpha and Z_Resolution.
@@ -203,13 +203,13 @@ Public Class Form_Accur
         Cbx_Range.Items.Add(arrStrings(2))
         Cbx_Range.SelectedIndex = 1
         'Speed[0:Fast,1:Mid,2:Slow]
-        Cbx_Speed.SelectedIndex = 1
+        Cbx_Speed.SelectedIndex = _SPEED.MED
         'Sensor
         Cbx_Sensor.Items.Clear()
         ' The items are replaced so the index equals SENSOR_TYPE (0 None, 1 Z2005). The default is
         ' Z-2005.
         Cbx_Sensor.Items.AddRange(SensorTypeStr)
-        Cbx_Sensor.SelectedIndex = 1
+        Cbx_Sensor.SelectedIndex = SENSOR_TYPE.Z2005
         'Temp
         UD_Temp.Value = INIT_TEMP
         'Meas
@@ -230,10 +230,10 @@ Public Class Form_Accur
         Dim indexTrace As Integer = Cbx_Para.SelectedIndex
 
         '温度ラベル設定
-        If (indexTrace = 3) Then
-            Lbl_Temp.Text = "INT. TEMP " & Variable_lib.GetParaUnitStr2(6) 'Temperature
+        If (indexTrace = ACCUR_PARAMETER.T) Then
+            Lbl_Temp.Text = "INT. TEMP " & Variable_lib.GetParaUnitStr2(PARAMETER.T)
         Else
-            Lbl_Temp.Text = "TEMP " & Variable_lib.GetParaUnitStr2(6) 'Temperature
+            Lbl_Temp.Text = "TEMP " & Variable_lib.GetParaUnitStr2(PARAMETER.T)
         End If
         'パラメータ名
         Lbl_Para1_Meas.Text = GetParaStr(indexTrace)(0) & " ="
@@ -243,7 +243,7 @@ Public Class Form_Accur
 
         'Function test/Trace別
         Select Case indexTrace
-            Case 0 'R-X
+            Case ACCUR_PARAMETER.R_X
                 Lbl_Freq.Visible = True
                 Tbx_Freq.Visible = True
                 Lbl_Range.Visible = True
@@ -252,14 +252,14 @@ Public Class Form_Accur
                 Cbx_Speed.Visible = True
                 Lbl_Temp.Visible = True
                 UD_Temp.Visible = True
-                Lbl_Unit1_Meas.Text = GetUnitStr(0) 'R
-                Lbl_Unit2_Meas.Text = GetUnitStr(1) 'X
+                Lbl_Unit1_Meas.Text = GetUnitStr(PARAMETER_ACCUR.R)
+                Lbl_Unit2_Meas.Text = GetUnitStr(PARAMETER_ACCUR.X)
                 Lbl_Para2_Meas.Visible = True
                 Tbx_Para2_Meas.Visible = True
                 Lbl_Unit2_Meas.Visible = True
                 Tbx_Para2_Meas.Enabled = True
-                Lbl_Unit1_Accu.Text = GetUnitStr(0) 'R
-                Lbl_Unit2_Accu.Text = GetUnitStr(1) 'X
+                Lbl_Unit1_Accu.Text = GetUnitStr(PARAMETER_ACCUR.R)
+                Lbl_Unit2_Accu.Text = GetUnitStr(PARAMETER_ACCUR.X)
                 Lbl_Para2_Accu.Visible = True
                 Tbx_Para2_Accu.Visible = True
                 Lbl_Unit2_Accu.Visible = True
@@ -267,7 +267,7 @@ Public Class Form_Accur
                 Tbx_Para2_Accu.Enabled = True
                 Lbl_Sensor.Visible = False
                 Cbx_Sensor.Visible = False
-            Case 1 'Z-θ
+            Case ACCUR_PARAMETER.Z_PH
                 Lbl_Freq.Visible = True
                 Tbx_Freq.Visible = True
                 Lbl_Range.Visible = True
@@ -276,14 +276,14 @@ Public Class Form_Accur
                 Cbx_Speed.Visible = True
                 Lbl_Temp.Visible = True
                 UD_Temp.Visible = True
-                Lbl_Unit1_Meas.Text = GetUnitStr(2) 'Z
-                Lbl_Unit2_Meas.Text = GetUnitStr(3) 'θ
+                Lbl_Unit1_Meas.Text = GetUnitStr(PARAMETER_ACCUR.Z)
+                Lbl_Unit2_Meas.Text = GetUnitStr(PARAMETER_ACCUR.PH)
                 Lbl_Para2_Meas.Visible = True
                 Tbx_Para2_Meas.Visible = True
                 Lbl_Unit2_Meas.Visible = True
                 Tbx_Para2_Meas.Enabled = True
-                Lbl_Unit1_Accu.Text = GetUnitStr(2) 'Z
-                Lbl_Unit2_Accu.Text = GetUnitStr(3) 'θ
+                Lbl_Unit1_Accu.Text = GetUnitStr(PARAMETER_ACCUR.Z)
+                Lbl_Unit2_Accu.Text = GetUnitStr(PARAMETER_ACCUR.PH)
                 Lbl_Para2_Accu.Visible = True
                 Tbx_Para2_Accu.Visible = True
                 Lbl_Unit2_Accu.Visible = True
@@ -291,7 +291,7 @@ Public Class Form_Accur
                 Tbx_Para2_Accu.Enabled = True
                 Lbl_Sensor.Visible = False
                 Cbx_Sensor.Visible = False
-            Case 2 'V
+            Case ACCUR_PARAMETER.V
                 Lbl_Freq.Visible = False
                 Tbx_Freq.Visible = False
                 Lbl_Range.Visible = False
@@ -300,14 +300,14 @@ Public Class Form_Accur
                 Cbx_Speed.Visible = True
                 Lbl_Temp.Visible = True
                 UD_Temp.Visible = True
-                Lbl_Unit1_Meas.Text = GetUnitStr(4) 'V
-                Lbl_Unit2_Meas.Text = GetUnitStr(4) 'V
+                Lbl_Unit1_Meas.Text = GetUnitStr(PARAMETER_ACCUR.V)
+                Lbl_Unit2_Meas.Text = GetUnitStr(PARAMETER_ACCUR.V)
                 Lbl_Para2_Meas.Visible = False
                 Tbx_Para2_Meas.Visible = False
                 Lbl_Unit2_Meas.Visible = False
                 Tbx_Para2_Meas.Enabled = False
-                Lbl_Unit1_Accu.Text = GetUnitStr(4) 'V
-                Lbl_Unit2_Accu.Text = GetUnitStr(4) 'V
+                Lbl_Unit1_Accu.Text = GetUnitStr(PARAMETER_ACCUR.V)
+                Lbl_Unit2_Accu.Text = GetUnitStr(PARAMETER_ACCUR.V)
                 Lbl_Para2_Accu.Visible = False
                 Tbx_Para2_Accu.Visible = False
                 Lbl_Unit2_Accu.Visible = False
@@ -315,7 +315,7 @@ Public Class Form_Accur
                 Tbx_Para2_Accu.Enabled = False
                 Lbl_Sensor.Visible = False
                 Cbx_Sensor.Visible = False
-            Case 3 'T
+            Case ACCUR_PARAMETER.T
                 Lbl_Freq.Visible = False
                 Tbx_Freq.Visible = False
                 Lbl_Range.Visible = False
@@ -324,14 +324,14 @@ Public Class Form_Accur
                 Cbx_Speed.Visible = False
                 Lbl_Temp.Visible = True
                 UD_Temp.Visible = True
-                Lbl_Unit1_Meas.Text = GetUnitStr(5) 'T
-                Lbl_Unit2_Meas.Text = GetUnitStr(5) 'T
+                Lbl_Unit1_Meas.Text = GetUnitStr(PARAMETER_ACCUR.T)
+                Lbl_Unit2_Meas.Text = GetUnitStr(PARAMETER_ACCUR.T)
                 Lbl_Para2_Meas.Visible = False
                 Tbx_Para2_Meas.Visible = False
                 Lbl_Unit2_Meas.Visible = False
                 Tbx_Para2_Meas.Enabled = False
-                Lbl_Unit1_Accu.Text = GetUnitStr(5) 'T
-                Lbl_Unit2_Accu.Text = GetUnitStr(5) 'T
+                Lbl_Unit1_Accu.Text = GetUnitStr(PARAMETER_ACCUR.T)
+                Lbl_Unit2_Accu.Text = GetUnitStr(PARAMETER_ACCUR.T)
                 Lbl_Para2_Accu.Visible = False
                 Tbx_Para2_Accu.Visible = False
                 Lbl_Unit2_Accu.Visible = False
@@ -379,7 +379,7 @@ Public Class Form_Accur
         tmpFreq = Functions.StringToDouble(Tbx_Freq.Text)
         'Function test/Change Para別
         Select Case indexPara
-            Case 0   'R-X
+            Case ACCUR_PARAMETER.R_X
                 '周波数
                 If (Variable_lib.CheckFreq(tmpFreq, Cbx_Model.SelectedIndex) = False) Then
                     MessageBox.Show(My.Resources.ErrFreq, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -400,7 +400,7 @@ Public Class Form_Accur
                     MessageBox.Show(My.Resources.ErrAccurTemp, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ret = False
                 End If
-            Case 1   'Z-θ
+            Case ACCUR_PARAMETER.Z_PH
                 '周波数
                 If (Variable_lib.CheckFreq(tmpFreq, Cbx_Model.SelectedIndex) = False) Then
                     MessageBox.Show(My.Resources.ErrFreq, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -421,7 +421,7 @@ Public Class Form_Accur
                     MessageBox.Show(My.Resources.ErrAccurTemp, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ret = False
                 End If
-            Case 2   'Vrms
+            Case ACCUR_PARAMETER.V
                 'V
                 If (Variable_lib.CheckV(g_MeasPara1, Variable.Model) = False) Then
                     MessageBox.Show(My.Resources.ErrAccurV, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -432,7 +432,7 @@ Public Class Form_Accur
                     MessageBox.Show(My.Resources.ErrAccurTemp, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ret = False
                 End If
-            Case 3   'Temperature
+            Case ACCUR_PARAMETER.T
                 ' With a Z-2005 only the sensor reading is checked. The ambient temperature is
                 ' also checked only when there is no sensor.
                 Select Case g_Sensor
@@ -522,31 +522,31 @@ Public Class Form_Accur
         End If
         'Test Para
         Select Case g_Para
-            Case 0   'R-X
+            Case ACCUR_PARAMETER.R_X
                 'Basic
-                v_Basic_Para1_Main = GetBasicAccuracy(g_MeasPara1, g_MeasPara2, 2) 'R
-                v_Basic_Para2_Main = GetBasicAccuracy(g_MeasPara2, g_MeasPara1, 3) 'X
+                v_Basic_Para1_Main = GetBasicAccuracy(g_MeasPara1, g_MeasPara2, PARAMETER.R)
+                v_Basic_Para2_Main = GetBasicAccuracy(g_MeasPara2, g_MeasPara1, PARAMETER.X)
                 'alpha
                 v_Alpha_Para1_Main = GetAlphaAccuracy(g_Range, g_Speed, VALUE_TYPE_ACCUR.IMPEDANCE)
                 'temp
                 v_Temp_Para1_Main = GetTempAccuracy(v_Basic_Para1_Main + v_Alpha_Para1_Main, g_Temp)
                 ' X also uses the R alpha, which depends only on range and speed.
                 v_Temp_Para2_Main = GetTempAccuracy(v_Basic_Para2_Main + v_Alpha_Para1_Main, g_Temp)
-            Case 1   'Z-θ
+            Case ACCUR_PARAMETER.Z_PH
                 'Basic
-                v_Basic_Para1_Main = GetBasicAccuracy(g_MeasPara1, g_MeasPara2, 1) 'Z
-                v_Basic_Para2_Main = GetBasicAccuracy(g_MeasPara2, g_MeasPara1, 5) 'θ
+                v_Basic_Para1_Main = GetBasicAccuracy(g_MeasPara1, g_MeasPara2, PARAMETER.Z)
+                v_Basic_Para2_Main = GetBasicAccuracy(g_MeasPara2, g_MeasPara1, PARAMETER.PH)
                 'temp
                 v_Temp_Para1_Main = GetTempAccuracy(v_Basic_Para1_Main, g_Temp)
                 v_Temp_Para2_Main = GetTempAccuracy(v_Basic_Para2_Main, g_Temp)
-            Case 2   'Vrms
+            Case ACCUR_PARAMETER.V
                 'Basic
-                v_Basic_Para1_Main = GetBasicAccuracy(g_MeasPara1, g_MeasPara2, 4) 'V
+                v_Basic_Para1_Main = GetBasicAccuracy(g_MeasPara1, g_MeasPara2, PARAMETER.V)
                 'temp
                 v_Temp_Para1_Main = GetTempAccuracy(g_MeasPara1, g_Temp)
-            Case 3   'Temperature
+            Case ACCUR_PARAMETER.T
                 'Basic
-                v_Basic_Para1_Main = GetBasicAccuracy(g_MeasPara1, g_MeasPara2, 6) 'T
+                v_Basic_Para1_Main = GetBasicAccuracy(g_MeasPara1, g_MeasPara2, PARAMETER.T)
                 'temp
                 v_Temp_Para1_Main = GetTempAccuracy(g_MeasPara1, g_Temp)
         End Select
@@ -573,7 +573,7 @@ Public Class Form_Accur
     Private Function GetBasicAccuracy(ByRef ParaMain As Double, ByRef ParaSub As Double, ByVal _Parameter As Integer) As Double
         Dim ret As Double = 0.0#
         Select Case g_Para
-            Case 0   'R-X
+            Case ACCUR_PARAMETER.R_X
                 'レンジ
                 Select Case g_Range
                     Case 0
@@ -592,16 +592,16 @@ Public Class Form_Accur
                     Case 2
                         ret = 0.004 * Math.Abs(ParaMain) + 0.0017 * Math.Abs(ParaSub)
                 End Select
-            Case 1   'Z-θ
+            Case ACCUR_PARAMETER.Z_PH
                 Select Case (_Parameter)
-                    Case 1 '対象パラメータはZ
+                    Case PARAMETER.Z
                         ' For Z, take 0.4 % of |Z| plus alpha weighted by |sin θ| + |cos θ|, which
                         ' lies between 1 and about 1.414. For example, Z = 10, θ = 30°, range 1
                         ' and speed 1 give 0.04 + 0.003 × 1.366 ≈ 0.0441. Speed comes from
                         ' Cbx_Speed here, not g_Speed.
                         ret = 0.004 * Math.Abs(ParaMain) + GetAlphaAccuracy(g_Range, Cbx_Speed.SelectedIndex, VALUE_TYPE_ACCUR.IMPEDANCE) _
                     * (Math.Abs(Math.Sin(Functions.ToRadian(ParaSub))) + Math.Abs(Math.Cos(Functions.ToRadian(ParaSub))))
-                    Case 5 '対象パラメータはθ
+                    Case PARAMETER.PH
                         Select Case g_Range
                             Case 0
                                 'Low Freq
@@ -620,11 +620,11 @@ Public Class Form_Accur
                                 ret = 0.1 + 57.3 * GetAlphaAccuracy(g_Range, Cbx_Speed.SelectedIndex, VALUE_TYPE_ACCUR.PH) / Math.Abs(ParaSub) * (Math.Abs(Math.Sin(Functions.ToRadian(ParaMain))) + Math.Abs(Math.Cos(Functions.ToRadian(ParaMain))))
                         End Select
                 End Select
-            Case 2   'Vrms
+            Case ACCUR_PARAMETER.V
                 ' This is 0.0035 % of the reading plus V_Tbl_Alpha counts of V_Resolution (10 µV).
                 ' For example, 4 V gives 0.00014 + 5 × 0.00001 = 0.00019 V.
                 ret = Math.Abs(ParaMain) * 0.0035 * 0.01 + V_Tbl_Alpha(CInt(g_Speed)) * V_Resolution
-            Case 3   'Temperature
+            Case ACCUR_PARAMETER.T
                 Select Case g_Sensor
 
                     Case SENSOR_TYPE.None
@@ -656,20 +656,20 @@ Public Class Form_Accur
         Dim ret As Double = 0.0#
 
         Select Case g_Para
-            Case 0   'R-X
+            Case ACCUR_PARAMETER.R_X
                 ' The table is indexed (speed, range) and scaled by that range's resolution. For
                 ' example, range 1 and speed 1 give 30 × 0.0001 = 0.003. Both indices must be 0–2.
                 ' The branch is picked by g_Para, not an argument, and V and T return 0.
                 ret = Z_Tbl_Alpha(_Speed, _Range) * Z_Resolution(_Range)
-            Case 1   'Z-θ
+            Case ACCUR_PARAMETER.Z_PH
                 Select Case (_ValueType)
                     Case VALUE_TYPE_ACCUR.IMPEDANCE '対象パラメータはZ
                         ret = Z_Tbl_Alpha(_Speed, _Range) * Z_Resolution(_Range)
                     Case VALUE_TYPE_ACCUR.PH '対象パラメータはθ
                         ret = Z_Tbl_Alpha(_Speed, _Range) * Z_Resolution(_Range)
                 End Select
-            Case 2   'Vrms
-            Case 3   'Temperature
+            Case ACCUR_PARAMETER.V
+            Case ACCUR_PARAMETER.T
         End Select
         Return ret
 
@@ -686,7 +686,7 @@ Public Class Form_Accur
         dif = GetDifTemperature(av, _Temperature)
 
         Select Case g_Para
-            Case 0   'R-X
+            Case ACCUR_PARAMETER.R_X
                 Select Case (av)
                     Case TEMP.MID
                         ret = 0.0#                  'Mid Range
@@ -698,7 +698,7 @@ Public Class Form_Accur
                     Case Else
                         ret = Error_Accur_Temp
                 End Select
-            Case 1   'Z-θ
+            Case ACCUR_PARAMETER.Z_PH
                 Select Case (av)
                     Case TEMP.MID
                         ret = 0.0#                  'Mid Range
@@ -707,7 +707,7 @@ Public Class Form_Accur
                     Case Else
                         ret = Error_Accur_Temp
                 End Select
-            Case 2   'Vrms
+            Case ACCUR_PARAMETER.V
                 Select Case (av)
                     Case TEMP.MID
                         ret = 0.0#                  'Mid Range
@@ -718,7 +718,7 @@ Public Class Form_Accur
                     Case Else
                         ret = Error_Accur_Temp
                 End Select
-            Case 3   'Temperature
+            Case ACCUR_PARAMETER.T
                 Select Case g_Sensor
 
                     Case SENSOR_TYPE.None

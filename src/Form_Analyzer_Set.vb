@@ -58,13 +58,13 @@ Public Class Form_Analyzer_Set
         ' Tab order is the sweep mode: 0 start/stop, 1 center/span, 2 start/step, 3 fixed point.
         ' Other code reads SelectedIndex as that mode number.
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 Me.Tab_ANA_sweeppoint.TabPages.Add(Me.SweepTabPageList(0))
                 Me.Tab_ANA_sweeppoint.TabPages.Add(Me.SweepTabPageList(1))
                 Me.Tab_ANA_sweeppoint.TabPages.Add(Me.SweepTabPageList(2))
                 Me.Tab_ANA_sweeppoint.TabPages.Add(Me.SweepTabPageList(3))
             ' Mode 2 drops the fixed-point page, so only tab indices 0 to 2 exist.
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 Me.Tab_ANA_sweeppoint.TabPages.Add(Me.SweepTabPageList(0))
                 Me.Tab_ANA_sweeppoint.TabPages.Add(Me.SweepTabPageList(1))
                 Me.Tab_ANA_sweeppoint.TabPages.Add(Me.SweepTabPageList(2))
@@ -74,12 +74,12 @@ Public Class Form_Analyzer_Set
 
     Private Sub InitSet()
         Me.Cbx_ANA_Source.Enabled = True
-        Me.Tab_ANA_sweeppoint.SelectedIndex = 0
+        Me.Tab_ANA_sweeppoint.SelectedIndex = _SWEEPNOMMODE.START_STOP
 
         ' Parameters 3 and 4 are hidden and disabled in both modes. In mode 2, parameters 1 and 2
         ' are also locked.
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 Me.Cbx_ANA_Parameter1.Enabled = True
                 Me.Cbx_ANA_Parameter2.Enabled = True
                 Me.Lbl_ANA_Para3.Visible = False
@@ -88,7 +88,7 @@ Public Class Form_Analyzer_Set
                 Me.Lbl_ANA_Para4.Visible = False
                 Me.Cbx_ANA_Parameter4.Visible = False
                 Me.Cbx_ANA_Parameter4.Enabled = False
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 Me.Cbx_ANA_Parameter1.Enabled = False
                 Me.Cbx_ANA_Parameter2.Enabled = False
                 Me.Lbl_ANA_Para3.Visible = False
@@ -102,7 +102,7 @@ Public Class Form_Analyzer_Set
         ' These visibility rules must match what the OK button saves. Speed Z and the current
         ' range are skipped for func 4. Speed V is saved only for func 0, 2 and 4.
         Select Case Variable.func
-            Case 0  'Zθ
+            Case _FUNCTION.RXVT
                 Me.Lbl_ANA_RANGE.Visible = True
                 Me.Cbx_ANA_RANGE.Visible = True
                 Me.Lbl_ANA_RANGE_V.Visible = True
@@ -113,7 +113,7 @@ Public Class Form_Analyzer_Set
                 Me.Cbx_ANA_SPEED_V.Visible = True
                 Me.Lbl_ANA_SPEED_Z.Visible = True
                 Me.Cbx_ANA_SPEED_Z.Visible = True
-            Case 1  'Y
+            Case _FUNCTION.RXT
                 Me.Lbl_ANA_RANGE.Visible = True
                 Me.Cbx_ANA_RANGE.Visible = True
                 Me.Lbl_ANA_RANGE_V.Visible = False
@@ -124,7 +124,7 @@ Public Class Form_Analyzer_Set
                 Me.Cbx_ANA_SPEED_V.Visible = False
                 Me.Lbl_ANA_SPEED_Z.Visible = True
                 Me.Cbx_ANA_SPEED_Z.Visible = True
-            Case 2  'DCR
+            Case _FUNCTION.ZPVT
                 Me.Lbl_ANA_RANGE.Visible = True
                 Me.Cbx_ANA_RANGE.Visible = True
                 Me.Lbl_ANA_RANGE_V.Visible = True
@@ -135,7 +135,7 @@ Public Class Form_Analyzer_Set
                 Me.Cbx_ANA_SPEED_V.Visible = True
                 Me.Lbl_ANA_SPEED_Z.Visible = True
                 Me.Cbx_ANA_SPEED_Z.Visible = True
-            Case 3  'Cs:Rs
+            Case _FUNCTION.ZPT
                 Me.Lbl_ANA_RANGE.Visible = True
                 Me.Cbx_ANA_RANGE.Visible = True
                 Me.Lbl_ANA_RANGE_V.Visible = False
@@ -146,7 +146,7 @@ Public Class Form_Analyzer_Set
                 Me.Cbx_ANA_SPEED_V.Visible = False
                 Me.Lbl_ANA_SPEED_Z.Visible = True
                 Me.Cbx_ANA_SPEED_Z.Visible = True
-            Case 4  'V
+            Case _FUNCTION.VT
                 Me.Lbl_ANA_RANGE.Visible = False
                 Me.Cbx_ANA_RANGE.Visible = False
                 Me.Lbl_ANA_RANGE_V.Visible = True
@@ -206,25 +206,25 @@ Public Class Form_Analyzer_Set
         ' The current-range choices and the single fixed voltage entry depend on range_mode. Only
         ' modes 4 and 5 offer the full voltage range list, and InitRange and the OK button treat
         ' those two modes the same way.
-        If (Variable.range_mode = 0 OrElse Variable.range_mode = 1) Then
+        If (Variable.range_mode = _RANGE_MODE.NORMAL OrElse Variable.range_mode = _RANGE_MODE.STD_LAN) Then
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(0))
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(1))
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(2))
             Me.Cbx_ANA_RANGE_V.Items.Add("5V")
-        ElseIf (Variable.range_mode = 2) Then
+        ElseIf (Variable.range_mode = _RANGE_MODE.SP_10V) Then
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(3))
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(4))
             Me.Cbx_ANA_RANGE_V.Items.Add("10V")
-        ElseIf (Variable.range_mode = 3) Then
+        ElseIf (Variable.range_mode = _RANGE_MODE.SP_20V) Then
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(3))
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(4))
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(5))
             Me.Cbx_ANA_RANGE_V.Items.Add("20V")
-        ElseIf (Variable.range_mode = 4) Then
+        ElseIf (Variable.range_mode = _RANGE_MODE.SP_100V) Then
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(4))
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(5))
             Me.Cbx_ANA_RANGE_V.Items.AddRange(Variable.rangeVStr)
-        ElseIf (Variable.range_mode = 5) Then
+        ElseIf (Variable.range_mode = _RANGE_MODE.SP_100V_EXTR) Then
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(4))
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(5))
             Me.Cbx_ANA_RANGE.Items.Add(ARStr(6))
@@ -264,12 +264,12 @@ Public Class Form_Analyzer_Set
     ''' </summary>
     Private Sub InitParameter()
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 Me.Cbx_ANA_Parameter1.SelectedIndex = Variable_lib.ConvParaToComboIndex(Variable.func, Variable.para(0))
                 Me.Cbx_ANA_Parameter2.SelectedIndex = Variable_lib.ConvParaToComboIndex(Variable.func, Variable.para(1))
                 Me.Cbx_ANA_Parameter3.SelectedIndex = Variable_lib.ConvParaToComboIndex(Variable.func, Variable.para(2))
                 Me.Cbx_ANA_Parameter4.SelectedIndex = Variable_lib.ConvParaToComboIndex(Variable.func, Variable.para(3))
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 Me.Cbx_ANA_Parameter1.SelectedIndex = Variable_lib.ConvParaToComboIndex(Variable.func, Variable.para(0))
                 Me.Cbx_ANA_Parameter2.SelectedIndex = Variable_lib.ConvParaToComboIndex(Variable.func, Variable.para(1))
                 Me.Cbx_ANA_Parameter3.SelectedIndex = Variable_lib.ConvParaToComboIndex(Variable.func, Variable.para(2))
@@ -344,7 +344,7 @@ Public Class Form_Analyzer_Set
         listStr_lbl = ""
         For i As Integer = 0 To listStr.Count - 1
             If i > 0 Then
-                listStr_lbl = listStr_lbl & Chr(13) & Chr(10)
+                listStr_lbl = listStr_lbl & vbCrLf
             End If
             listStr_lbl = listStr_lbl & listStr(i)
         Next
@@ -361,7 +361,7 @@ Public Class Form_Analyzer_Set
         Me.Cbx_ANA_RANGE.Enabled = True
         ' The voltage range combo is active only in range modes 4 and 5. In every other mode it is
         ' pinned to its single entry.
-        If Variable.range_mode = 4 Or Variable.range_mode = 5 Then
+        If Variable.range_mode = _RANGE_MODE.SP_100V Or Variable.range_mode = _RANGE_MODE.SP_100V_EXTR Then
             Me.Cbx_ANA_RANGE_V.SelectedIndex = Variable.vrange
             Me.Cbx_ANA_RANGE_V.Enabled = True
         Else
@@ -439,7 +439,7 @@ Public Class Form_Analyzer_Set
         iSweepTab = Me.Tab_ANA_sweeppoint.SelectedIndex
 
         Select Case iSweepTab
-            Case 0
+            Case _SWEEPNOMMODE.START_STOP
                 dVal01 = Functions.StringToDouble(Me.Tbx_ANA_point1_start.Text, bFlg1)
                 dVal02 = Functions.StringToDouble(Me.Tbx_ANA_point1_stop.Text, bFlg2)
                 ParamName01 = My.Resources.SweepStart
@@ -450,7 +450,7 @@ Public Class Form_Analyzer_Set
                     Return False
                 End If
                 bFlg = CheckSweepPoint(iSweepTab, dVal01, dVal02)
-            Case 1
+            Case _SWEEPNOMMODE.CENTER_SPAN
                 dVal03 = Functions.StringToDouble(Me.Tbx_ANA_point2_center.Text, bFlg1)
                 dVal04 = Functions.StringToDouble(Me.Tbx_ANA_point2_span.Text, bFlg2)
                 ParamName01 = My.Resources.SweepCenter
@@ -461,7 +461,7 @@ Public Class Form_Analyzer_Set
                     Return False
                 End If
                 bFlg = CheckSweepPoint(iSweepTab, dVal03, dVal04)
-            Case 2
+            Case _SWEEPNOMMODE.START_STEP
                 dVal05 = Functions.StringToDouble(Me.Tbx_ANA_point3_start.Text, bFlg1)
                 dVal06 = Functions.StringToDouble(Me.Tbx_ANA_point3_step.Text, bFlg2)
                 ParamName01 = My.Resources.SweepStart
@@ -472,7 +472,7 @@ Public Class Form_Analyzer_Set
                     Return False
                 End If
                 bFlg = CheckSweepPoint(iSweepTab, dVal05, dVal06)
-            Case 3
+            Case _SWEEPNOMMODE.INTERVAL
                 dVal07 = Functions.StringToDouble(Me.Tbx_ANA_point4_point.Text, bFlg1)
                 ' The interval control is a NumericUpDown, so its Text is parsed the same way as
                 ' the other tabs' text boxes.
@@ -562,15 +562,15 @@ Public Class Form_Analyzer_Set
         Variable_lib.SetRepeatCount(Math.Abs(Convert.ToInt32(Me.Nbx_ANA_Repeat.Value)))
         Variable_lib.SetRepeatInterval(Convert.ToInt32(Me.Tbx_ANA_INTVL.Value), Me.Cbx_ANA_Repeat_Unit.SelectedIndex)
 
-        If Variable.func <> 4 Then
+        If Variable.func <> _FUNCTION.VT Then
             'Speed Z
-            Variable_lib.SetSpeed(1, Me.Cbx_ANA_SPEED_Z.SelectedIndex)
+            Variable_lib.SetSpeed(_SPEED_PARAM.Z, Me.Cbx_ANA_SPEED_Z.SelectedIndex)
         End If
 
         'Speed V
-        If Variable.func = 0 Or Variable.func = 2 Or Variable.func = 4 Then
+        If Variable.func = _FUNCTION.RXVT Or Variable.func = _FUNCTION.ZPVT Or Variable.func = _FUNCTION.VT Then
             ' Speed index 0 is voltage and index 1 is impedance, matching the two SetSpeed calls.
-            Variable_lib.SetSpeed(0, Me.Cbx_ANA_SPEED_V.SelectedIndex)
+            Variable_lib.SetSpeed(_SPEED_PARAM.V, Me.Cbx_ANA_SPEED_V.SelectedIndex)
         End If
 
         '#################################################
@@ -600,7 +600,7 @@ Public Class Form_Analyzer_Set
         ' the number the user typed. InitSweepMeasSettingEx has already run at this point, before
         ' the frequency, sweep points and ranges are stored.
         Select Case sweeptab_mode
-            Case 0
+            Case _SWEEPNOMMODE.START_STOP
                 'Sweep Points
                 Me.Nbx_ANA_point1_num.Value = Variable.Sweep.sweep_num
                 Variable_lib.SetSweepPoint(sweeptab_mode, _
@@ -611,7 +611,7 @@ Public Class Form_Analyzer_Set
                                            Variable.TIME_UNIT.Second, _
                                            Variable.Sweep.sweep_num, _
                                            bFlg)
-            Case 1
+            Case _SWEEPNOMMODE.CENTER_SPAN
                 Me.Nbx_ANA_point2_num.Value = Variable.Sweep.sweep_num
                 Variable_lib.SetSweepPoint(sweeptab_mode, _
                                            StringToDouble(Me.Tbx_ANA_point2_center.Text, bRet), _
@@ -621,7 +621,7 @@ Public Class Form_Analyzer_Set
                                            Variable.TIME_UNIT.Second, _
                                            Variable.Sweep.sweep_num, _
                                            bFlg)
-            Case 2
+            Case _SWEEPNOMMODE.START_STEP
                 Me.Nbx_ANA_point3_num.Value = Variable.Sweep.sweep_num
                 Variable_lib.SetSweepPoint(sweeptab_mode, _
                                            StringToDouble(Me.Tbx_ANA_point3_start.Text, bRet), _
@@ -631,7 +631,7 @@ Public Class Form_Analyzer_Set
                                            Variable.TIME_UNIT.Second, _
                                            Variable.Sweep.sweep_num, _
                                            bFlg)
-            Case 3
+            Case _SWEEPNOMMODE.INTERVAL
                 Me.Nbx_ANA_point4_num.Value = Variable.Sweep.sweep_num
                 ' Only the fixed-point tab passes its own interval and time unit. The other tabs
                 ' pass a unit of seconds, and only tab 0 passes a scale.
@@ -646,19 +646,19 @@ Public Class Form_Analyzer_Set
         End Select
 
         ' The current range is not saved for func 4, whose range controls are hidden.
-        If Variable.func <> 4 Then
+        If Variable.func <> _FUNCTION.VT Then
             '測定レンジの設定
             Variable_lib.SetRange(Variable_lib.ConvertCmbIndexToRange(Me.Cbx_ANA_RANGE.SelectedIndex))
         End If
-        If Variable.range_mode = 4 Or Variable.range_mode = 5 Then
+        If Variable.range_mode = _RANGE_MODE.SP_100V Or Variable.range_mode = _RANGE_MODE.SP_100V_EXTR Then
             '測定レンジの設定
             Variable_lib.SetVRange(Me.Cbx_ANA_RANGE_V.SelectedIndex)
         End If
 
         Select Case Variable.mode_anal
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 '部分変更
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 ' In mode 1, any change among the four parameters clears the listed chart series
                 ' and rebuilds the graph, list and repeat combo. Unchanged parameters keep the
                 ' existing data.
@@ -667,11 +667,11 @@ Public Class Form_Analyzer_Set
                     Or para2_mode <> Variable.para(2) _
                     Or para3_mode <> Variable.para(3) Then
                     '初期化
-                    Form_Analyzer.Chart1.Series("Series1").Points.Clear()
-                    Form_Analyzer.Chart1.Series("Series2").Points.Clear()
-                    Form_Analyzer.Chart1.Series("Series3").Points.Clear()
-                    Form_Analyzer.Chart1.Series("Series4").Points.Clear()
-                    Form_Analyzer.Chart1.Series("Series7").Points.Clear()
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA1).Points.Clear()
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA2).Points.Clear()
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA3).Points.Clear()
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA4).Points.Clear()
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_COLE2PLOT).Points.Clear()
                     Form_Analyzer.UpdateGraphset()
                     Form_Analyzer.InitList()
                     Form_Analyzer.InitRepeatCombo()
@@ -723,17 +723,17 @@ Public Class Form_Analyzer_Set
         Dim strMsg As String = ""
 
         Select Case SweepMode
-            Case 0
-                bVal1 = Variable_lib.CheckFreq(val1, 0)
-                bVal2 = Variable_lib.CheckFreq(val2, 0)
+            Case _SWEEPNOMMODE.START_STOP
+                bVal1 = Variable_lib.CheckFreq(val1, _MODEL.BT4560)
+                bVal2 = Variable_lib.CheckFreq(val2, _MODEL.BT4560)
                 If bVal1 = False Then
                     list.Add(String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepStart))
                 End If
                 If bVal2 = False Then
                     list.Add(String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepEnd))
                 End If
-            Case 1
-                bVal1 = Variable_lib.CheckFreq(val1, 0)
+            Case _SWEEPNOMMODE.CENTER_SPAN
+                bVal1 = Variable_lib.CheckFreq(val1, _MODEL.BT4560)
                 bVal2 = ((0.02 <= val2) And (val2 <= 10000.0))
                 If bVal1 = False Or bVal2 = False Then
                     If bVal1 = False Then
@@ -743,9 +743,9 @@ Public Class Form_Analyzer_Set
                         list.Add(String.Format(My.Resources.ErrAnySetting, My.Resources.SweepSpan))
                     End If
                 End If
-            Case 2
-                bVal1 = Variable_lib.CheckFreq(val1, 0)
-                bVal2 = Variable_lib.CheckStepFreq(val2, 0)
+            Case _SWEEPNOMMODE.START_STEP
+                bVal1 = Variable_lib.CheckFreq(val1, _MODEL.BT4560)
+                bVal2 = Variable_lib.CheckStepFreq(val2, _MODEL.BT4560)
                 If bVal1 = False Or bVal2 = False Then
                     If bVal1 = False Then
                         list.Add(String.Format(My.Resources.InvalidSweepPoint, My.Resources.SweepStart))
@@ -754,8 +754,8 @@ Public Class Form_Analyzer_Set
                         list.Add(String.Format(My.Resources.ErrAnySetting, My.Resources.SweepStep))
                     End If
                 End If
-            Case 3
-                bVal1 = Variable_lib.CheckFreq(val1, 0)
+            Case _SWEEPNOMMODE.INTERVAL
+                bVal1 = Variable_lib.CheckFreq(val1, _MODEL.BT4560)
                 bVal2 = ((0.0 <= val2) And (val2 < 2147483647.0))
                 If bVal1 = False Or bVal2 = False Then
                     If bVal1 = False Then
@@ -884,7 +884,7 @@ Public Class Form_Analyzer_Set
             listStr_lbl = ""
             For i As Integer = 0 To listStr.Count - 1
                 If i > 0 Then
-                    listStr_lbl = listStr_lbl & Chr(13) & Chr(10)
+                    listStr_lbl = listStr_lbl & vbCrLf
                 End If
                 listStr_lbl = listStr_lbl & listStr(i)
             Next
@@ -948,7 +948,7 @@ Public Class Form_Analyzer_Set
         Try
             log_flg = False
             Select Case Me.Tab_ANA_sweeppoint.SelectedIndex
-                Case 0
+                Case _SWEEPNOMMODE.START_STOP
                     'point1 [1]start,[2]stop
                     val1 = StringToDouble(Me.Tbx_ANA_point1_start.Text, bVal1)
                     val2 = StringToDouble(Me.Tbx_ANA_point1_stop.Text, bVal2)
@@ -959,13 +959,13 @@ Public Class Form_Analyzer_Set
                     count = Me.Nbx_ANA_point1_num.Value
 
                     Select Case Me.Cbx_ANA_point1_scale.SelectedIndex
-                        Case 1  'Lin
+                        Case LOG_LIN.LINEAR
                             start = val1
                             stopp = val2
                             ' Linear steps are evenly spaced. For example, start 10, stop 100 with
                             ' 10 points gives step 10: 10, 20, up to 100.
                             step1 = (stopp - start) / (count - 1)
-                        Case 0  'Log
+                        Case LOG_LIN.LOG
                             start = val1
                             stopp = val2
                             log_start = Math.Log(start)
@@ -975,7 +975,7 @@ Public Class Form_Analyzer_Set
                             log_step = (log_stopp - log_start) / (count - 1)
                             log_flg = True
                     End Select
-                Case 1
+                Case _SWEEPNOMMODE.CENTER_SPAN
                     'point2 [1]Center,[2]Span
                     val1 = StringToDouble(Me.Tbx_ANA_point2_center.Text, bVal1)
                     val2 = StringToDouble(Me.Tbx_ANA_point2_span.Text, bVal2)
@@ -987,7 +987,7 @@ Public Class Form_Analyzer_Set
                     start = val1 + (val2 / 2)
                     stopp = val1 - (val2 / 2)
                     step1 = -(val2 / (count - 1))
-                Case 2
+                Case _SWEEPNOMMODE.START_STEP
                     'point3 [1]Start,[2]Step
                     val1 = StringToDouble(Me.Tbx_ANA_point3_start.Text, bVal1)
                     val2 = StringToDouble(Me.Tbx_ANA_point3_step.Text, bVal2)
@@ -998,7 +998,7 @@ Public Class Form_Analyzer_Set
                     ' For example, start 10, step 5 with 4 points gives 10, 15, 20, 25.
                     stopp = start + (val2 * (count - 1))
                     step1 = val2
-                Case 3
+                Case _SWEEPNOMMODE.INTERVAL
                     'point4 [1]Point,[2]Interval
                     val1 = StringToDouble(Me.Tbx_ANA_point4_point.Text, bVal1)
                     val2 = StringToDouble(Me.Tbx_ANA_point4_interval.Text, bVal2)
@@ -1054,7 +1054,7 @@ Public Class Form_Analyzer_Set
                         For i = 0 To count - 1
                             d = SetValueStep(Math.Exp(log_start + (log_step * i)))
                             If i > 0 Then
-                                ltStr = ltStr & Chr(13) & Chr(10)
+                                ltStr = ltStr & vbCrLf
                             End If
                             ltStr = ltStr & d
                         Next
@@ -1062,7 +1062,7 @@ Public Class Form_Analyzer_Set
                         For i = 0 To count - 1
                             d = SetValueStep(start + (step1 * i))
                             If i > 0 Then
-                                ltStr = ltStr & Chr(13) & Chr(10)
+                                ltStr = ltStr & vbCrLf
                             End If
                             ltStr = ltStr & d
                         Next

@@ -35,7 +35,7 @@ Public Class Form_Analyzer_Graph
     Public Function GetParaStr(ByVal index As Integer, ByVal md As Integer) As String
         Dim str As String = ""
         Select Case md
-            Case 1  ' 解析画面表示モード=「アドミタンス」
+            Case _MODE_ANALYZE.PARAMETER  ' 解析画面表示モード=「アドミタンス」
                 '*************************************
                 ' パラメータ名称
                 If index < 2 Then
@@ -49,7 +49,7 @@ Public Class Form_Analyzer_Graph
                             str = paraStr_En(index)
                     End Select
                 End If
-            Case 2  'Cole-Cole Plotグラフ
+            Case _MODE_ANALYZE.COLE2PLOT
                 If index < 1 Then
                     '*************************************
                     ' パラメータ名称
@@ -126,13 +126,13 @@ Public Class Form_Analyzer_Graph
                 ' グラフプロパティから、パラメータの描画状況、
                 ' 表示色、グリッド表示の状態を読み取る
                 ' setting[0] : param1
-                gParaOld.view1 = If(Form_Analyzer.disp_para(0), _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
-                gParaOld.col1 = Form_Analyzer.Chart1.Series("Series1").Color
-                gParaOld.grid1 = If(Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY.MajorGrid.Enabled, _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
+                gParaOld.view1 = If(Form_Analyzer.disp_para(_GRAPH_PARA.PARA1), _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
+                gParaOld.col1 = Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA1).Color
+                gParaOld.grid1 = If(Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY.MajorGrid.Enabled, _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
                 ' setting[1] : param2
-                gParaOld.view2 = If(Form_Analyzer.disp_para(1), _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
-                gParaOld.col2 = Form_Analyzer.Chart1.Series("Series2").Color
-                gParaOld.grid2 = If(Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY2.MajorGrid.Enabled, _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
+                gParaOld.view2 = If(Form_Analyzer.disp_para(_GRAPH_PARA.PARA2), _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
+                gParaOld.col2 = Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA2).Color
+                gParaOld.grid2 = If(Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY2.MajorGrid.Enabled, _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
             Case _MODE_ANALYZE.COLE2PLOT
                 ' グラフプロパティから、
                 ' 表示色、グリッド表示の状態を読み取る
@@ -140,8 +140,8 @@ Public Class Form_Analyzer_Graph
                 gParaOld.view1 = _GRAPH_DISP._ON
                 ' In Cole-Cole mode only parameter 1 is read. view2, col2 and grid2 keep whatever
                 ' a new GraphParam holds, and InitGraphSet ignores them in this mode.
-                gParaOld.col1 = Form_Analyzer.Chart1.Series("Series7").Color
-                gParaOld.grid1 = If(Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisY.MajorGrid.Enabled, _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
+                gParaOld.col1 = Form_Analyzer.Chart1.Series(Form_Analyzer.SER_COLE2PLOT).Color
+                gParaOld.grid1 = If(Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisY.MajorGrid.Enabled, _GRAPH_DISP._ON, _GRAPH_DISP._OFF)
         End Select
     End Sub
 
@@ -228,13 +228,12 @@ Public Class Form_Analyzer_Graph
 
         Select Case mode_anal
             Case _MODE_ANALYZE.PARAMETER
-                ' Admittance mode uses Series1 and Series2 on ChartArea1, and Cole-Cole mode uses
-                ' Series7 on ChartArea4. These names must match the series and areas defined in
-                ' Form_Analyzer.Chart1.
-                Form_Analyzer.Chart1.Series("Series1").Color = ColorDialog.Color
+                ' Parameter mode uses Series1 and Series2 on ChartArea1, and Cole-Cole mode uses
+                ' Series7 on ChartArea4, named by the SER_* and AREA_* constants of Form_Analyzer.
+                Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA1).Color = ColorDialog.Color
                 Btn_ANA_Graph_y_para1_color.BackColor = ColorDialog.Color
             Case _MODE_ANALYZE.COLE2PLOT
-                Form_Analyzer.Chart1.Series("Series7").Color = ColorDialog.Color
+                Form_Analyzer.Chart1.Series(Form_Analyzer.SER_COLE2PLOT).Color = ColorDialog.Color
                 Btn_ANA_Graph_y_para1_color.BackColor = ColorDialog.Color
         End Select
 
@@ -249,20 +248,20 @@ Public Class Form_Analyzer_Graph
         Select Case mode_anal
             Case _MODE_ANALYZE.PARAMETER
                 If Me.Cbx_ANA_Graph_y_para1_grid.SelectedIndex = _GRAPH_DISP._ON Then
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY.MajorGrid.Enabled = True
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY.MajorGrid.Enabled = True
                 Else
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY.MajorGrid.Enabled = False
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY.MajorGrid.Enabled = False
                 End If
             ' In Cole-Cole mode one grid setting drives both the X and Y major grids of
             ' ChartArea4. GetInitialGraphSet reads only AxisY, so Cancel sets both axes from the Y
             ' state.
             Case _MODE_ANALYZE.COLE2PLOT
                 If Me.Cbx_ANA_Graph_y_para1_grid.SelectedIndex = _GRAPH_DISP._ON Then
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisX.MajorGrid.Enabled = True
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisY.MajorGrid.Enabled = True
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisX.MajorGrid.Enabled = True
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisY.MajorGrid.Enabled = True
                 Else
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisX.MajorGrid.Enabled = False
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisY.MajorGrid.Enabled = False
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisX.MajorGrid.Enabled = False
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisY.MajorGrid.Enabled = False
                 End If
         End Select
         '----------------------------------------------------------------------------
@@ -290,7 +289,7 @@ Public Class Form_Analyzer_Graph
     Private Sub Btn_ANA_Graph_y_para2_color_Click(sender As Object, e As EventArgs) Handles Btn_ANA_Graph_y_para2_color.Click
         ColorDialog.AllowFullOpen = True
         If ColorDialog.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
-        Form_Analyzer.Chart1.Series("Series2").Color = ColorDialog.Color
+        Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA2).Color = ColorDialog.Color
         Btn_ANA_Graph_y_para2_color.BackColor = ColorDialog.Color
         '----------------------------------------------------------------------------
         ' グラフの再描画
@@ -300,9 +299,9 @@ Public Class Form_Analyzer_Graph
     Private Sub Cbx_ANA_Graph_y_para2_grid_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbx_ANA_Graph_y_para2_grid.SelectedIndexChanged
         If Me.Cbx_ANA_Graph_y_para2_grid.CanFocus = False Then Exit Sub
         If Me.Cbx_ANA_Graph_y_para2_grid.SelectedIndex = _GRAPH_DISP._ON Then
-            Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY2.MajorGrid.Enabled = True
+            Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY2.MajorGrid.Enabled = True
         Else
-            Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY2.MajorGrid.Enabled = False
+            Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY2.MajorGrid.Enabled = False
         End If
         '----------------------------------------------------------------------------
         ' グラフの再描画
@@ -329,30 +328,30 @@ Public Class Form_Analyzer_Graph
                     Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = If(gParaDefault.view1 = _GRAPH_DISP._ON, True, False)
                 End If
                 If (Btn_ANA_Graph_y_para1_color.Enabled And Btn_ANA_Graph_y_para1_color.Visible) Then
-                    Form_Analyzer.Chart1.Series("Series1").Color = gParaDefault.col1
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA1).Color = gParaDefault.col1
                 End If
                 If (Cbx_ANA_Graph_y_para1_grid.Enabled And Cbx_ANA_Graph_y_para1_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY.MajorGrid.Enabled = If(gParaDefault.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY.MajorGrid.Enabled = If(gParaDefault.grid1 = _GRAPH_DISP._ON, True, False)
                 End If
                 If (Cbx_ANA_Graph_y_para2_view.Enabled And Cbx_ANA_Graph_y_para2_view.Visible) Then
                     Form_Analyzer.disp_para(_GRAPH_PARA.PARA2) = If(gParaDefault.view2 = _GRAPH_DISP._ON, True, False)
                 End If
                 If (Btn_ANA_Graph_y_para2_color.Enabled And Btn_ANA_Graph_y_para2_color.Visible) Then
-                    Form_Analyzer.Chart1.Series("Series2").Color = gParaDefault.col2
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA2).Color = gParaDefault.col2
                 End If
                 If (Cbx_ANA_Graph_y_para2_grid.Enabled And Cbx_ANA_Graph_y_para2_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY2.MajorGrid.Enabled = If(gParaDefault.grid2 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY2.MajorGrid.Enabled = If(gParaDefault.grid2 = _GRAPH_DISP._ON, True, False)
                 End If
             Case _MODE_ANALYZE.COLE2PLOT
                 ' In Cole-Cole mode the first parameter is always switched back on, whatever the
                 ' stored view setting says, because its view combo is hidden there.
-                Form_Analyzer.disp_para(0) = True
+                Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = True
                 If (Btn_ANA_Graph_y_para1_color.Enabled And Btn_ANA_Graph_y_para1_color.Visible) Then
-                    Form_Analyzer.Chart1.Series("Series7").Color = gParaDefault.col1
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_COLE2PLOT).Color = gParaDefault.col1
                 End If
                 If (Cbx_ANA_Graph_y_para1_grid.Enabled And Cbx_ANA_Graph_y_para1_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisX.MajorGrid.Enabled = If(gParaDefault.grid1 = _GRAPH_DISP._ON, True, False)
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisY.MajorGrid.Enabled = If(gParaDefault.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisX.MajorGrid.Enabled = If(gParaDefault.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisY.MajorGrid.Enabled = If(gParaDefault.grid1 = _GRAPH_DISP._ON, True, False)
                 End If
         End Select
 
@@ -373,30 +372,30 @@ Public Class Form_Analyzer_Graph
                     Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = If(gParaOld.view1 = _GRAPH_DISP._ON, True, False)
                 End If
                 If (Btn_ANA_Graph_y_para1_color.Enabled And Btn_ANA_Graph_y_para1_color.Visible) Then
-                    Form_Analyzer.Chart1.Series("Series1").Color = gParaOld.col1
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA1).Color = gParaOld.col1
                 End If
                 If (Cbx_ANA_Graph_y_para1_grid.Enabled And Cbx_ANA_Graph_y_para1_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY.MajorGrid.Enabled = If(gParaOld.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY.MajorGrid.Enabled = If(gParaOld.grid1 = _GRAPH_DISP._ON, True, False)
                 End If
                 If (Cbx_ANA_Graph_y_para2_view.Enabled And Cbx_ANA_Graph_y_para2_view.Visible) Then
                     Form_Analyzer.disp_para(_GRAPH_PARA.PARA2) = If(gParaOld.view2 = _GRAPH_DISP._ON, True, False)
                 End If
                 If (Btn_ANA_Graph_y_para2_color.Enabled And Btn_ANA_Graph_y_para2_color.Visible) Then
-                    Form_Analyzer.Chart1.Series("Series2").Color = gParaOld.col2
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA2).Color = gParaOld.col2
                 End If
                 If (Cbx_ANA_Graph_y_para2_grid.Enabled And Cbx_ANA_Graph_y_para2_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea1").AxisY2.MajorGrid.Enabled = If(gParaOld.grid2 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY2.MajorGrid.Enabled = If(gParaOld.grid2 = _GRAPH_DISP._ON, True, False)
                 End If
             Case _MODE_ANALYZE.COLE2PLOT
                 ' The first parameter is forced on here for the same reason as in Reset: its view
                 ' combo is hidden in Cole-Cole mode.
-                Form_Analyzer.disp_para(0) = True
+                Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = True
                 If (Btn_ANA_Graph_y_para1_color.Enabled And Btn_ANA_Graph_y_para1_color.Visible) Then
-                    Form_Analyzer.Chart1.Series("Series7").Color = gParaOld.col1
+                    Form_Analyzer.Chart1.Series(Form_Analyzer.SER_COLE2PLOT).Color = gParaOld.col1
                 End If
                 If (Cbx_ANA_Graph_y_para1_grid.Enabled And Cbx_ANA_Graph_y_para1_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisX.MajorGrid.Enabled = If(gParaOld.grid1 = _GRAPH_DISP._ON, True, False)
-                    Form_Analyzer.Chart1.ChartAreas("ChartArea4").AxisY.MajorGrid.Enabled = If(gParaOld.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisX.MajorGrid.Enabled = If(gParaOld.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisY.MajorGrid.Enabled = If(gParaOld.grid1 = _GRAPH_DISP._ON, True, False)
                 End If
         End Select
 

@@ -490,7 +490,6 @@ Public Class Form_Accur
     Private Sub Btn_Calc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Calc.Click
 
         Dim tmpFreq As Double
-        Dim tmpRet As Boolean
         Dim v_Para1_Main As Double = 0.0#
         Dim v_Para2_Main As Double = 0.0#
         Dim v_Basic_Para1_Main As Double = 0.0#
@@ -514,8 +513,7 @@ Public Class Form_Accur
         ' (g_MeasPara1, g_Range, g_Temp, g_Sensor), not the controls.
         GetSetting() '設定値の取り込み
         'Check Max/Min/Res
-        tmpRet = CheckSetting()
-        If (tmpRet = False) Then
+        If (CheckSetting() = False) Then
             ' The button was disabled above, so every exit after that point must re-enable it.
             Btn_Calc.Enabled = True
             Exit Sub
@@ -623,7 +621,7 @@ Public Class Form_Accur
             Case ACCUR_PARAMETER.V
                 ' This is 0.0035 % of the reading plus V_Tbl_Alpha counts of V_Resolution (10 µV).
                 ' For example, 4 V gives 0.00014 + 5 × 0.00001 = 0.00019 V.
-                ret = Math.Abs(ParaMain) * 0.0035 * 0.01 + V_Tbl_Alpha(CInt(g_Speed)) * V_Resolution
+                ret = Math.Abs(ParaMain) * 0.0035 * 0.01 + V_Tbl_Alpha(g_Speed) * V_Resolution
             Case ACCUR_PARAMETER.T
                 Select Case g_Sensor
 

@@ -325,22 +325,22 @@ Public Class Form_Analyzer_Graph
                 ' disabled. So a parameter group that InitFrame hid is skipped here and its chart
                 ' setting is left untouched.
                 If (Cbx_ANA_Graph_y_para1_view.Enabled And Cbx_ANA_Graph_y_para1_view.Visible) Then
-                    Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = If(gParaDefault.view1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = (gParaDefault.view1 = _GRAPH_DISP._ON)
                 End If
                 If (Btn_ANA_Graph_y_para1_color.Enabled And Btn_ANA_Graph_y_para1_color.Visible) Then
                     Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA1).Color = gParaDefault.col1
                 End If
                 If (Cbx_ANA_Graph_y_para1_grid.Enabled And Cbx_ANA_Graph_y_para1_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY.MajorGrid.Enabled = If(gParaDefault.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY.MajorGrid.Enabled = (gParaDefault.grid1 = _GRAPH_DISP._ON)
                 End If
                 If (Cbx_ANA_Graph_y_para2_view.Enabled And Cbx_ANA_Graph_y_para2_view.Visible) Then
-                    Form_Analyzer.disp_para(_GRAPH_PARA.PARA2) = If(gParaDefault.view2 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.disp_para(_GRAPH_PARA.PARA2) = (gParaDefault.view2 = _GRAPH_DISP._ON)
                 End If
                 If (Btn_ANA_Graph_y_para2_color.Enabled And Btn_ANA_Graph_y_para2_color.Visible) Then
                     Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA2).Color = gParaDefault.col2
                 End If
                 If (Cbx_ANA_Graph_y_para2_grid.Enabled And Cbx_ANA_Graph_y_para2_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY2.MajorGrid.Enabled = If(gParaDefault.grid2 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY2.MajorGrid.Enabled = (gParaDefault.grid2 = _GRAPH_DISP._ON)
                 End If
             Case _MODE_ANALYZE.COLE2PLOT
                 ' In Cole-Cole mode the first parameter is always switched back on, whatever the
@@ -350,8 +350,8 @@ Public Class Form_Analyzer_Graph
                     Form_Analyzer.Chart1.Series(Form_Analyzer.SER_COLE2PLOT).Color = gParaDefault.col1
                 End If
                 If (Cbx_ANA_Graph_y_para1_grid.Enabled And Cbx_ANA_Graph_y_para1_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisX.MajorGrid.Enabled = If(gParaDefault.grid1 = _GRAPH_DISP._ON, True, False)
-                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisY.MajorGrid.Enabled = If(gParaDefault.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisX.MajorGrid.Enabled = (gParaDefault.grid1 = _GRAPH_DISP._ON)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisY.MajorGrid.Enabled = (gParaDefault.grid1 = _GRAPH_DISP._ON)
                 End If
         End Select
 
@@ -369,22 +369,22 @@ Public Class Form_Analyzer_Graph
                 ' Like Reset, this skips any parameter whose group box InitFrame hid or disabled,
                 ' so only settings the user could have changed are restored.
                 If (Cbx_ANA_Graph_y_para1_view.Enabled And Cbx_ANA_Graph_y_para1_view.Visible) Then
-                    Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = If(gParaOld.view1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.disp_para(_GRAPH_PARA.PARA1) = (gParaOld.view1 = _GRAPH_DISP._ON)
                 End If
                 If (Btn_ANA_Graph_y_para1_color.Enabled And Btn_ANA_Graph_y_para1_color.Visible) Then
                     Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA1).Color = gParaOld.col1
                 End If
                 If (Cbx_ANA_Graph_y_para1_grid.Enabled And Cbx_ANA_Graph_y_para1_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY.MajorGrid.Enabled = If(gParaOld.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY.MajorGrid.Enabled = (gParaOld.grid1 = _GRAPH_DISP._ON)
                 End If
                 If (Cbx_ANA_Graph_y_para2_view.Enabled And Cbx_ANA_Graph_y_para2_view.Visible) Then
-                    Form_Analyzer.disp_para(_GRAPH_PARA.PARA2) = If(gParaOld.view2 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.disp_para(_GRAPH_PARA.PARA2) = (gParaOld.view2 = _GRAPH_DISP._ON)
                 End If
                 If (Btn_ANA_Graph_y_para2_color.Enabled And Btn_ANA_Graph_y_para2_color.Visible) Then
                     Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA2).Color = gParaOld.col2
                 End If
                 If (Cbx_ANA_Graph_y_para2_grid.Enabled And Cbx_ANA_Graph_y_para2_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY2.MajorGrid.Enabled = If(gParaOld.grid2 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_PARAMETER).AxisY2.MajorGrid.Enabled = (gParaOld.grid2 = _GRAPH_DISP._ON)
                 End If
             Case _MODE_ANALYZE.COLE2PLOT
                 ' The first parameter is forced on here for the same reason as in Reset: its view
@@ -394,8 +394,8 @@ Public Class Form_Analyzer_Graph
                     Form_Analyzer.Chart1.Series(Form_Analyzer.SER_COLE2PLOT).Color = gParaOld.col1
                 End If
                 If (Cbx_ANA_Graph_y_para1_grid.Enabled And Cbx_ANA_Graph_y_para1_grid.Visible) Then
-                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisX.MajorGrid.Enabled = If(gParaOld.grid1 = _GRAPH_DISP._ON, True, False)
-                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisY.MajorGrid.Enabled = If(gParaOld.grid1 = _GRAPH_DISP._ON, True, False)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisX.MajorGrid.Enabled = (gParaOld.grid1 = _GRAPH_DISP._ON)
+                    Form_Analyzer.Chart1.ChartAreas(Form_Analyzer.AREA_COLE2PLOT).AxisY.MajorGrid.Enabled = (gParaOld.grid1 = _GRAPH_DISP._ON)
                 End If
         End Select
 

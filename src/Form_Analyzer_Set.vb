@@ -37,9 +37,7 @@ Public Class Form_Analyzer_Set
         ' longer holds all four.
         If SweepTabPageList.Count = 0 Then
             For i = 0 To Me.Tab_ANA_sweeppoint.TabPages.Count - 1
-                Dim newTabpage As New TabPage
-                newTabpage = Me.Tab_ANA_sweeppoint.TabPages(i)
-                Me.SweepTabPageList.Add(newTabpage)
+                Me.SweepTabPageList.Add(Me.Tab_ANA_sweeppoint.TabPages(i))
             Next
         End If
 
@@ -405,13 +403,11 @@ Public Class Form_Analyzer_Set
     ''' Always returns True. Callers may ignore the result.
     ''' </summary>
     Private Function SetParameter() As Boolean
-        Dim bRet As Boolean = False
         Variable.para(0) = Variable_lib.ConvComboIndexToPara(Variable.func, Me.Cbx_ANA_Parameter1.SelectedIndex)
         Variable.para(1) = Variable_lib.ConvComboIndexToPara(Variable.func, Me.Cbx_ANA_Parameter2.SelectedIndex)
         Variable.para(2) = Variable_lib.ConvComboIndexToPara(Variable.func, Me.Cbx_ANA_Parameter3.SelectedIndex)
         Variable.para(3) = Variable_lib.ConvComboIndexToPara(Variable.func, Me.Cbx_ANA_Parameter4.SelectedIndex)
-        bRet = True
-        Return bRet
+        Return True
     End Function
 
     ''' <summary>
@@ -705,7 +701,7 @@ Public Class Form_Analyzer_Set
 
         If list.Count > 0 Then
             For Each item In list
-                strMsg = strMsg & item.ToString() & Environment.NewLine
+                strMsg = strMsg & item & Environment.NewLine
             Next
             Windows.Forms.MessageBox.Show(strMsg)
         End If
@@ -769,7 +765,7 @@ Public Class Form_Analyzer_Set
 
         If list.Count > 0 Then
             For Each item In list
-                strMsg = strMsg & item.ToString() & Environment.NewLine
+                strMsg = strMsg & item & Environment.NewLine
             Next
             Windows.Forms.MessageBox.Show(strMsg)
             bRet = False
@@ -828,11 +824,7 @@ Public Class Form_Analyzer_Set
     End Function
 
     Private Function SetValueStep(val As Double) As String
-        Dim strStep As String = ""
-
-        strStep = SweepPoint.SetValueStepFreq(val)
-
-        Return strStep
+        Return SweepPoint.SetValueStepFreq(val)
     End Function
 
     ''' <summary>

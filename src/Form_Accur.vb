@@ -676,16 +676,16 @@ Public Class Form_Accur
     '温度精度
     Private Function GetTempAccuracy(ByVal _dBaseVal As Double, ByVal _Temperature As Double) As Double
         Dim ret As Double = 0.0#
-        Dim av As Integer
+        Dim level As Integer
         Dim dif As Double
         ' The band comes from the ambient g_Temp passed in, even for the T trace with a Z-2005
         ' sensor.
-        av = GetTempLevel(_Temperature)
-        dif = GetDifTemperature(av, _Temperature)
+        level = GetTempLevel(_Temperature)
+        dif = GetDifTemperature(level, _Temperature)
 
         Select Case g_Para
             Case ACCUR_PARAMETER.R_X
-                Select Case (av)
+                Select Case (level)
                     Case TEMP.MID
                         ret = 0.0#                  'Mid Range
                     Case TEMP.HIGH, TEMP.LOW
@@ -697,7 +697,7 @@ Public Class Form_Accur
                         ret = Error_Accur_Temp
                 End Select
             Case ACCUR_PARAMETER.Z_PH
-                Select Case (av)
+                Select Case (level)
                     Case TEMP.MID
                         ret = 0.0#                  'Mid Range
                     Case TEMP.HIGH, TEMP.LOW
@@ -706,7 +706,7 @@ Public Class Form_Accur
                         ret = Error_Accur_Temp
                 End Select
             Case ACCUR_PARAMETER.V
-                Select Case (av)
+                Select Case (level)
                     Case TEMP.MID
                         ret = 0.0#                  'Mid Range
                     Case TEMP.HIGH, TEMP.LOW
@@ -720,7 +720,7 @@ Public Class Form_Accur
                 Select Case g_Sensor
 
                     Case SENSOR_TYPE.None
-                        Select Case (av)
+                        Select Case (level)
                             Case TEMP.MID
                                 ret = 0.0#                  'Mid Range
                             Case TEMP.HIGH, TEMP.LOW
@@ -731,7 +731,7 @@ Public Class Form_Accur
                                 ret = Error_Accur_Temp
                         End Select
                     Case SENSOR_TYPE.Z2005
-                        Select Case (av)
+                        Select Case (level)
                             Case TEMP.MID
                                 ret = 0.0#                  'Mid Range
                             Case TEMP.HIGH, TEMP.LOW

@@ -492,10 +492,10 @@ Public Class Form_Analyzer_Set
     ''' parameters changed.
     ''' </summary>
     Private Sub Btn_ANA_set_OK_Click(sender As System.Object, e As System.EventArgs) Handles Btn_ANA_set_OK.Click
-        Dim func_mode As Integer = 0
-        Dim para1_mode As Integer = 0
-        Dim para2_mode As Integer = 0
-        Dim para3_mode As Integer = 0
+        Dim prevPara1 As Integer = 0
+        Dim prevPara2 As Integer = 0
+        Dim prevPara3 As Integer = 0
+        Dim prevPara4 As Integer = 0
         Dim sweeptab_mode As Integer = Me.Tab_ANA_sweeppoint.SelectedIndex
         Dim bFlg As Boolean = False
         Dim bRet As Boolean
@@ -545,7 +545,7 @@ Public Class Form_Analyzer_Set
         '#################################################
         '初期設定パラメータの復元
         '#################################################
-        Variable_lib.GetParameter(func_mode, para1_mode, para2_mode, para3_mode)
+        Variable_lib.GetParameter(prevPara1, prevPara2, prevPara3, prevPara4)
 
         '#################################################
         'コントロール状態の取得と設定
@@ -658,10 +658,10 @@ Public Class Form_Analyzer_Set
                 ' In mode 1, any change among the four parameters clears the listed chart series
                 ' and rebuilds the graph, list and repeat combo. Unchanged parameters keep the
                 ' existing data.
-                If func_mode <> Variable.para(0) _
-                    Or para1_mode <> Variable.para(1) _
-                    Or para2_mode <> Variable.para(2) _
-                    Or para3_mode <> Variable.para(3) Then
+                If prevPara1 <> Variable.para(0) _
+                    Or prevPara2 <> Variable.para(1) _
+                    Or prevPara3 <> Variable.para(2) _
+                    Or prevPara4 <> Variable.para(3) Then
                     '初期化
                     Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA1).Points.Clear()
                     Form_Analyzer.Chart1.Series(Form_Analyzer.SER_PARA2).Points.Clear()
@@ -788,7 +788,7 @@ Public Class Form_Analyzer_Set
         InitControlEnable()
     End Sub
 
-    Private Sub Cbx_ANA_SPEED_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Cbx_ANA_SPEED_Z.SelectedIndexChanged
+    Private Sub Cbx_ANA_SPEED_Z_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Cbx_ANA_SPEED_Z.SelectedIndexChanged
         If Me.CanFocus = False Then
             Return
         End If

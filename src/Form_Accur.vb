@@ -39,16 +39,13 @@ Public Class Form_Accur
     '範囲値
     Private TempLo() As Double = New Double() {0.0#, 18.0#}
     ''' <summary>
-    ''' Evaluates to {28, 40}. 40 matches the UD_Temp maximum set in the designer.
+    ''' 40 matches the UD_Temp maximum set in the designer.
     ''' </summary>
-    Private TempHi() As Double = New Double() {(18.0 + 10.0), 28.0 + 12.0}
+    Private TempHi() As Double = New Double() {28.0#, 40.0#}
     Private TempLo_Z2005() As Double = {-10.0#, 10.0#}
     Private TempHi_Z2005() As Double = {40.0#, 60.0#}
     Private FreqLo() As Double = New Double() {0.1, 100.0#}
-    ''' <summary>
-    ''' Evaluates to {100, 1050}.
-    ''' </summary>
-    Private FreqHi() As Double = New Double() {100.0#, 1000.0# + 50.0#}
+    Private FreqHi() As Double = New Double() {100.0#, 1050.0#}
     Private RangeVal_BT4560() As Double = New Double() {1.0#, 10.0#, 100.0#} 'レンジの最大値
     Private RangeVal_BT4560S() As Double = New Double() {1.0#, 10.0#, 100.0#}
     Private RangeIndex_IM3570() As Integer = New Integer() {11, 10, 9, 8, 7, 6, 5, 4, 3, 2, 1, 0}  'レンジインデックス

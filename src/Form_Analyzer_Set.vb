@@ -885,7 +885,7 @@ Public Class Form_Analyzer_Set
             Me.Tbx_MEAS_sweeppoint_list.Text = ""
         End If
 
-        If listStr.Count > 1050 Then
+        If listStr.Count > MeasPointMax Then
             Windows.Forms.MessageBox.Show(My.Resources.ErrSetsweepnum)
             bFlg = False
             Return bFlg

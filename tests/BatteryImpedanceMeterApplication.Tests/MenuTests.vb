@@ -62,7 +62,7 @@ Public Class MenuTests
         Return Sub(f) If TypeOf f Is T Then act(DirectCast(f, T)) Else f.Close()
     End Function
 
-    ' ---- 7: Exit and Cancel keep the connection settings ----
+    ' ---- Exit and Cancel keep the connection settings ----
 
     <Fact>
     Public Sub ExitStoresTheLanConnectionAndTheNextStartRestoresIt()
@@ -116,7 +116,7 @@ Public Class MenuTests
         End Try
     End Sub
 
-    ' ---- 8: accuracy calculator ----
+    ' ---- Accuracy calculator ----
 
     <Fact>
     Public Sub AccuracyCalculatorFromTheToolMenuGivesTheRxAccuracy()
@@ -204,7 +204,7 @@ Public Class MenuTests
         Assert.True(accur.Btn_Calc.Enabled)
     End Sub
 
-    ' ---- 9: language ----
+    ' ---- Language ----
 
     <Theory>
     <InlineData("en-US", "Rbtn_Lang_ja", "ja-JP", "ja-JP", "TEMP (℃)")>
@@ -235,7 +235,7 @@ Public Class MenuTests
         Assert.Equal(tempLabel, accur.Lbl_Temp.Text)
     End Sub
 
-    ' ---- 10: CSV decimal mark and list separator ----
+    ' ---- CSV decimal mark and list separator ----
 
     <Fact>
     Public Sub OutputSettingsChangeTheMarksOfTheCsvWrittenAfter()
@@ -283,7 +283,7 @@ Public Class MenuTests
         Assert.Equal(App.ListSeparatorOption.Comma, CType(Settings.ListSeparatorOption, App.ListSeparatorOption))
     End Sub
 
-    ' ---- 11: version ----
+    ' ---- Version ----
 
     <Fact>
     Public Sub VersionDialogShowsTheAssemblyVersionAndTheLogo()
@@ -305,7 +305,7 @@ Public Class MenuTests
         Assert.NotNull(logo)
     End Sub
 
-    ' ---- 12: manual ----
+    ' ---- Manual ----
 
     <Fact>
     Public Sub MissingManualShowsTheSystemsMessage()

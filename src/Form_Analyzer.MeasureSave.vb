@@ -6,8 +6,6 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Imports BatteryImpedanceMeterApplication.Variable
 Imports BatteryImpedanceMeterApplication.Variable_lib
 Imports BatteryImpedanceMeterApplication.Functions
-Imports BatteryImpedanceMeterApplication.Drawing
-Imports BatteryImpedanceMeterApplication.VB6
 Partial Public Class Form_Analyzer
     Inherits System.Windows.Forms.Form
 

@@ -24,15 +24,15 @@ Partial Public Class Form_Analyzer
                 ' wParam names the edge being dragged. The dragged dimension is kept and the other
                 ' one is corrected at a free edge.
                 Select Case m.WParam.ToInt32
-                    Case 3 'WMSZ_TOP
+                    Case WMSZ_TOP
                         rc1.right += deltaWt
-                    Case 6 'WMSZ_BOTTOM
+                    Case WMSZ_BOTTOM
                         rc1.right += deltaWt
-                    Case 1 'WMSZ_LEFT
+                    Case WMSZ_LEFT
                         rc1.bottom += deltaHt
-                    Case 2 'WMSZ_RIGHT
+                    Case WMSZ_RIGHT
                         rc1.bottom += deltaHt
-                    Case 4 'WMSZ_TOPLEFT
+                    Case WMSZ_TOPLEFT
                         ' At a corner, a positive deltaWt means the window is too narrow for its
                         ' height, so it is widened; otherwise the height is fitted to the width.
                         ' Only sides of the dragged corner move, so the opposite corner stays in
@@ -42,19 +42,19 @@ Partial Public Class Form_Analyzer
                         Else
                             rc1.top -= deltaHt
                         End If
-                    Case 5 'WMSZ_TOPRIGHT
+                    Case WMSZ_TOPRIGHT
                         If deltaWt > 0 Then
                             rc1.right += deltaWt
                         Else
                             rc1.top -= deltaHt
                         End If
-                    Case 7 'WMSZ_BOTTOMLEFT
+                    Case WMSZ_BOTTOMLEFT
                         If deltaWt > 0 Then
                             rc1.left -= deltaWt
                         Else
                             rc1.bottom += deltaHt
                         End If
-                    Case 8 'WMSZ_BOTTOMRIGHT
+                    Case WMSZ_BOTTOMRIGHT
                         If deltaWt > 0 Then
                             rc1.right += deltaWt
                         Else

@@ -27,7 +27,7 @@ Partial Public Class Form_Analyzer
                 Exit Sub
             End If
             Select Case axis
-                Case 0
+                Case AXIS_TYPE._X
                     _ChartArea.AxisX.Title = strTitle
                     _ChartArea.AxisX.Maximum = _max
                     _ChartArea.AxisX.Minimum = _min
@@ -36,7 +36,7 @@ Partial Public Class Form_Analyzer
                     _ChartArea.AxisX.MajorTickMark.Enabled = bMajorTickMark
                     _ChartArea.AxisX.LabelStyle.Format = strLabelFormat
                     _ChartArea.AxisX.ScaleView.Zoomable = bZoomable
-                Case 1
+                Case AXIS_TYPE._X2
                     _ChartArea.AxisX2.Title = strTitle
                     _ChartArea.AxisX2.Maximum = _max
                     _ChartArea.AxisX2.Minimum = _min
@@ -45,7 +45,7 @@ Partial Public Class Form_Analyzer
                     _ChartArea.AxisX2.MajorTickMark.Enabled = bMajorTickMark
                     _ChartArea.AxisX2.LabelStyle.Format = strLabelFormat
                     _ChartArea.AxisX2.ScaleView.Zoomable = bZoomable
-                Case 2
+                Case AXIS_TYPE._Y
                     _ChartArea.AxisY.Title = strTitle
                     _ChartArea.AxisY.Maximum = _max
                     _ChartArea.AxisY.Minimum = _min
@@ -54,7 +54,7 @@ Partial Public Class Form_Analyzer
                     _ChartArea.AxisY.MajorTickMark.Enabled = bMajorTickMark
                     _ChartArea.AxisY.LabelStyle.Format = strLabelFormat
                     _ChartArea.AxisY.ScaleView.Zoomable = bZoomable
-                Case 3
+                Case AXIS_TYPE._Y2
                     _ChartArea.AxisY2.Title = strTitle
                     _ChartArea.AxisY2.Maximum = _max
                     _ChartArea.AxisY2.Minimum = _min

@@ -94,19 +94,19 @@ Partial Public Class Form_Analyzer
         Dim maxmindefine(3) As Boolean
 
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 ' A series is shown only when its display flag is set and its parameter slot is
                 ' non-zero. disp_para must therefore hold at least two entries.
                 Chart1.Series(SER_PARA1).Enabled = CBool(disp_para(0) And (Variable.para(0) <> 0))
                 Chart1.Series(SER_PARA2).Enabled = CBool(disp_para(1) And (Variable.para(1) <> 0))
                 Chart1.Series(SER_PARA3).Enabled = False
                 Chart1.Series(SER_PARA4).Enabled = False
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 Chart1.Series(SER_COLE2PLOT).Enabled = CBool(disp_para(1) And (Variable.para(1) <> 0))
         End Select
 
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 ' The parameter area stays hidden, with scrolling and cursor selection off, when
                 ' neither of the first two series is enabled.
                 If ((Chart1.Series(SER_PARA1).Enabled) Or (Chart1.Series(SER_PARA2).Enabled)) Then
@@ -301,7 +301,7 @@ Partial Public Class Form_Analyzer
                 Chart1.ChartAreas(AREA_PARAMETER).AxisY2.Interval = autointerval
 
 
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 Chart1.ChartAreas(AREA_COLE2PLOT).Visible = True
                 Chart1.ChartAreas(AREA_PARAMETER).Visible = False
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.ScrollBar.Enabled = True
@@ -495,7 +495,7 @@ Partial Public Class Form_Analyzer
 
     Public Sub InitList()
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 Dgv_ANA.Columns(0).DefaultCellStyle.Format = "D"
                 Dgv_ANA.Columns(1).HeaderCell.Value = Variable.sweepmainStr(Variable.Sweep.main_source) + "(" + Variable.sweepmainunitStr(Variable.Sweep.main_source) + ")"
                 Dgv_ANA.Columns(1).DefaultCellStyle.Format = "F2"
@@ -518,7 +518,7 @@ Partial Public Class Form_Analyzer
                 Else
                     Dgv_ANA.Columns(5).HeaderCell.Value = Variable.paralabel_All(PARAMETER.OFF) + Variable_lib.GetParaUnitStr2(PARAMETER.OFF)
                 End If
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 Dgv_ANA.Columns(1).HeaderCell.Value = Variable.sweepmainStr(Variable.Sweep.main_source) + "(" + Variable.sweepmainunitStr(Variable.Sweep.main_source) + ")"
                 Dgv_ANA.Columns(2).HeaderCell.Value = Variable.paralabel_All(Variable.para(0)) + Variable_lib.GetParaUnitStr2(Variable.para(0))
                 Dgv_ANA.Columns(3).HeaderCell.Value = Variable.paralabel_All(Variable.para(1)) + Variable_lib.GetParaUnitStr2(Variable.para(1))
@@ -557,7 +557,7 @@ Partial Public Class Form_Analyzer
                 Exit For
             End If
             Select Case Variable.mode_anal
-                Case 1
+                Case _MODE_ANALYZE.PARAMETER
                     Dgv_ANA.Item(0, x).Value = x + 1
                     Dgv_ANA.Item(1, x).Value = _sweep_meas(x).point
                     Dgv_ANA.Item(2, x).Value = _sweep_meas(x).para1
@@ -573,7 +573,7 @@ Partial Public Class Form_Analyzer
                     Else
                         Dgv_ANA.Item(5, x).Value = 0.0
                     End If
-                Case 2
+                Case _MODE_ANALYZE.COLE2PLOT
                     Dgv_ANA.Item(0, x).Value = x + 1
                     Dgv_ANA.Item(1, x).Value = _sweep_meas(x).point
                     Dgv_ANA.Item(2, x).Value = _sweep_meas(x).para1

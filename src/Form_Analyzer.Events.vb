@@ -108,7 +108,7 @@ Partial Public Class Form_Analyzer
                 sw.Write("DATE" & Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & "TIME")
                 sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Variable.sweepmainStr(Variable.Sweep.main_source) & "(" & Variable.sweepmainunitStr(Variable.Sweep.main_source) & ")")
                 Select Case Variable.mode_anal
-                    Case 2
+                    Case _MODE_ANALYZE.COLE2PLOT
                         ' A para value of 0 means that slot is off and gets neither a header
                         ' column nor a data column.
                         If Not (Variable.para(0) = 0) Then
@@ -642,11 +642,11 @@ Partial Public Class Form_Analyzer
             EnableResponse()
             ' Re-selecting the current mode keeps the graph as it is; the two menu check marks are
             ' kept exclusive.
-            If Not (Variable.mode_anal = 1) Then ' No Change
-                Variable.mode_anal = 1
+            If Not (Variable.mode_anal = _MODE_ANALYZE.PARAMETER) Then ' No Change
+                Variable.mode_anal = _MODE_ANALYZE.PARAMETER
                 ParameterToolStripMenuItem.Checked = True
                 Cole2PlotToolStripMenuItem.Checked = False
-                Form_Analyzer_Init(1) ' Change Mode
+                Form_Analyzer_Init(_MODE_ANALYZE.PARAMETER) ' Change Mode
             End If
         End If
     End Sub
@@ -662,11 +662,11 @@ Partial Public Class Form_Analyzer
         Else
             EnableResponse()
 
-            If Not (Variable.mode_anal = 2) Then ' No Change
-                Variable.mode_anal = 2
+            If Not (Variable.mode_anal = _MODE_ANALYZE.COLE2PLOT) Then ' No Change
+                Variable.mode_anal = _MODE_ANALYZE.COLE2PLOT
                 ParameterToolStripMenuItem.Checked = False
                 Cole2PlotToolStripMenuItem.Checked = True
-                Form_Analyzer_Init(2) ' Change Mode
+                Form_Analyzer_Init(_MODE_ANALYZE.COLE2PLOT) ' Change Mode
             End If
         End If
     End Sub
@@ -736,9 +736,9 @@ Partial Public Class Form_Analyzer
         End If
 
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 ' Not Use
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 ' Serires Enabled
                 If (Chart1.Series(SER_COLE2PLOT).Enabled) Then
 
@@ -792,9 +792,9 @@ Partial Public Class Form_Analyzer
         Dim ZoomChanged As Boolean = False
 
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 Exit Sub
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 If Not (My.Computer.Keyboard.CtrlKeyDown) Then Exit Sub
 
                 ' Area1(Nyquist Plot)
@@ -874,7 +874,7 @@ Partial Public Class Form_Analyzer
     Private Sub Chart1_GetToolTipText(ByVal sender As Object, ByVal e As DataVisualization.Charting.ToolTipEventArgs) Handles Chart1.GetToolTipText
 
         Select Case Variable.mode_anal
-            Case 1
+            Case _MODE_ANALYZE.PARAMETER
                 ' Parameter Graph Mode
                 ' Parameter Series Mouse Move QuickView
 
@@ -890,7 +890,7 @@ Partial Public Class Form_Analyzer
                     Else
                     End If
                 End If
-            Case 2
+            Case _MODE_ANALYZE.COLE2PLOT
                 ' Cole-Cole Plot
                 ' No function
 

@@ -250,7 +250,7 @@ Partial Public Class Form_Analyzer
         ' Does nothing until at least one point has been read.
         If sweepcount > 0 Then
             Select Case mode_anal
-                Case 1
+                Case _MODE_ANALYZE.PARAMETER
                     Dim delta As Double
                     Dim y_max As Double
                     Dim y_min As Double
@@ -318,7 +318,7 @@ Partial Public Class Form_Analyzer
                             End If
                         End If
                     End If
-                Case 2
+                Case _MODE_ANALYZE.COLE2PLOT
                     ' Cole plot scaling is given both ranges at once.
                     AutoScaleForCole2Plot(Chart1, 1, para1_max, para1_min, para2_max, para2_min, True)
 
@@ -398,7 +398,7 @@ Partial Public Class Form_Analyzer
 
             '====== Start tempolary =======
             Select Case mode_anal
-                Case 2
+                Case _MODE_ANALYZE.COLE2PLOT
                     If para(0) <> 0 Then
                         'To Change the format of Z parameter to cole -cole.
                         fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & paralabel_All(para(0)) & GetParaUnitStr2(para(0)))

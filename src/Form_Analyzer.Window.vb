@@ -91,7 +91,7 @@ Partial Public Class Form_Analyzer
 
 
         btnImport.Visible = True
-        Form_Analyzer_Init(2)
+        Form_Analyzer_Init(_MODE_ANALYZE.COLE2PLOT)
 
     End Sub
 

@@ -97,12 +97,12 @@ Partial Public Class Form_Analyzer
             Case _MODE_ANALYZE.PARAMETER
                 ' A series is shown only when its display flag is set and its parameter slot is
                 ' non-zero. disp_para must therefore hold at least two entries.
-                Chart1.Series(SER_PARA1).Enabled = CBool(disp_para(0) And (Variable.para(0) <> 0))
-                Chart1.Series(SER_PARA2).Enabled = CBool(disp_para(1) And (Variable.para(1) <> 0))
+                Chart1.Series(SER_PARA1).Enabled = CBool(disp_para(0) And (Variable.para(0) <> PARAMETER.OFF))
+                Chart1.Series(SER_PARA2).Enabled = CBool(disp_para(1) And (Variable.para(1) <> PARAMETER.OFF))
                 Chart1.Series(SER_PARA3).Enabled = False
                 Chart1.Series(SER_PARA4).Enabled = False
             Case _MODE_ANALYZE.COLE2PLOT
-                Chart1.Series(SER_COLE2PLOT).Enabled = CBool(disp_para(1) And (Variable.para(1) <> 0))
+                Chart1.Series(SER_COLE2PLOT).Enabled = CBool(disp_para(1) And (Variable.para(1) <> PARAMETER.OFF))
         End Select
 
         Select Case Variable.mode_anal
@@ -506,13 +506,13 @@ Partial Public Class Form_Analyzer
                 ' Column 4 shows the V parameter only when neither of the first two slots already shows it
                 ' and slot 2 is non-zero. Column 5 follows the same rule for the T parameter. DrawList
                 ' must use the same conditions, or values land under the wrong headers.
-                If (Variable.para(0) <> PARAMETER.V And Variable.para(1) <> PARAMETER.V) And Variable.para(2) <> 0 Then
+                If (Variable.para(0) <> PARAMETER.V And Variable.para(1) <> PARAMETER.V) And Variable.para(2) <> PARAMETER.OFF Then
                     Dgv_ANA.Columns(4).HeaderCell.Value = Variable.paralabel_All(PARAMETER.V) + Variable_lib.GetParaUnitStr2(PARAMETER.V)
                     Dgv_ANA.Columns(4).DefaultCellStyle.Format = Variable.format_All(PARAMETER.V)
                 Else
                     Dgv_ANA.Columns(4).HeaderCell.Value = Variable.paralabel_All(PARAMETER.OFF) + Variable_lib.GetParaUnitStr2(PARAMETER.OFF)
                 End If
-                If (Variable.para(0) <> PARAMETER.T And Variable.para(1) <> PARAMETER.T) And Variable.para(3) <> 0 Then
+                If (Variable.para(0) <> PARAMETER.T And Variable.para(1) <> PARAMETER.T) And Variable.para(3) <> PARAMETER.OFF Then
                     Dgv_ANA.Columns(5).HeaderCell.Value = Variable.paralabel_All(PARAMETER.T) + Variable_lib.GetParaUnitStr2(PARAMETER.T)
                     Dgv_ANA.Columns(5).DefaultCellStyle.Format = Variable.format_All(PARAMETER.T)
                 Else
@@ -562,13 +562,13 @@ Partial Public Class Form_Analyzer
                     Dgv_ANA.Item(1, x).Value = _sweep_meas(x).point
                     Dgv_ANA.Item(2, x).Value = _sweep_meas(x).para1
                     Dgv_ANA.Item(3, x).Value = _sweep_meas(x).para2
-                    If (Variable.para(0) <> PARAMETER.V And Variable.para(1) <> PARAMETER.V) And Variable.para(2) <> 0 Then
+                    If (Variable.para(0) <> PARAMETER.V And Variable.para(1) <> PARAMETER.V) And Variable.para(2) <> PARAMETER.OFF Then
                         Dgv_ANA.Item(4, x).Value = _sweep_meas(x).para3
                     Else
                         ' Columns that InitList labelled as unused get 0.0 instead of a value.
                         Dgv_ANA.Item(4, x).Value = 0.0
                     End If
-                    If (Variable.para(0) <> PARAMETER.T And Variable.para(1) <> PARAMETER.T) And Variable.para(3) <> 0 Then
+                    If (Variable.para(0) <> PARAMETER.T And Variable.para(1) <> PARAMETER.T) And Variable.para(3) <> PARAMETER.OFF Then
                         Dgv_ANA.Item(5, x).Value = _sweep_meas(x).para4
                     Else
                         Dgv_ANA.Item(5, x).Value = 0.0

@@ -111,30 +111,30 @@ Partial Public Class Form_Analyzer
                     Case _MODE_ANALYZE.COLE2PLOT
                         ' A para value of 0 means that slot is off and gets neither a header
                         ' column nor a data column.
-                        If Not (Variable.para(0) = 0) Then
+                        If Not (Variable.para(0) = PARAMETER.OFF) Then
                             sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Variable.paralabel_All(Variable.para(0)) & GetParaUnitStr2(Variable.para(0)))
                         End If
-                        If Not (Variable.para(1) = 0) Then
+                        If Not (Variable.para(1) = PARAMETER.OFF) Then
                             sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Variable.paralabel_All(Variable.para(1)) & GetParaUnitStr2(Variable.para(1)))
                         End If
-                        If Not (Variable.para(2) = 0) Then
+                        If Not (Variable.para(2) = PARAMETER.OFF) Then
                             sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Variable.paralabel_All(Variable.para(2)) & GetParaUnitStr2(Variable.para(2)))
                         End If
-                        If Not (Variable.para(3) = 0) Then
+                        If Not (Variable.para(3) = PARAMETER.OFF) Then
                             sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Variable.paralabel_All(Variable.para(3)) & GetParaUnitStr2(Variable.para(3)))
                         End If
 
                     Case Else
-                        If Not (Variable.para(0) = 0) Then
+                        If Not (Variable.para(0) = PARAMETER.OFF) Then
                             sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Variable.paralabel_All(Variable.para(0)) & GetParaUnitStr2(Variable.para(0)))
                         End If
-                        If Not (Variable.para(1) = 0) Then
+                        If Not (Variable.para(1) = PARAMETER.OFF) Then
                             sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Variable.paralabel_All(Variable.para(1)) & GetParaUnitStr2(Variable.para(1)))
                         End If
-                        If Not (Variable.para(2) = 0) Then
+                        If Not (Variable.para(2) = PARAMETER.OFF) Then
                             sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Variable.paralabel_All(Variable.para(2)) & GetParaUnitStr2(Variable.para(2)))
                         End If
-                        If Not (Variable.para(3) = 0) Then
+                        If Not (Variable.para(3) = PARAMETER.OFF) Then
                             sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Variable.paralabel_All(Variable.para(3)) & GetParaUnitStr2(Variable.para(3)))
                         End If
 
@@ -167,19 +167,19 @@ Partial Public Class Form_Analyzer
                     sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption) & Functions.DoubleToString(list_temp(ii).point, "F2", My.Settings.DecimalOption))
                     ' PARA
 
-                    If Not Variable.para(0) = 0 Then
+                    If Not Variable.para(0) = PARAMETER.OFF Then
                         sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption))
                         sw.Write(Functions.DoubleToString(list_temp(ii).para1, Variable.format_All(Variable.para(0)), My.Settings.DecimalOption))
                     End If
-                    If Not Variable.para(1) = 0 Then
+                    If Not Variable.para(1) = PARAMETER.OFF Then
                         sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption))
                         sw.Write(Functions.DoubleToString(list_temp(ii).para2, Variable.format_All(Variable.para(1)), My.Settings.DecimalOption))
                     End If
-                    If Not Variable.para(2) = 0 Then
+                    If Not Variable.para(2) = PARAMETER.OFF Then
                         sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption))
                         sw.Write(Functions.DoubleToString(list_temp(ii).para3, Variable.format_All(Variable.para(2)), My.Settings.DecimalOption))
                     End If
-                    If Not Variable.para(3) = 0 Then
+                    If Not Variable.para(3) = PARAMETER.OFF Then
                         sw.Write(Functions.ListSeparatorOptionString(My.Settings.ListSeparatorOption))
                         sw.Write(Functions.DoubleToString(list_temp(ii).para4, Variable.format_All(Variable.para(3)), My.Settings.DecimalOption))
                     End If
@@ -544,7 +544,7 @@ Partial Public Class Form_Analyzer
 
         ' Function 4 is rejected only after the measurement settings and display parameters have
         ' been initialised.
-        If (Variable.func = 4) Then
+        If (Variable.func = _FUNCTION.VT) Then
             MsgBox(My.Resources.ErrInvalidFunction)
             EnabledIdle()
             InitRepeatCombo() ' Skip Measure After Return Idle

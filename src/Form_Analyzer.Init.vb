@@ -256,7 +256,7 @@ Partial Public Class Form_Analyzer
             Case _MODE_ANALYZE.COLE2PLOT
                 ' Cole-Cole mode allows only functions 0 and 1. Any other function has to be
                 ' changed to 0 or the mode has to be left.
-                If (func = &H0 Or func = &H1) = False Then
+                If (func = _FUNCTION.RXVT Or func = _FUNCTION.RXT) = False Then
 
                     answer = MessageBox.Show(My.Resources.FuncForceChange, "Information", _
                                                     System.Windows.Forms.MessageBoxButtons.OKCancel, _
@@ -268,7 +268,7 @@ Partial Public Class Form_Analyzer
                         Call ParameterToolStripMenuItem_Click(Nothing, Nothing)
                         Return False
                     Else
-                        Call SetFunction(0)
+                        Call SetFunction(_FUNCTION.RXVT)
                     End If
 
                 End If
@@ -356,25 +356,25 @@ Partial Public Class Form_Analyzer
     ''' </summary>
     Private Sub InitDispPara()
 
-        If (para(0) <> &H0) Then
+        If (para(0) <> PARAMETER.OFF) Then
             disp_para(0) = True
         Else
             disp_para(0) = False
         End If
 
-        If (para(1) <> &H0) Then
+        If (para(1) <> PARAMETER.OFF) Then
             disp_para(1) = True
         Else
             disp_para(1) = False
         End If
 
-        If (para(2) <> &H0) Then
+        If (para(2) <> PARAMETER.OFF) Then
             disp_para(2) = True
         Else
             disp_para(2) = False
         End If
 
-        If (para(3) <> &H0) Then
+        If (para(3) <> PARAMETER.OFF) Then
             disp_para(3) = True
         Else
             disp_para(3) = False
@@ -408,8 +408,8 @@ Partial Public Class Form_Analyzer
 
                 ' A series is shown only when it is flagged for display and its parameter is
                 ' nonzero. Series 3 and 4 are always hidden.
-                SetSerSetting(Chart1, SER_PARA1, If(disp_para(0) And para(0) <> 0, True, False), paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Color.LimeGreen)
-                SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> 0, True, False), paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Color.Orange)
+                SetSerSetting(Chart1, SER_PARA1, If(disp_para(0) And para(0) <> PARAMETER.OFF, True, False), paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Color.LimeGreen)
+                SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Color.Orange)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(para(2)) & GetParaUnitStr2(para(2)), Color.LightBlue)
                 SetSerSetting(Chart1, SER_PARA4, False, paralabel_All(para(3)) & GetParaUnitStr2(para(3)), Color.Pink)
             Case _MODE_ANALYZE.COLE2PLOT
@@ -426,7 +426,7 @@ Partial Public Class Form_Analyzer
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y2, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
                 ' In Cole-Cole mode only the Cole-Cole series can be shown, and that depends only
                 ' on para(1).
-                SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> 0, True, False), "Cole-Cole Plot", Color.LimeGreen)
+                SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), "Cole-Cole Plot", Color.LimeGreen)
                 SetSerSetting(Chart1, SER_PARA1, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA1).Color)
                 SetSerSetting(Chart1, SER_PARA2, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA2).Color)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA3).Color)
@@ -451,8 +451,8 @@ Partial Public Class Form_Analyzer
 
                 SetSerSetting(Chart1, SER_COLE2PLOT, False, "Cole-Cole Plot", Chart1.Series(SER_COLE2PLOT).Color)
 
-                SetSerSetting(Chart1, SER_PARA1, If(disp_para(0) And para(0) <> 0, True, False), paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Chart1.Series(SER_PARA1).Color)
-                SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> 0, True, False), paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Chart1.Series(SER_PARA2).Color)
+                SetSerSetting(Chart1, SER_PARA1, If(disp_para(0) And para(0) <> PARAMETER.OFF, True, False), paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Chart1.Series(SER_PARA1).Color)
+                SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Chart1.Series(SER_PARA2).Color)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(para(2)) & GetParaUnitStr2(para(2)), Chart1.Series(SER_PARA3).Color)
                 SetSerSetting(Chart1, SER_PARA4, False, paralabel_All(para(3)) & GetParaUnitStr2(para(3)), Chart1.Series(SER_PARA4).Color)
             Case _MODE_ANALYZE.COLE2PLOT
@@ -465,7 +465,7 @@ Partial Public Class Form_Analyzer
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._X, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.MajorTickMark.Enabled, True, "#.00E0")
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y, "-" & paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.MajorTickMark.Enabled, True, "#.00E0")
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y2, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.MajorTickMark.Enabled, False, "#.00E0")
-                SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> 0, True, False), "Cole-Cole Plot", Chart1.Series(SER_COLE2PLOT).Color)
+                SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), "Cole-Cole Plot", Chart1.Series(SER_COLE2PLOT).Color)
                 SetSerSetting(Chart1, SER_PARA1, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA1).Color)
                 SetSerSetting(Chart1, SER_PARA2, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA2).Color)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA3).Color)
@@ -490,8 +490,8 @@ Partial Public Class Form_Analyzer
 
                 SetSerSetting(Chart1, SER_COLE2PLOT, False, Chart1.Series(SER_COLE2PLOT).LegendText, Chart1.Series(SER_COLE2PLOT).Color)
 
-                SetSerSetting(Chart1, SER_PARA1, If(disp_para(0) And para(0) <> 0, True, False), Chart1.Series(SER_PARA1).LegendText, Color.LimeGreen)
-                SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> 0, True, False), Chart1.Series(SER_PARA2).LegendText, Color.Orange)
+                SetSerSetting(Chart1, SER_PARA1, If(disp_para(0) And para(0) <> PARAMETER.OFF, True, False), Chart1.Series(SER_PARA1).LegendText, Color.LimeGreen)
+                SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), Chart1.Series(SER_PARA2).LegendText, Color.Orange)
                 SetSerSetting(Chart1, SER_PARA3, False, Chart1.Series(SER_PARA3).LegendText, Color.LightBlue)
                 SetSerSetting(Chart1, SER_PARA4, False, Chart1.Series(SER_PARA4).LegendText, Color.Pink)
             Case _MODE_ANALYZE.COLE2PLOT
@@ -502,7 +502,7 @@ Partial Public Class Form_Analyzer
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._X, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.Title, Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Title, Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y2, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.Title, Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
-                SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> 0, True, False), Chart1.Series(SER_COLE2PLOT).LegendText, Color.LimeGreen)
+                SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), Chart1.Series(SER_COLE2PLOT).LegendText, Color.LimeGreen)
                 SetSerSetting(Chart1, SER_PARA1, False, Chart1.Series(SER_PARA1).LegendText, Chart1.Series(SER_PARA1).Color)
                 SetSerSetting(Chart1, SER_PARA2, False, Chart1.Series(SER_PARA2).LegendText, Chart1.Series(SER_PARA2).Color)
                 SetSerSetting(Chart1, SER_PARA3, False, Chart1.Series(SER_PARA3).LegendText, Chart1.Series(SER_PARA3).Color)

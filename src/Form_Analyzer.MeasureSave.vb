@@ -99,7 +99,7 @@ Partial Public Class Form_Analyzer
             Dim measerror As Boolean = False
             ' The number of checked parameters matches the measurement fields each func returns:
             ' three for 0 and 2, two for 1 and 3, one for 4. Any other func never counts an error.
-            If func = 0 Or func = 2 Then
+            If func = _FUNCTION.RXVT Or func = _FUNCTION.ZPVT Then
                 If CheckMeasError(_sweep_meas(i).para1) = False Then
                     measerror = True
                 End If
@@ -111,7 +111,7 @@ Partial Public Class Form_Analyzer
                 If CheckMeasError(_sweep_meas(i).para3) = False Then
                     measerror = True
                 End If
-            ElseIf func = 1 Or func = 3 Then
+            ElseIf func = _FUNCTION.RXT Or func = _FUNCTION.ZPT Then
                 If CheckMeasError(_sweep_meas(i).para1) = False Then
                     measerror = True
                 End If
@@ -119,7 +119,7 @@ Partial Public Class Form_Analyzer
                 If CheckMeasError(_sweep_meas(i).para2) = False Then
                     measerror = True
                 End If
-            ElseIf func = 4 Then
+            ElseIf func = _FUNCTION.VT Then
                 If CheckMeasError(_sweep_meas(i).para1) = False Then
                     measerror = True
                 End If
@@ -149,15 +149,15 @@ Partial Public Class Form_Analyzer
         Dim convertCheck As Boolean
         Try
             Select Case _func
-                Case 0
+                Case _FUNCTION.RXVT
                     Select Case _para
-                        Case 2
+                        Case PARAMETER.R
                             value = StringToDouble(_rcvdataAry(0), convertCheck)
-                        Case 3
+                        Case PARAMETER.X
                             value = StringToDouble(_rcvdataAry(1), convertCheck)
-                        Case 4
+                        Case PARAMETER.V
                             value = StringToDouble(_rcvdataAry(2), convertCheck)
-                        Case 6
+                        Case PARAMETER.T
                             ' Parameter 6 is the field after the measurement values. A reply
                             ' without it gives 0.
                             If _rcvdataAry.Length > 3 Then
@@ -170,13 +170,13 @@ Partial Public Class Form_Analyzer
 
                     End Select
 
-                Case 1
+                Case _FUNCTION.RXT
                     Select Case _para
-                        Case 2
+                        Case PARAMETER.R
                             value = StringToDouble(_rcvdataAry(0), convertCheck)
-                        Case 3
+                        Case PARAMETER.X
                             value = StringToDouble(_rcvdataAry(1), convertCheck)
-                        Case 6
+                        Case PARAMETER.T
                             If _rcvdataAry.Length > 2 Then
                                 value = StringToDouble(_rcvdataAry(2), convertCheck)
                             Else
@@ -187,15 +187,15 @@ Partial Public Class Form_Analyzer
 
                     End Select
 
-                Case 2
+                Case _FUNCTION.ZPVT
                     Select Case _para
-                        Case 1
+                        Case PARAMETER.Z
                             value = StringToDouble(_rcvdataAry(0), convertCheck)
-                        Case 5
+                        Case PARAMETER.PH
                             value = StringToDouble(_rcvdataAry(1), convertCheck)
-                        Case 4
+                        Case PARAMETER.V
                             value = StringToDouble(_rcvdataAry(2), convertCheck)
-                        Case 6
+                        Case PARAMETER.T
                             If _rcvdataAry.Length > 3 Then
                                 value = StringToDouble(_rcvdataAry(3), convertCheck)
                             Else
@@ -206,13 +206,13 @@ Partial Public Class Form_Analyzer
 
                     End Select
 
-                Case 3
+                Case _FUNCTION.ZPT
                     Select Case _para
-                        Case 1
+                        Case PARAMETER.Z
                             value = StringToDouble(_rcvdataAry(0), convertCheck)
-                        Case 5
+                        Case PARAMETER.PH
                             value = StringToDouble(_rcvdataAry(1), convertCheck)
-                        Case 6
+                        Case PARAMETER.T
                             If _rcvdataAry.Length > 2 Then
                                 value = StringToDouble(_rcvdataAry(2), convertCheck)
                             Else
@@ -222,11 +222,11 @@ Partial Public Class Form_Analyzer
                             value = 0
                     End Select
 
-                Case 4
+                Case _FUNCTION.VT
                     Select Case _para
-                        Case 4
+                        Case PARAMETER.V
                             value = StringToDouble(_rcvdataAry(0), convertCheck)
-                        Case 6
+                        Case PARAMETER.T
                             If _rcvdataAry.Length > 1 Then
                                 value = StringToDouble(_rcvdataAry(1), convertCheck)
                             Else
@@ -256,7 +256,7 @@ Partial Public Class Form_Analyzer
                     Dim y_min As Double
                     Dim interval As Double
 
-                    If para(0) <> 0 Then
+                    If para(0) <> PARAMETER.OFF Then
                         delta = 0
                         y_max = 0
                         y_min = 0
@@ -293,7 +293,7 @@ Partial Public Class Form_Analyzer
                     End If
 
                     ' The secondary axis is scaled from the para2 range, the values of para(1).
-                    If para(1) <> 0 Then
+                    If para(1) <> PARAMETER.OFF Then
                         delta = 0
                         y_max = 0
                         y_min = 0
@@ -399,31 +399,31 @@ Partial Public Class Form_Analyzer
             '====== Start tempolary =======
             Select Case mode_anal
                 Case _MODE_ANALYZE.COLE2PLOT
-                    If para(0) <> 0 Then
+                    If para(0) <> PARAMETER.OFF Then
                         'To Change the format of Z parameter to cole -cole.
                         fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & paralabel_All(para(0)) & GetParaUnitStr2(para(0)))
                     End If
-                    If para(1) <> 0 Then
+                    If para(1) <> PARAMETER.OFF Then
                         fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & paralabel_All(para(1)) & GetParaUnitStr2(para(1)))
                     End If
-                    If para(2) <> 0 Then
+                    If para(2) <> PARAMETER.OFF Then
                         fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & paralabel_All(para(2)) & GetParaUnitStr2(para(2)))
                     End If
-                    If para(3) <> 0 Then
+                    If para(3) <> PARAMETER.OFF Then
                         fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & paralabel_All(para(3)) & GetParaUnitStr2(para(3)))
                     End If
 
                 Case Else
-                    If para(0) <> 0 Then
+                    If para(0) <> PARAMETER.OFF Then
                         fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & paralabel_All(para(0)) & GetParaUnitStr2(para(0)))
                     End If
-                    If para(1) <> 0 Then
+                    If para(1) <> PARAMETER.OFF Then
                         fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & paralabel_All(para(1)) & GetParaUnitStr2(para(1)))
                     End If
-                    If para(2) <> 0 Then
+                    If para(2) <> PARAMETER.OFF Then
                         fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & paralabel_All(para(2)) & GetParaUnitStr2(para(2)))
                     End If
-                    If para(3) <> 0 Then
+                    If para(3) <> PARAMETER.OFF Then
                         fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & paralabel_All(para(3)) & GetParaUnitStr2(para(3)))
                     End If
 
@@ -447,19 +447,19 @@ Partial Public Class Form_Analyzer
 
                 ' Each value is written only when its para is non-zero, the same rule the header
                 ' uses. This keeps values under their labels, so both must keep the same order.
-                If para(0) <> 0 Then
+                If para(0) <> PARAMETER.OFF Then
                     fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & DoubleToString(tmp_sweepmeas_Coll.Item(i).para1, format_All(para(0)), My.Settings.DecimalOption))
                 End If
 
-                If para(1) <> 0 Then
+                If para(1) <> PARAMETER.OFF Then
                     fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & DoubleToString(tmp_sweepmeas_Coll.Item(i).para2, format_All(para(1)), My.Settings.DecimalOption))
                 End If
 
-                If para(2) <> 0 Then
+                If para(2) <> PARAMETER.OFF Then
                     fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & DoubleToString(tmp_sweepmeas_Coll.Item(i).para3, format_All(para(2)), My.Settings.DecimalOption))
                 End If
 
-                If para(3) <> 0 Then
+                If para(3) <> PARAMETER.OFF Then
                     fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & DoubleToString(tmp_sweepmeas_Coll.Item(i).para4, format_All(para(3)), My.Settings.DecimalOption))
                 End If
 

@@ -81,7 +81,7 @@ Partial Public Class Form_Analyzer
                 ' entry; one message after the loop covers every failure.
                 Try
                     sw = New StreamWriter(filePath, False, System.Text.Encoding.GetEncoding("shift_jis"))
-                    OutputData.SetStreamOutputmode(sw, 2)
+                    OutputData.SetStreamOutputmode(sw, OUTPUT_MODE.CSV)
                 Catch ex As Exception
                     AllCreatedFlag = False
                     Continue For
@@ -512,8 +512,8 @@ Partial Public Class Form_Analyzer
         Call Variable_lib.GetMeasVal() ' Save Current MeasVal (go Meas or Data)
         Dim savemeasval As Integer = Variable.meas_val
 
-        Variable_lib.SetTrig(1)
-        Variable_lib.SetContinuous(1)
+        Variable_lib.SetTrig(_TRIG.EXT)
+        Variable_lib.SetContinuous(CONTINUOUS._ON)
 
         Variable_lib.SetMeasVal(1)
 
@@ -906,7 +906,7 @@ Partial Public Class Form_Analyzer
         SetTrig(trigger) ' Reset Trigger State
 
         ' The serial port is left open when check_if is 2.
-        If (Variable.check_if <> 2) Then
+        If (Variable.check_if <> _IF.LAN) Then
 
             SerialPort_Close() ' Serial port close
         End If

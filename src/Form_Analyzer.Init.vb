@@ -64,10 +64,10 @@ Partial Public Class Form_Analyzer
         Dim connection As Boolean = False
         connection = CheckConnection()
         If (connection) Then
-            Call SetHeader(0)
+            Call SetHeader(ONOFF._OFF)
             ' Data output is set only when it is currently enabled.
             If (dataout_enable = 1) Then
-                Call SetDataout(0)
+                Call SetDataout(ONOFF._OFF)
             End If
             Call SyncANAset()
             Call InitFunc()

@@ -30,7 +30,7 @@ Partial Public Class Form_Analyzer
         ' sweepcount counts points read in this sweep. CalcGraphPosY does nothing while it is 0.
         sweepcount = 0
         ' ======= Start Draw Graph Set up =======
-        If Sweep.draw = 0 Then
+        If Sweep.draw = _SWEEPDRAW.REAL Then
             ' When Sweep.draw is 0, the graph and list are reset here and redrawn after every
             ' point.
             UpdateGraphset()
@@ -82,12 +82,12 @@ Partial Public Class Form_Analyzer
             _sweep_meas(i).para4 = GetMeasValue(rcvdataStrAry, func, para(3))
 
 
-            If Sweep.draw = 0 Then
+            If Sweep.draw = _SWEEPDRAW.REAL Then
                 Call DrawGraph(_sweep_meas)
                 Call DrawList(_sweep_meas)
             End If
 
-            If Sweep.sweep_set_mode = 3 Then
+            If Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                 ' There is no wait after the last point, so the sweep returns as soon as it is
                 ' measured.
                 If i <> sweep_num - 1 Then
@@ -372,7 +372,7 @@ Partial Public Class Form_Analyzer
             Try
                 ' Written as Shift_JIS rather than the UTF-8 default of StreamWriter.
                 fp = New StreamWriter(TxtFilePath, False, System.Text.Encoding.GetEncoding("shift_jis"))
-                Call OutputData.SetStreamOutputmode(fp, 2)
+                Call OutputData.SetStreamOutputmode(fp, OUTPUT_MODE.CSV)
             Catch ex As Exception
                 MsgBox(My.Resources.FileErrCloseSameFile)
                 Exit Sub
@@ -481,7 +481,7 @@ Partial Public Class Form_Analyzer
         ' The identification reply is comma separated, and fields 1 to 3 fill model, serial number
         ' and version. If the query fails nothing is written, so the file has two header lines
         ' fewer.
-        result = InterfaceLib.WriteReadData("*idn?", readStr, 5000)
+        result = InterfaceLib.WriteReadData("*idn?", readStr, TimeoutDefault)
         If result = False Then Return
 
         Dim str() As String

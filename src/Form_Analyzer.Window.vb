@@ -86,8 +86,8 @@ Partial Public Class Form_Analyzer
         Variable_lib.GetTrig()
         ' The trigger setting in effect on opening is kept in trigger before SetTrig changes it.
         trigger = Variable.trig
-        Variable_lib.SetContinuous(1)
-        Variable_lib.SetTrig(1)
+        Variable_lib.SetContinuous(CONTINUOUS._ON)
+        Variable_lib.SetTrig(_TRIG.EXT)
 
 
         btnImport.Visible = True

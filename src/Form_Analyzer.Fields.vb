@@ -52,7 +52,7 @@ Partial Public Class Form_Analyzer
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
         ' 初期サイン値・初期範囲値の現在の保存値を取り込んではいけません。
         If Not sweep_config Or SweepMeas.Count = 0 Then
-            CreateSweepMeas(1050)
+            CreateSweepMeas(MeasPointMax)
             InitSweepMeasEx()
             ' The points start from the stored sweep settings until the settings dialog sets a list.
             CalcSweepPoint(Sweep.sweep_set_mode, Sweep.sweep_num)

@@ -93,7 +93,7 @@ Partial Public Class Form_Analyzer
             Dim flagEmpty As Boolean = True
             ' The loop covers the fixed range 0..1050, so SweepMeas must hold at least 1051
             ' entries.
-            For i = 0 To 1050
+            For i = 0 To MeasPointMax
                 Dim point As Double = SweepMeas(i).point
                 ' Points of zero or below count as unset and are skipped.
                 If (0 < point) Then
@@ -118,8 +118,8 @@ Partial Public Class Form_Analyzer
     End Function
 
     ''' <summary>
-    ''' Builds MaxElement + 1 new entries. CreateSweepMeas(1050) gives the 1051 entries that the
-    ''' fixed 0..1050 loops need.
+    ''' Builds MaxElement + 1 new entries. CreateSweepMeas(MeasPointMax) gives the 1051 entries that
+    ''' the fixed 0..MeasPointMax loops need.
     ''' </summary>
     Public Sub CreateSweepMeas(ByVal MaxElement As Integer)
         Variable.SweepMeas.Clear()
@@ -134,7 +134,7 @@ Partial Public Class Form_Analyzer
     ''' afterwards.
     ''' </summary>
     Public Sub InitSweepMeasEx()
-        For i_cls = 0 To 1050
+        For i_cls = 0 To MeasPointMax
             Variable.SweepMeas(i_cls).point = 0.0
             Variable.SweepMeas(i_cls).para1 = 0.0
             Variable.SweepMeas(i_cls).para2 = 0.0
@@ -149,7 +149,7 @@ Partial Public Class Form_Analyzer
     ''' Same as InitSweepMeasEx, except that sweep_config is left unchanged.
     ''' </summary>
     Public Sub InitSweepMeasPointValueEx()
-        For i_cls = 0 To 1050
+        For i_cls = 0 To MeasPointMax
             Variable.SweepMeas(i_cls).point = 0.0
             Variable.SweepMeas(i_cls).para1 = 0.0
             Variable.SweepMeas(i_cls).para2 = 0.0
@@ -163,7 +163,7 @@ Partial Public Class Form_Analyzer
     ''' Keeps the sweep points and zeroes only the four measured values.
     ''' </summary>
     Public Sub InitSweepMeasValueOnlyEx()
-        For i_cls = 0 To 1050
+        For i_cls = 0 To MeasPointMax
             Variable.SweepMeas(i_cls).para1 = 0.0
             Variable.SweepMeas(i_cls).para2 = 0.0
             Variable.SweepMeas(i_cls).para3 = 0.0
@@ -188,7 +188,7 @@ Partial Public Class Form_Analyzer
             End If
         End If
 
-        For i_cls = 0 To 1050
+        For i_cls = 0 To MeasPointMax
             If (point_cache_enable) Then
                 Variable.SweepMeas(i_cls).point = Variable.SweepMeas(i_cls).point
             Else

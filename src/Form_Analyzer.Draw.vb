@@ -97,12 +97,12 @@ Partial Public Class Form_Analyzer
             Case _MODE_ANALYZE.PARAMETER
                 ' A series is shown only when its display flag is set and its parameter slot is
                 ' non-zero. disp_para must therefore hold at least two entries.
-                Chart1.Series(SER_PARA1).Enabled = CBool(disp_para(0) And (Variable.para(0) <> PARAMETER.OFF))
-                Chart1.Series(SER_PARA2).Enabled = CBool(disp_para(1) And (Variable.para(1) <> PARAMETER.OFF))
+                Chart1.Series(SER_PARA1).Enabled = disp_para(0) And (Variable.para(0) <> PARAMETER.OFF)
+                Chart1.Series(SER_PARA2).Enabled = disp_para(1) And (Variable.para(1) <> PARAMETER.OFF)
                 Chart1.Series(SER_PARA3).Enabled = False
                 Chart1.Series(SER_PARA4).Enabled = False
             Case _MODE_ANALYZE.COLE2PLOT
-                Chart1.Series(SER_COLE2PLOT).Enabled = CBool(disp_para(1) And (Variable.para(1) <> PARAMETER.OFF))
+                Chart1.Series(SER_COLE2PLOT).Enabled = disp_para(1) And (Variable.para(1) <> PARAMETER.OFF)
         End Select
 
         Select Case Variable.mode_anal
@@ -403,7 +403,7 @@ Partial Public Class Form_Analyzer
     ''' name. The caller passes 1, so the Cole-Cole area must sit at that index.
     ''' </summary>
     Public Sub AutoScaleForCole2Plot(ByVal Target As Chart, ByVal Target_Index As Integer, ByVal _para1_max As Double, ByVal _para1_min As Double, ByVal _para2_max As Double, ByVal _para2_min As Double, ByVal bZoomReset As Boolean)
-        Dim tgtmin, tgtmax, grid, Compare, tgtgridx, tgtgridy As Double
+        Dim tgtmax, grid, Compare, tgtgridy As Double
         Dim Rbuf As Double
         Dim pow2 As Integer
 
@@ -454,7 +454,7 @@ Partial Public Class Form_Analyzer
     ''' </summary>
     Public Function ChangeZoomAutoScaleForCole2Plot(ByVal Target As Chart, ByVal Target_Index As Integer, ByVal centerX As Double, ByVal centerY As Double, ByVal _para1_max As Double, ByVal _para1_min As Double, ByVal _para2_max As Double, ByVal _para2_min As Double) As Boolean
         Dim tgtminX, tgtmaxX, tgtminY, tgtmaxY As Double
-        Dim gridX, gridY, tgtX, tgtY, Rbuf, Rbuf2 As Double
+        Dim gridX, gridY, tgtY, Rbuf, Rbuf2 As Double
         Dim pow As Integer
         Dim bRet As Boolean = False
         Dim side As Double
@@ -544,7 +544,7 @@ Partial Public Class Form_Analyzer
         ' Rows are added from the current row count onward, so repeated calls add only the missing
         ' rows. A point of 0 is treated as the end of data.
         For x = Dgv_ANA.RowCount To _sweep_meas.Count - 1
-            If CBool(_sweep_meas(x).point = 0) Then
+            If _sweep_meas(x).point = 0 Then
                 Exit For
             End If
             Dgv_ANA.Rows.Add()
@@ -596,7 +596,7 @@ Partial Public Class Form_Analyzer
 
         Call MakeSweepMeasList()
         Call InitSweepMeasValueOnly()
-        DirectCast(Cbx_Analyzer_DataNum, ComboBox).Items.Clear()
+        Cbx_Analyzer_DataNum.Items.Clear()
         Variable.RMeasErrorCount = 0
         lblDelaying.Visible = True
         ' The start delay runs before the stop flag is checked. A stop therefore returns False
@@ -615,8 +615,8 @@ Partial Public Class Form_Analyzer
             _DateItem = New ComboItem(_FDT.ToString("yyyy-MM-dd_HH-mm-ss") + "_" + (i + 1).ToString(), _FDT, (i + 1).ToString)
             ' The entry is added and selected even when the measurement failed, so failed sets
             ' remain listed.
-            itemcount = DirectCast(Cbx_Analyzer_DataNum, ComboBox).Items.Add(_DateItem)
-            DirectCast(Cbx_Analyzer_DataNum, ComboBox).SelectedIndex = itemcount
+            itemcount = Cbx_Analyzer_DataNum.Items.Add(_DateItem)
+            Cbx_Analyzer_DataNum.SelectedIndex = itemcount
             If bRet Then
                 ' The repeat interval is waited only after a successful set, and never after the
                 ' last set.

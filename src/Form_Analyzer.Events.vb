@@ -143,7 +143,7 @@ Partial Public Class Form_Analyzer
 
                 ' Output DATA
 
-                Dim list_temp As New List(Of STRUCTURE_SWEEPMEAS)
+                Dim list_temp As List(Of STRUCTURE_SWEEPMEAS)
                 ' Entry i of the combo and entry i of Variable.SweepMeasList must describe the
                 ' same sweep; the file name comes from one and the data from the other.
                 list_temp = Variable.SweepMeasList(i)
@@ -198,10 +198,10 @@ Partial Public Class Form_Analyzer
                 Dim msg As New MsgBoxEx
                 Dim str As String = "" ' Display String
                 Dim str_main As String = String.Format(My.Resources.MsgFileComplete, saveFilelist.Count)
-                str &= My.Resources.MsgFolder.ToString() & vbCrLf
+                str &= My.Resources.MsgFolder & vbCrLf
                 str &= folderPath & vbCrLf
                 str &= vbCrLf
-                str &= My.Resources.MsgFiles.ToString() & vbCrLf
+                str &= My.Resources.MsgFiles & vbCrLf
 
                 For msgcnt As Integer = 0 To saveFilelist.Count - 1
                     str &= saveFilelist(msgcnt) & vbCrLf
@@ -316,10 +316,10 @@ Partial Public Class Form_Analyzer
                 Dim msg As New MsgBoxEx
                 Dim str As String = "" ' Display String
                 Dim str_main As String = String.Format(My.Resources.MsgFileComplete, saveFilelist.Count)
-                str &= My.Resources.MsgFolder.ToString() & vbCrLf
+                str &= My.Resources.MsgFolder & vbCrLf
                 str &= folderPath & vbCrLf
                 str &= vbCrLf
-                str &= My.Resources.MsgFiles.ToString() & vbCrLf
+                str &= My.Resources.MsgFiles & vbCrLf
 
                 For msgcnt As Integer = 0 To saveFilelist.Count - 1
                     str &= saveFilelist(msgcnt) & vbCrLf

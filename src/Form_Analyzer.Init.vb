@@ -19,7 +19,6 @@ Partial Public Class Form_Analyzer
         ' The cursor in use on entry is kept here and put back at the end of the method.
         Dim cur As System.Windows.Forms.Cursor = Me.Cursor
 
-        Dim connection As Boolean = False
         CheckCommandErr()
         Me.Cursor = System.Windows.Forms.Cursors.Arrow
 
@@ -61,9 +60,7 @@ Partial Public Class Form_Analyzer
     ''' Does nothing when there is no connection, so the controls keep whatever they showed before.
     ''' </summary>
     Public Sub InitMeasSetting()
-        Dim connection As Boolean = False
-        connection = CheckConnection()
-        If (connection) Then
+        If (CheckConnection()) Then
             Call SetHeader(ONOFF._OFF)
             ' Data output is set only when it is currently enabled.
             If (dataout_enable = 1) Then
@@ -85,9 +82,7 @@ Partial Public Class Form_Analyzer
     ''' returns False only after the error box has been shown.
     ''' </summary>
     Public Function CheckMeasFreq() As Boolean
-        Dim connection As Boolean = False
-        connection = CheckConnection()
-        If (connection) Then
+        If (CheckConnection()) Then
             Dim freqmin As Double = Double.MinValue
             Dim freqmax As Double = Double.MaxValue
             Dim flagEmpty As Boolean = True
@@ -212,9 +207,7 @@ Partial Public Class Form_Analyzer
         Variable.SweepMeasList.Clear()
 
         For cnt = 0 To (repeat_count - 1)
-            Dim SweepMeasTmp As New List(Of STRUCTURE_SWEEPMEAS)
-            SweepMeasTmp = CopyList(SweepMeas)
-            Variable.SweepMeasList.Add(SweepMeasTmp)
+            Variable.SweepMeasList.Add(CopyList(SweepMeas))
         Next
 
     End Sub
@@ -408,8 +401,8 @@ Partial Public Class Form_Analyzer
 
                 ' A series is shown only when it is flagged for display and its parameter is
                 ' nonzero. Series 3 and 4 are always hidden.
-                SetSerSetting(Chart1, SER_PARA1, If(disp_para(0) And para(0) <> PARAMETER.OFF, True, False), paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Color.LimeGreen)
-                SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Color.Orange)
+                SetSerSetting(Chart1, SER_PARA1, disp_para(0) And para(0) <> PARAMETER.OFF, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Color.LimeGreen)
+                SetSerSetting(Chart1, SER_PARA2, disp_para(1) And para(1) <> PARAMETER.OFF, paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Color.Orange)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(para(2)) & GetParaUnitStr2(para(2)), Color.LightBlue)
                 SetSerSetting(Chart1, SER_PARA4, False, paralabel_All(para(3)) & GetParaUnitStr2(para(3)), Color.Pink)
             Case _MODE_ANALYZE.COLE2PLOT
@@ -426,7 +419,7 @@ Partial Public Class Form_Analyzer
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y2, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
                 ' In Cole-Cole mode only the Cole-Cole series can be shown, and that depends only
                 ' on para(1).
-                SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), "Cole-Cole Plot", Color.LimeGreen)
+                SetSerSetting(Chart1, SER_COLE2PLOT, disp_para(1) And para(1) <> PARAMETER.OFF, "Cole-Cole Plot", Color.LimeGreen)
                 SetSerSetting(Chart1, SER_PARA1, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA1).Color)
                 SetSerSetting(Chart1, SER_PARA2, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA2).Color)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA3).Color)
@@ -451,8 +444,8 @@ Partial Public Class Form_Analyzer
 
                 SetSerSetting(Chart1, SER_COLE2PLOT, False, "Cole-Cole Plot", Chart1.Series(SER_COLE2PLOT).Color)
 
-                SetSerSetting(Chart1, SER_PARA1, If(disp_para(0) And para(0) <> PARAMETER.OFF, True, False), paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Chart1.Series(SER_PARA1).Color)
-                SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Chart1.Series(SER_PARA2).Color)
+                SetSerSetting(Chart1, SER_PARA1, disp_para(0) And para(0) <> PARAMETER.OFF, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Chart1.Series(SER_PARA1).Color)
+                SetSerSetting(Chart1, SER_PARA2, disp_para(1) And para(1) <> PARAMETER.OFF, paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Chart1.Series(SER_PARA2).Color)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(para(2)) & GetParaUnitStr2(para(2)), Chart1.Series(SER_PARA3).Color)
                 SetSerSetting(Chart1, SER_PARA4, False, paralabel_All(para(3)) & GetParaUnitStr2(para(3)), Chart1.Series(SER_PARA4).Color)
             Case _MODE_ANALYZE.COLE2PLOT
@@ -465,7 +458,7 @@ Partial Public Class Form_Analyzer
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._X, paralabel_All(para(0)) & GetParaUnitStr2(para(0)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.MajorTickMark.Enabled, True, "#.00E0")
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y, "-" & paralabel_All(para(1)) & GetParaUnitStr2(para(1)), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.MajorTickMark.Enabled, True, "#.00E0")
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y2, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Double.NaN, Double.NaN, False, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.MajorGrid.Enabled, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.MajorTickMark.Enabled, False, "#.00E0")
-                SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), "Cole-Cole Plot", Chart1.Series(SER_COLE2PLOT).Color)
+                SetSerSetting(Chart1, SER_COLE2PLOT, disp_para(1) And para(1) <> PARAMETER.OFF, "Cole-Cole Plot", Chart1.Series(SER_COLE2PLOT).Color)
                 SetSerSetting(Chart1, SER_PARA1, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA1).Color)
                 SetSerSetting(Chart1, SER_PARA2, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA2).Color)
                 SetSerSetting(Chart1, SER_PARA3, False, paralabel_All(e_Parameter.frequency) & GetParaUnitStr2(e_Parameter.frequency), Chart1.Series(SER_PARA3).Color)
@@ -490,8 +483,8 @@ Partial Public Class Form_Analyzer
 
                 SetSerSetting(Chart1, SER_COLE2PLOT, False, Chart1.Series(SER_COLE2PLOT).LegendText, Chart1.Series(SER_COLE2PLOT).Color)
 
-                SetSerSetting(Chart1, SER_PARA1, If(disp_para(0) And para(0) <> PARAMETER.OFF, True, False), Chart1.Series(SER_PARA1).LegendText, Color.LimeGreen)
-                SetSerSetting(Chart1, SER_PARA2, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), Chart1.Series(SER_PARA2).LegendText, Color.Orange)
+                SetSerSetting(Chart1, SER_PARA1, disp_para(0) And para(0) <> PARAMETER.OFF, Chart1.Series(SER_PARA1).LegendText, Color.LimeGreen)
+                SetSerSetting(Chart1, SER_PARA2, disp_para(1) And para(1) <> PARAMETER.OFF, Chart1.Series(SER_PARA2).LegendText, Color.Orange)
                 SetSerSetting(Chart1, SER_PARA3, False, Chart1.Series(SER_PARA3).LegendText, Color.LightBlue)
                 SetSerSetting(Chart1, SER_PARA4, False, Chart1.Series(SER_PARA4).LegendText, Color.Pink)
             Case _MODE_ANALYZE.COLE2PLOT
@@ -502,7 +495,7 @@ Partial Public Class Form_Analyzer
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._X, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.Title, Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Title, Double.NaN, Double.NaN, False, True, True, True, "#.00E0")
                 SetAxisSetting(Chart1, AREA_COLE2PLOT, AXIS_TYPE._Y2, Chart1.ChartAreas(AREA_COLE2PLOT).AxisY2.Title, Double.NaN, Double.NaN, False, True, True, False, "#.00E0")
-                SetSerSetting(Chart1, SER_COLE2PLOT, If(disp_para(1) And para(1) <> PARAMETER.OFF, True, False), Chart1.Series(SER_COLE2PLOT).LegendText, Color.LimeGreen)
+                SetSerSetting(Chart1, SER_COLE2PLOT, disp_para(1) And para(1) <> PARAMETER.OFF, Chart1.Series(SER_COLE2PLOT).LegendText, Color.LimeGreen)
                 SetSerSetting(Chart1, SER_PARA1, False, Chart1.Series(SER_PARA1).LegendText, Chart1.Series(SER_PARA1).Color)
                 SetSerSetting(Chart1, SER_PARA2, False, Chart1.Series(SER_PARA2).LegendText, Chart1.Series(SER_PARA2).Color)
                 SetSerSetting(Chart1, SER_PARA3, False, Chart1.Series(SER_PARA3).LegendText, Chart1.Series(SER_PARA3).Color)

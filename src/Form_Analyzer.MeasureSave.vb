@@ -432,7 +432,7 @@ Partial Public Class Form_Analyzer
 
             fp.Write(vbCrLf)
 
-            Dim tmp_sweepmeas_Coll As New List(Of STRUCTURE_SWEEPMEAS)
+            Dim tmp_sweepmeas_Coll As List(Of STRUCTURE_SWEEPMEAS)
             tmp_sweepmeas_Coll = SweepMeasList.Item(_index)
             ' The row count comes from Sweep.sweep_num, not from the list, so the selected list
             ' must hold at least that many entries.
@@ -570,7 +570,7 @@ Partial Public Class Form_Analyzer
             fp.Write(vbCrLf)
 
             '====== List data =======
-            Dim tmp_sweepmeas_Coll As New List(Of STRUCTURE_SWEEPMEAS)
+            Dim tmp_sweepmeas_Coll As List(Of STRUCTURE_SWEEPMEAS)
             tmp_sweepmeas_Coll = SweepMeasList.Item(_index)
             For i = 0 To Variable.Sweep.sweep_num - 1
                 ' Invariant culture keeps a dot as the decimal mark, because the comma separates

@@ -90,7 +90,7 @@ Partial Public Class Form_Analyzer
 
     Public Sub DrawGraph(ByVal _sweep_meas As List(Of STRUCTURE_SWEEPMEAS))
         Dim x As Integer
-        Dim divdata As Integer
+        Dim pointCount As Integer
         Dim maxmindefine(3) As Boolean
 
         Select Case Variable.mode_anal
@@ -142,18 +142,18 @@ Partial Public Class Form_Analyzer
                 maxmindefine(1) = False
                 maxmindefine(2) = False
                 maxmindefine(3) = False
-                divdata = _sweep_meas.Count
+                pointCount = _sweep_meas.Count
                 If Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                     Chart1.ChartAreas(AREA_PARAMETER).AxisX.Minimum = 1
-                    Chart1.ChartAreas(AREA_PARAMETER).AxisX.Maximum = divdata
+                    Chart1.ChartAreas(AREA_PARAMETER).AxisX.Maximum = pointCount
                 Else
                     ' This needs at least one entry in _sweep_meas. The smaller end point
                     ' becomes the axis minimum whichever direction the sweep ran.
-                    If (_sweep_meas(0).point < _sweep_meas(divdata - 1).point) Then
+                    If (_sweep_meas(0).point < _sweep_meas(pointCount - 1).point) Then
                         Chart1.ChartAreas(AREA_PARAMETER).AxisX.Minimum = _sweep_meas(0).point
-                        Chart1.ChartAreas(AREA_PARAMETER).AxisX.Maximum = _sweep_meas(divdata - 1).point
+                        Chart1.ChartAreas(AREA_PARAMETER).AxisX.Maximum = _sweep_meas(pointCount - 1).point
                     Else
-                        Chart1.ChartAreas(AREA_PARAMETER).AxisX.Minimum = _sweep_meas(divdata - 1).point
+                        Chart1.ChartAreas(AREA_PARAMETER).AxisX.Minimum = _sweep_meas(pointCount - 1).point
                         Chart1.ChartAreas(AREA_PARAMETER).AxisX.Maximum = _sweep_meas(0).point
                     End If
                 End If
@@ -172,7 +172,7 @@ Partial Public Class Form_Analyzer
                 Variable.avg_V = Double.NaN
                 Variable.avg_T = Double.NaN
 
-                For x = 0 To divdata - 1
+                For x = 0 To pointCount - 1
                     If CheckMeasError(_sweep_meas(x).para1) Then
                         If Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                             ' In time-series mode X is the 1-based sample number, so the axis runs
@@ -329,7 +329,7 @@ Partial Public Class Form_Analyzer
 
                 maxmindefine(0) = False    'false = 再定義; true = 再定義なし
                 maxmindefine(1) = False
-                divdata = _sweep_meas.Count
+                pointCount = _sweep_meas.Count
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.Minimum = Double.NaN
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.Maximum = Double.NaN
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Maximum = Double.NaN
@@ -341,7 +341,7 @@ Partial Public Class Form_Analyzer
                 Variable.avg_V = Double.NaN
                 Variable.avg_T = Double.NaN
 
-                For x = 0 To divdata - 1
+                For x = 0 To pointCount - 1
                     ' A point is plotted only when both para1 and para2 pass the check. Its Y
                     ' value is -para2, and the sweep point travels with it as a second Y value.
                     If (CheckMeasError(_sweep_meas(x).para1) And CheckMeasError(_sweep_meas(x).para2)) Then
@@ -403,7 +403,7 @@ Partial Public Class Form_Analyzer
     ''' name. The caller passes 1, so the Cole-Cole area must sit at that index.
     ''' </summary>
     Public Sub AutoScaleForCole2Plot(ByVal Target As Chart, ByVal Target_Index As Integer, ByVal _para1_max As Double, ByVal _para1_min As Double, ByVal _para2_max As Double, ByVal _para2_min As Double, ByVal bZoomReset As Boolean)
-        Dim tgtmax, grid, Compare, tgtgridy As Double
+        Dim centerX, grid, Compare, tgtgridy As Double
         Dim Rbuf As Double
         Dim pow2 As Integer
 
@@ -415,13 +415,13 @@ Partial Public Class Form_Analyzer
         ' zero width. The centre then falls back to para1_max.
         If grid < (10 ^ -10) Then
             grid = 10 ^ -10
-            tgtmax = _para1_max
+            centerX = _para1_max
         Else
-            tgtmax = (_para1_max + _para1_min) / 2
+            centerX = (_para1_max + _para1_min) / 2
         End If
         ' The centre is kept at 1e-10 or above, so the X window is never centred at or below zero.
-        If tgtmax < 10 ^ -10 Then tgtmax = 10 ^ -10
-        tgtmax = ToRoundUp(tgtmax, Math.Abs(Functions.GetPow(tgtmax)) + 4)
+        If centerX < 10 ^ -10 Then centerX = 10 ^ -10
+        centerX = ToRoundUp(centerX, Math.Abs(Functions.GetPow(centerX)) + 4)
         Compare = GetCompareDouble(_para2_max, _para2_min, True)
         tgtgridy = Compare / 3
         If tgtgridy < (10 ^ -10) Then tgtgridy = 10 ^ -10
@@ -431,15 +431,15 @@ Partial Public Class Form_Analyzer
         pow2 = GetPow(grid)
         grid = ToRoundUp(grid, Math.Abs(pow2))
 
-        Target.ChartAreas(Target_Index).AxisX.Minimum = tgtmax - (grid * 3)
-        Target.ChartAreas(Target_Index).AxisX.Maximum = tgtmax + (grid * 3)
+        Target.ChartAreas(Target_Index).AxisX.Minimum = centerX - (grid * 3)
+        Target.ChartAreas(Target_Index).AxisX.Maximum = centerX + (grid * 3)
         Target.ChartAreas(Target_Index).AxisY.Minimum = -1 * grid * 3
         Target.ChartAreas(Target_Index).AxisY.Maximum = grid * 3
 
         ' These fields reset the zoom state. TickOld = 1 lets the next
         ' ChangeZoomAutoScaleForCole2Plot call apply any grid side other than 1.
         Bairitsu = 1
-        originX = tgtmax
+        originX = centerX
         originY = 0
         TickOld = 1
         If bZoomReset Then
@@ -454,7 +454,7 @@ Partial Public Class Form_Analyzer
     ''' </summary>
     Public Function ChangeZoomAutoScaleForCole2Plot(ByVal Target As Chart, ByVal Target_Index As Integer, ByVal centerX As Double, ByVal centerY As Double, ByVal _para1_max As Double, ByVal _para1_min As Double, ByVal _para2_max As Double, ByVal _para2_min As Double) As Boolean
         Dim tgtminX, tgtmaxX, tgtminY, tgtmaxY As Double
-        Dim gridX, gridY, tgtY, Rbuf, Rbuf2 As Double
+        Dim gridX, gridY, gridMax, Rbuf, Rbuf2 As Double
         Dim pow As Integer
         Dim bRet As Boolean = False
         Dim side As Double
@@ -467,9 +467,9 @@ Partial Public Class Form_Analyzer
         ' For example, ranges of 0.006 and 0.003 give gridX 0.001 and gridY 0.0005. The side is
         ' therefore about 0.001, and a centre of (0.02, 0) gives X from 0.017 to 0.023 before
         ' rounding.
-        If gridX >= gridY Then tgtY = gridX Else tgtY = gridY
-        pow = GetPow(tgtY)
-        side = ToRoundUp(tgtY, Math.Abs(pow) + 3)
+        If gridX >= gridY Then gridMax = gridX Else gridMax = gridY
+        pow = GetPow(gridMax)
+        side = ToRoundUp(gridMax, Math.Abs(pow) + 3)
 
         tgtminX = centerX - (side * 3)
         tgtmaxX = centerX + (side * 3)
@@ -538,9 +538,9 @@ Partial Public Class Form_Analyzer
 
     Public Sub DrawList(ByVal _sweep_meas As List(Of STRUCTURE_SWEEPMEAS))
         Dim x As Integer
-        Dim divdata As Integer
+        Dim pointCount As Integer
 
-        divdata = _sweep_meas.Count
+        pointCount = _sweep_meas.Count
         ' Rows are added from the current row count onward, so repeated calls add only the missing
         ' rows. A point of 0 is treated as the end of data.
         For x = Dgv_ANA.RowCount To _sweep_meas.Count - 1
@@ -552,7 +552,7 @@ Partial Public Class Form_Analyzer
 
         ' This loop is bounded by the list's length, and a zero point ends it where the rows created
         ' above end.
-        For x = 0 To divdata - 1
+        For x = 0 To pointCount - 1
             If _sweep_meas(x).point = 0 Then
                 Exit For
             End If

@@ -2,14 +2,6 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class Form_Analyzer
     Inherits System.Windows.Forms.Form
 
-#Region "Variable"
-#End Region
-
-
-#Region "Declare"
-#End Region
-
-
 #Region "Function"
     ''' <summary>
     ''' axis selects 0 = X, 1 = X2, 2 = Y, 3 = Y2. Any other value changes nothing.

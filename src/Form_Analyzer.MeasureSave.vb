@@ -9,13 +9,6 @@ Imports BatteryImpedanceMeterApplication.Functions
 Partial Public Class Form_Analyzer
     Inherits System.Windows.Forms.Form
 
-#Region "Variable definition for Analyzer (or Meas)"
-    '********* Variable definition for Analyzer (or Meas) **********
-
-    '********* Public Const Variable ************
-
-#End Region
-
     '====== Start  GetMeasureData =======
     Private Function GetMeasureData(ByRef _sweep_meas As List(Of STRUCTURE_SWEEPMEAS)) As Boolean
         ' Measures every sweep point in order, filling para1 to para4 in place. Returns False when

@@ -5,7 +5,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class Form_Analyzer
     Inherits System.Windows.Forms.Form
 
-#Region ""
+#Region "WndProc"
 
     'オーバーライド
     Protected Overrides Sub WndProc(ByRef m As Message)

@@ -326,8 +326,6 @@ Partial Public Class Form_Analyzer
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.Maximum = Double.NaN
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Maximum = Double.NaN
                 Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Minimum = Double.NaN
-                Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Minimum = Double.NaN
-                Chart1.ChartAreas(AREA_COLE2PLOT).AxisY.Maximum = Double.NaN
                 Dim _avg_v_data As New List(Of Double)
                 Dim _avg_t_data As New List(Of Double)
                 Variable.avg_V = Double.NaN

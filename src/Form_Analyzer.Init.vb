@@ -184,9 +184,7 @@ Partial Public Class Form_Analyzer
         End If
 
         For i_cls = 0 To MeasPointMax
-            If (point_cache_enable) Then
-                Variable.SweepMeas(i_cls).point = Variable.SweepMeas(i_cls).point
-            Else
+            If Not (point_cache_enable) Then
                 Variable.SweepMeas(i_cls).point = 0.0
             End If
             Variable.SweepMeas(i_cls).para1 = 0.0
@@ -239,9 +237,8 @@ Partial Public Class Form_Analyzer
         Select Case mode_anal
             Case _MODE_ANALYZE.PARAMETER
                 Me.Cbx_Analyzer_Func.Items.Clear()
-                ' &H5 - 1 is 4, so all five function labels 0..4 are listed. func must therefore
-                ' lie in 0..4.
-                For i = 0 To &H5 - 1
+                ' All five function labels 0..4 are listed, so func must lie in 0..4.
+                For i = 0 To 4
                     Me.Cbx_Analyzer_Func.Items.Add(funclabelStr(i))
                 Next i
                 Me.Cbx_Analyzer_Func.SelectedIndex = func
@@ -266,7 +263,7 @@ Partial Public Class Form_Analyzer
 
                 End If
                 Me.Cbx_Analyzer_Func.Items.Clear()
-                For i = 0 To &H5 - 1
+                For i = 0 To 4
                     ' Only the first two labels are listed. The SelectedIndex below relies on func
                     ' being 0 or 1 at that point.
                     If (i = 0 Or i = 1) Then
@@ -385,8 +382,6 @@ Partial Public Class Form_Analyzer
                 Chart1.ChartAreas(AREA_PARAMETER).Visible = True
                 Chart1.ChartAreas(AREA_COLE2PLOT).Visible = False
 
-                Chart1.ChartAreas(AREA_PARAMETER).AxisX.ScaleView.ZoomReset()
-                Chart1.ChartAreas(AREA_PARAMETER).CursorX.Position = Double.NaN
                 Chart1.ChartAreas(AREA_PARAMETER).AxisX.ScaleView.ZoomReset()
                 Chart1.ChartAreas(AREA_PARAMETER).CursorX.Position = Double.NaN
 

@@ -168,7 +168,7 @@ Partial Public Class Form_Analyzer
                     If CheckMeasError(_sweep_meas(x).para1) Then
                         If Variable.Sweep.sweep_set_mode = _SWEEPNOMMODE.INTERVAL Then
                             ' In time-series mode X is the 1-based sample number, so the axis runs
-                            ' from 1 to sweep_num. Otherwise X is the swept point value.
+                            ' from 1 to the number of points. Otherwise X is the swept point value.
                             Chart1.Series(SER_PARA1).Points.Add(New DataVisualization.Charting.DataPoint(x + 1, _sweep_meas(x).para1))
                         Else
                             Chart1.Series(SER_PARA1).Points.Add(New DataVisualization.Charting.DataPoint(_sweep_meas(x).point, _sweep_meas(x).para1))

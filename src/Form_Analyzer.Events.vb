@@ -739,7 +739,7 @@ Partial Public Class Form_Analyzer
             Case _MODE_ANALYZE.PARAMETER
                 ' Not Use
             Case _MODE_ANALYZE.COLE2PLOT
-                ' Serires Enabled
+                ' Series Enabled
                 If (Chart1.Series(SER_COLE2PLOT).Enabled) Then
 
                     Dim p As DataVisualization.Charting.DataPoint

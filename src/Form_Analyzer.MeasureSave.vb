@@ -389,7 +389,7 @@ Partial Public Class Form_Analyzer
 
             fp.Write(ListSeparatorOptionString(My.Settings.ListSeparatorOption) & sweepmainStr(Sweep.main_source) & "(" & sweepmainunitStr(Sweep.main_source) & ")")
 
-            '====== Start tempolary =======
+            '====== Start temporary =======
             Select Case mode_anal
                 Case _MODE_ANALYZE.COLE2PLOT
                     If para(0) <> PARAMETER.OFF Then
@@ -421,7 +421,7 @@ Partial Public Class Form_Analyzer
                     End If
 
             End Select
-            '====== End of tempolary =======
+            '====== End of temporary =======
 
             fp.Write(vbCrLf)
 

@@ -741,29 +741,29 @@ Public onoffStr() As String = {"OFF", "ON"}
             If IsT = False Then
                 Select Case x
                     Case 1.0E+08
-                        Return 1
+                        Return STATUS_MEAS.OVER_RANGE
                     Case 2.0E+08
-                        Return 2
+                        Return STATUS_MEAS.DRIFT_V
                     Case 3.0E+08
-                        Return 3
+                        Return STATUS_MEAS.CONTACT_ERR_L
                     Case 4.0E+08
-                        Return 4
+                        Return STATUS_MEAS.CONTACT_ERR_H
                     Case 5.0E+08
-                        Return 5
+                        Return STATUS_MEAS.RETURN_CABLE_ERR
                     Case 6.0E+08
-                        Return 6
+                        Return STATUS_MEAS.LIMIT_V
                     Case 7.0E+08
-                        Return 7
+                        Return STATUS_MEAS.OVER_V
                     Case 8.0E+08
-                        Return 8
+                        Return STATUS_MEAS.CONST_CURR_ERR
                     Case 9.0E+08
-                        Return 9
+                        Return STATUS_MEAS.AD_ERR
                     Case 1.0E+09
-                        Return 10
+                        Return STATUS_MEAS.BATTERY_ERR
                     Case 2.0E+09
-                        Return 11
+                        Return STATUS_MEAS.NO_MEAS
                     Case Else
-                        Return 0
+                        Return STATUS_MEAS.NORMAL
                 End Select
             Else
                 ' For temperature only 1E8 to 4E8 are codes, mapped to STATUS_TEMP 1 to 4.
@@ -777,17 +777,17 @@ Public onoffStr() As String = {"OFF", "ON"}
                     Case 4.0E+08        'XAAADBCC OVERR
                         Return 4
                     Case Else
-                        Return 0
+                        Return STATUS_TEMP.NORMAL
                 End Select
             End If
         Else
             ' Text that does not parse as a number gives FORMAT_ERR: 12 for measurements, 5 for
             ' temperature.
             If IsT = False Then
-                Return 12
+                Return STATUS_MEAS.FORMAT_ERR
 
             Else
-                Return 5
+                Return STATUS_TEMP.FORMAT_ERR
 
             End If
         End If
@@ -887,14 +887,14 @@ Public onoffStr() As String = {"OFF", "ON"}
         Else
             ' Only the 30Ω range is shown in ohms. Every other range is scaled to milliohms
             ' (E-03).
-            If range = 6 Then
+            If range = _RANGE_VAL.ohm_30 Then
                 con = 10 ^ (posdata + 0)
                 m = "E+00"
                 dm = dm * con
                 ITm = CInt(Fix(dm))
                 DTm = CInt((dm - ITm) * DotArr(range))
                 If 0 <= ITm And ITm < 10 Then dotstr = AddDotArr(range) & " "
-            ElseIf range = 5 Then
+            ElseIf range = _RANGE_VAL.ohm_3 Then
                 con = 10 ^ (posdata + 3)
                 m = "E-03"
                 dm = dm * con
@@ -950,7 +950,7 @@ Public onoffStr() As String = {"OFF", "ON"}
         Dim noError As Boolean = False
         InterfaceLib.WriteReadData("*ESR?", ans, TimeoutDefault)
 
-        val = Functions.StringToInteger(ans, sts) And &H30
+        val = Functions.StringToInteger(ans, sts) And (ESR.CME Or ESR.EXE)
 
         If val = 0 Then
             noError = True

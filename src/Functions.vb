@@ -523,7 +523,7 @@ Public Class Functions
     ''' <remarks></remarks>
     Public Shared Function ToRadian(ByVal Degrees As Double) As Double
         ' The factor is pi / 180, so 180 degrees gives pi.
-        Return 0.017453292519943295 * Degrees
+        Return DEG2RAD * Degrees
     End Function
 
     ''' <summary>
@@ -559,15 +559,15 @@ Public Class Functions
             ' Case values are not PBST codes: 0 sends NORMAL, 1 PAUSED and 2 ERROR; other values
             ' are ignored.
             Select Case ProgressbarState
-                Case 0  'CUSTOM_UI.PBST_NORMAL 
+                Case PROGRESSBAR_STATE.Normal
                     CUSTOM_UI.SendMessage(New Runtime.InteropServices.HandleRef(Progress_bar, Progress_bar.Handle),
                                           CUSTOM_UI.PBM_SETSTATE, CUSTOM_UI.PBST_NORMAL, IntPtr.Zero)
 
-                Case 1  'CUSTOM_UI.PBST_PAUSED
+                Case PROGRESSBAR_STATE.Pause
                     CUSTOM_UI.SendMessage(New Runtime.InteropServices.HandleRef(Progress_bar, Progress_bar.Handle),
                                           CUSTOM_UI.PBM_SETSTATE, CUSTOM_UI.PBST_PAUSED, IntPtr.Zero)
 
-                Case 2   'CUSTOM_UI.PBST_ERROR
+                Case PROGRESSBAR_STATE.Err
                     CUSTOM_UI.SendMessage(New Runtime.InteropServices.HandleRef(Progress_bar, Progress_bar.Handle),
                                           CUSTOM_UI.PBM_SETSTATE, CUSTOM_UI.PBST_ERROR, IntPtr.Zero)
 

@@ -50,9 +50,9 @@ Module InterfaceLib
     Public Function WriteReadData(ByVal snddata As String, ByRef rcvdata As String, ByVal timeout As Long) As Boolean
         Dim result As Boolean = False
 
-        ' Only a 5000 ms timeout is short-circuited; any other timeout, e.g. 3000, still calls
+        ' Only TimeoutDefault is short-circuited; any other timeout, e.g. 3000, still calls
         ' SendAndReceiveData with no instrument connected.
-        If connect_instrument = False And timeout = 5000 Then
+        If connect_instrument = False And timeout = TimeoutDefault Then
             rcvdata = ""
             Return True
         End If

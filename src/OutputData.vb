@@ -103,7 +103,7 @@ Module OutputData
                     book = app.ActiveWorkbook
                     ' Mode 0 adds a new sheet. Other Excel modes write into the current sheet,
                     ' starting at the active cell.
-                    If outputmode = 0 Then
+                    If outputmode = OUTPUT_MODE.EXCEL_new Then
                         sheets = book.Worksheets    'シートを追加する
                         sheet = sheets.Add()
                         ReleaseComObject(sheet)
@@ -227,7 +227,7 @@ Module OutputData
         Dim Is_ok As Boolean = False
 
         outputmode = mode
-        If outputmode = 2 Then
+        If outputmode = OUTPUT_MODE.CSV Then
             Is_ok = OpenFile()
         Else
             Is_ok = OpenExcel()
@@ -246,7 +246,7 @@ Module OutputData
     Public Function OutputStreamLine(ByVal outdata As String) As Boolean
         Dim ret As Boolean = False
 
-        If outputmode = 2 Then
+        If outputmode = OUTPUT_MODE.CSV Then
             Try
                 ' Write errors give False without any message.
                 fp.Write(outdata)
@@ -262,7 +262,7 @@ Module OutputData
     End Function
 
     Public Sub CloseStream()
-        If outputmode = 2 Then
+        If outputmode = OUTPUT_MODE.CSV Then
             ' This is valid only after a file was opened; otherwise fp may be Nothing.
             fp.Close()
         Else

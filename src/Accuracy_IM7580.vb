@@ -57,7 +57,6 @@ Public Class Accuracy_IM7580
     ''' Example: Power 0, Freq 1000, Rate 0 gives 0.608.
     ''' </summary>
     Public Function CalcEa() As Boolean
-        Dim ret As Boolean = True
         Dim K As Double = 0
         Dim Eainc As Double = 0
         Try
@@ -109,14 +108,13 @@ Public Class Accuracy_IM7580
             ErrorMessage = ex.Message
             Return False
         End Try
-        Return ret
+        Return True
     End Function
 
     ''' <summary>
     ''' Example: Power -10, Rate 2, Freq 1000 gives Zsinc = 3 × 10^0.48 ≈ 9.06 and Zs ≈ 0.529.
     ''' </summary>
     Public Function CalcZs() As Boolean
-        Dim ret As Boolean = True
         Dim K As Double = 0
         Dim Zsinc As Double = 0
         Try
@@ -145,14 +143,13 @@ Public Class Accuracy_IM7580
             ErrorMessage = ex.Message
             Return False
         End Try
-        Return ret
+        Return True
     End Function
 
     ''' <summary>
     ''' Example: Power 0, Rate 0, Freq 1000 gives (30 + 7.5 + 150) / 1000000 = 0.0001875.
     ''' </summary>
     Public Function CalcYo() As Boolean
-        Dim ret As Boolean = True
         Dim K As Double = 0
         Dim Yoinc As Double = 0
         Try
@@ -181,7 +178,7 @@ Public Class Accuracy_IM7580
             ErrorMessage = ex.Message
             Return False
         End Try
-        Return ret
+        Return True
     End Function
 
     ''' <summary>
@@ -190,36 +187,33 @@ Public Class Accuracy_IM7580
     ''' 5.52.
     ''' </summary>
     Public Function CalcEb(ByVal Z As Double) As Boolean
-        Dim ret As Boolean = True
         Try
             Eb = (Zs / Math.Abs(Z) + Yo * Math.Abs(Z)) * 100
         Catch ex As Exception
             ErrorMessage = ex.Message
             Return False
         End Try
-        Return ret
+        Return True
     End Function
 
     Public Function CalcAccurZ() As Boolean
-        Dim ret As Boolean = True
         Try
             AccurZ = Ea + Eb
         Catch ex As Exception
             ErrorMessage = ex.Message
             Return False
         End Try
-        Return ret
+        Return True
     End Function
 
     Public Function CalcAccurPh() As Boolean
-        Dim ret As Boolean = True
         Try
             AccurPh = 0.58 * (Ea + Eb)
         Catch ex As Exception
             ErrorMessage = ex.Message
             Return False
         End Try
-        Return ret
+        Return True
     End Function
 
     ''' <summary>

@@ -835,7 +835,6 @@ Public onoffStr() As String = {"OFF", "ON"}
     ''' </summary>
     Public Function ConvertExp2IsoExp(ByVal value As String, ByVal _para As Integer) As String
 
-        Dim exp As String = value
         Dim pre As String = ""
         Dim pos As String = ""
         Dim posdata As Integer = 0
@@ -935,8 +934,7 @@ Public onoffStr() As String = {"OFF", "ON"}
         If dm = 0.0 Then pm = " "
         ' Positive values take a space in place of "+", so positive and negative readings line up.
         If pm = "+" Then pm = " "
-        exp = pm & dotstr & post & m
-        Return exp
+        Return pm & dotstr & post & m
     End Function
 
     ''' <summary>

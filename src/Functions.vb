@@ -153,7 +153,7 @@ Public Class Functions
             ' Cleared so that a device without a class does not keep the previous device's text.
             DeviceInformation.Clear()
             USB_Win32.SetupDiGetDeviceRegistryProperty(hDevInfo, DeviceInfo, 7, 0, DeviceInformation, 512, DeviceInformationSize) 'SPDRP_CLASS
-            Dim dispstr As String = CType(DeviceInformation.ToString(), String)
+            Dim dispstr As String = DeviceInformation.ToString()
 
             ' Keeps only devices whose class name contains "Ports", matched case-sensitively.
             If Not (dispstr.IndexOf("Ports") < 0) Then
@@ -172,7 +172,7 @@ Public Class Functions
                         ' The same buffer is reused, so dispstr now holds the friendly name, not
                         ' the class.
                         USB_Win32.SetupDiGetDeviceRegistryProperty(hDevInfo, DeviceInfo, 12, 0, DeviceInformation, 512, DeviceInformationSize) 'SPDRP_FRIENDLYNAME
-                        dispstr = CType(DeviceInformation.ToString(), String)
+                        dispstr = DeviceInformation.ToString()
 
                         Dim index As Integer = dispstr.IndexOf("(COM")
                         If index >= 0 Then
@@ -207,9 +207,8 @@ Public Class Functions
     ''' <returns>obtain string value</returns>
     ''' <remarks></remarks>
     Public Shared Function DoubleToString(ByVal DoubleValue As Double, ByVal Format As String, ByVal DecimalOption As DecimalOption) As String
-        Dim tmpString = ""
         ' Invariant culture fixes '.' as the decimal point before it is swapped below.
-        tmpString = DoubleValue.ToString(Format, CultureInfo.InvariantCulture) '日本語対応
+        Dim tmpString As String = DoubleValue.ToString(Format, CultureInfo.InvariantCulture) '日本語対応
         ' Every '.' becomes the chosen mark, while group separators from Format stay ','. 1234.5
         ' with "0.00" and Comma gives "1234,50". An option missing from DecimalOptionString throws
         ' KeyNotFoundException.
@@ -535,15 +534,13 @@ Public Class Functions
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function CopyList(Of T)(ByVal oldList As List(Of T)) As List(Of T)
-        Dim xmlString As String = ""
         Dim sw As New StringWriter()
         ' The round trip yields new objects, so changes to them don't touch the source list. T
         ' must be XML-serializable, public and with a parameterless constructor; only public
         ' read/write members are copied.
         Dim serializer As New XmlSerializer(GetType(List(Of T)))
         serializer.Serialize(sw, oldList)
-        xmlString = sw.ToString()
-        Dim sr As New StringReader(xmlString)
+        Dim sr As New StringReader(sw.ToString())
         Dim retList As List(Of T) = CType(serializer.Deserialize(sr), List(Of T))
         sr.Close()
 

@@ -9,14 +9,12 @@ Module InterfaceLib
     ''' <returns>結果</returns>
     ''' <remarks></remarks>
     Public Function WriteData(ByVal snddata As String) As Boolean
-        Dim result As Boolean = False
         ' With no instrument the write is skipped and still reported as success.
         If connect_instrument = False Then
             Return True
         End If
-        result = Form_Main.SendData(snddata)
 
-        Return result
+        Return Form_Main.SendData(snddata)
     End Function
 
     ''' <summary>
@@ -26,17 +24,13 @@ Module InterfaceLib
     ''' <returns>結果</returns>
     ''' <remarks></remarks>
     Public Function ReadData(ByRef rcvdata As String) As Boolean
-        Dim result As Boolean = False
-
         ' With no instrument, rcvdata is empty and the call reports success.
         If connect_instrument = False Then
             rcvdata = ""
             Return True
         End If
 
-        result = Form_Main.ReceiveData(rcvdata)
-
-        Return result
+        Return Form_Main.ReceiveData(rcvdata)
     End Function
 
     ''' <summary>
@@ -48,17 +42,14 @@ Module InterfaceLib
     ''' <returns>結果</returns>
     ''' <remarks></remarks>
     Public Function WriteReadData(ByVal snddata As String, ByRef rcvdata As String, ByVal timeout As Long) As Boolean
-        Dim result As Boolean = False
-
         ' Only TimeoutDefault is short-circuited; any other timeout, e.g. 3000, still calls
         ' SendAndReceiveData with no instrument connected.
         If connect_instrument = False And timeout = TimeoutDefault Then
             rcvdata = ""
             Return True
         End If
-        result = Form_Main.SendAndReceiveData(snddata, rcvdata, timeout)
 
-        Return result
+        Return Form_Main.SendAndReceiveData(snddata, rcvdata, timeout)
     End Function
 
     ''' <summary>
@@ -70,12 +61,8 @@ Module InterfaceLib
     ''' <returns>memo:ありえない</returns>
     ''' <remarks></remarks>
     Public Function WriteReadDataTest(ByVal snddata As String, ByRef rcvdata As String, ByVal timeout As Long) As Boolean
-        Dim result As Boolean = False
-
         ' No connection check here, unlike WriteReadData.
-        result = Form_Main.Test_SendAndReceiveData(snddata, rcvdata, timeout)
-
-        Return result
+        Return Form_Main.Test_SendAndReceiveData(snddata, rcvdata, timeout)
     End Function
 
     ''' <summary>

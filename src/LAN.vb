@@ -83,7 +83,6 @@ Module LAN
         Dim isdone As Boolean = False
         Dim byte_rcv(65536) As Byte
         Dim nBytes As Integer
-        Dim _rcvText As String
 
         Try
             rcvdata = ""
@@ -91,8 +90,7 @@ Module LAN
             ' callers must poll, and one reply may come back over several calls.
             If objTcpClient.GetStream.DataAvailable Then
                 nBytes = objTcpClient.GetStream.Read(byte_rcv, 0, byte_rcv.Length)
-                _rcvText = System.Text.Encoding.Default.GetString(byte_rcv)
-                rcvdata = _rcvText.Substring(0, nBytes)
+                rcvdata = System.Text.Encoding.Default.GetString(byte_rcv).Substring(0, nBytes)
             End If
             isdone = True
 

@@ -43,7 +43,6 @@ Module OutputData
 
     Public Function OpenFile() As Boolean
         Dim Is_ok As Boolean = False
-        Dim fpath As String = ""
         Dim fname As String = ""
         Dim nowText As String
 
@@ -55,10 +54,9 @@ Module OutputData
         sfd.Title = My.Resources.Resources.Saveas
         sfd.FileName = nowText
         If sfd.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            fpath = sfd.FileName
             ' Overwrites any existing file and writes in Shift_JIS. If the dialog is cancelled, fp
             ' is left unchanged.
-            fp = New System.IO.StreamWriter(fpath, False, System.Text.Encoding.GetEncoding("shift_jis"))
+            fp = New System.IO.StreamWriter(sfd.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
             Is_ok = True
         End If
         Return Is_ok

@@ -60,8 +60,6 @@ Public Class MsgBoxEx
     Public Sub SizeForm()
 
         Dim mgn As Integer = 10
-        Dim locx As Integer = 0
-        Dim locy As Integer = 0
         Dim w As Integer = 0 'width
         Dim h As Integer = 0 'height
 

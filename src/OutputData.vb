@@ -43,7 +43,6 @@ Module OutputData
 
     Public Function OpenFile() As Boolean
         Dim Is_ok As Boolean = False
-        Dim fname As String = ""
         Dim nowText As String
 
         ' The timestamp format has no colons, so it is usable as a Windows file name.
@@ -65,7 +64,6 @@ Module OutputData
     Public Function OpenExcel() As Boolean
         Dim Is_ok As Boolean = False
         Dim ExcelObj As Boolean = True
-        Dim Isinstall_excel As Boolean = False
         Dim xversion As Decimal
 
         Try    'Excelの認識

@@ -253,9 +253,9 @@ Public Class Functions
     ''' <returns>Long Long値</returns>
     ''' <remarks></remarks>
     Public Shared Function StringToLong(ByVal StringValue As String, Optional ByRef Result As Boolean = False) As Long
-        Dim retInteger As Long = 0
-        Result = Long.TryParse(StringValue, retInteger)
-        Return retInteger
+        Dim retLong As Long = 0
+        Result = Long.TryParse(StringValue, retLong)
+        Return retLong
     End Function
 
     ''' <summary>
@@ -340,14 +340,14 @@ Public Class Functions
     ''' empty collection. On a tie the earlier point wins because the test is strict.
     ''' </summary>
     Public Shared Function SearchNearlyDataPoint(ByRef DataPointList As DataPointCollection, XPosition As Double) As DataPoint
-        Dim vaDiff As Double = Double.MaxValue
+        Dim minDiff As Double = Double.MaxValue
         Dim retDataPoint As DataPoint = Nothing
 
         For Each HitPoint As DataPoint In DataPointList
             Dim newDiff As Double = Math.Abs(XPosition - HitPoint.XValue)
-            If newDiff < vaDiff Then
+            If newDiff < minDiff Then
                 retDataPoint = HitPoint
-                vaDiff = newDiff
+                minDiff = newDiff
             End If
         Next
 

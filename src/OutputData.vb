@@ -23,7 +23,7 @@ Module OutputData
     Private sheets = Nothing
     Private sheet = Nothing
     Private cell = Nothing
-    Private range = Nothing
+    Private xlRange = Nothing
     Private col As Integer
     Private row As Integer
 
@@ -63,18 +63,18 @@ Module OutputData
 
     Public Function OpenExcel() As Boolean
         Dim Is_ok As Boolean = False
-        Dim ExcelObj As Boolean = True
+        Dim excelRunning As Boolean = True
         Dim xversion As Decimal
 
         Try    'Excelの認識
             ' With no path, GetObject attaches to a running Excel and throws when none is running.
             app = GetObject(, "Excel.Application") 'Excelは既に起動されているか？ 
         Catch ex As Exception        '起動されていない場合
-            ExcelObj = False            '変数をFalseに
+            excelRunning = False            '変数をFalseに
         End Try
 
         Try  'Excel認識
-            If ExcelObj = False Then            '起動されていない場合
+            If excelRunning = False Then            '起動されていない場合
                 app = CreateObject("Excel.Application") 'Excelを新規で立ち上げる
                 app.Visible = True 'Excelアプリケーションは表示
 
@@ -119,10 +119,10 @@ Module OutputData
             cell = Nothing
             row_offset = 0
 
-            range = sheet.Cells(row, col)
-            range.Activate()
-            ReleaseComObject(range)
-            range = Nothing
+            xlRange = sheet.Cells(row, col)
+            xlRange.Activate()
+            ReleaseComObject(xlRange)
+            xlRange = Nothing
 
             app.ActiveWindow.ScrollRow = row
             xversion = CDec(app.Version.ToString)
@@ -165,18 +165,18 @@ Module OutputData
                 If c > max_column Then c = max_column
                 While True
                     Try
-                        range = sheet.Cells(row + row_offset, c)
-                        range.Value = values(i)
-                        ReleaseComObject(range)  'EXCELオブジェクト解放
-                        range = Nothing
+                        xlRange = sheet.Cells(row + row_offset, c)
+                        xlRange.Value = values(i)
+                        ReleaseComObject(xlRange)  'EXCELオブジェクト解放
+                        xlRange = Nothing
                     Catch ex As System.Runtime.InteropServices.COMException
                         ' On this one error code the write is retried immediately and without
                         ' limit. Any other COMException goes to the handler below, which reports
                         ' it and returns False.
                         If ex.ErrorCode = Convert.ToInt32("800AC472", 16) Then
-                            If Not IsNothing(range) Then
-                                ReleaseComObject(range)
-                                range = Nothing
+                            If Not IsNothing(xlRange) Then
+                                ReleaseComObject(xlRange)
+                                xlRange = Nothing
                             End If
                             Continue While
                         End If
@@ -264,9 +264,9 @@ Module OutputData
         Else
             ' References are released but Quit is not called, so Excel and the workbook stay open
             ' for the user.
-            If range IsNot Nothing Then
-                ReleaseComObject(range)
-                range = Nothing
+            If xlRange IsNot Nothing Then
+                ReleaseComObject(xlRange)
+                xlRange = Nothing
             End If
             If cell IsNot Nothing Then
                 ReleaseComObject(cell)

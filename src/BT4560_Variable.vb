@@ -869,11 +869,11 @@ Public onoffStr() As String = {"OFF", "ON"}
         ' V and T are scaled to base units and then formatted with a fixed number of decimals (F5
         ' and F1).
         If _para = PARAMETER.V Or _para = PARAMETER.T Then
-            con = 10 ^ (posdata - 0)
+            con = 10 ^ posdata
             dm = dm * con
             m = "E+00"
         ElseIf _para = PARAMETER.PH Then
-            con = 10 ^ (posdata - 0)
+            con = 10 ^ posdata
             m = "E+00"
             dm = dm * con
             ' Phase is split into an integer part and 3 decimals, for example 12.3456 gives ITm=12
@@ -887,7 +887,7 @@ Public onoffStr() As String = {"OFF", "ON"}
             ' Only the 30Ω range is shown in ohms. Every other range is scaled to milliohms
             ' (E-03).
             If range = _RANGE_VAL.ohm_30 Then
-                con = 10 ^ (posdata + 0)
+                con = 10 ^ posdata
                 m = "E+00"
                 dm = dm * con
                 ITm = CInt(Fix(dm))

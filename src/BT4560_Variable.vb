@@ -144,7 +144,7 @@ Module Variable
         FORMAT_ERR = 5
     End Enum
 
-    ' ===== GBIP status
+    ' ===== GPIB status
     Public Enum ESR
         ''' <summary>
         ''' Bit weights of the IEEE 488.2 standard event status register. CheckCommandErr masks CME
@@ -308,7 +308,7 @@ Module Variable
 #End Region
 
 #Region "Enum for Analyze"
-    ' ===== Analyz Mode
+    ' ===== Analyze Mode
     Public Enum _MODE_ANALYZE
         NONE = 0
         PARAMETER = 1
@@ -559,7 +559,7 @@ Public paralabel_Cole2Plot() As String = {"R", "X"}
 Public paracmd() As String = {"OFF", "Z", "R", "X", "V", "θ", "T"}
 Public onoffStr() As String = {"OFF", "ON"}
 
-    ' Level Stirng
+    ' Level String
     Public levelStr() As String = {"V", "CV", "CC"}
     Public levelStr_IM7580() As String = {"P", "V", "I"}
 
@@ -879,7 +879,7 @@ Public onoffStr() As String = {"OFF", "ON"}
             ' Phase is split into an integer part and 3 decimals, for example 12.3456 gives ITm=12
             ' and DTm=346, shown as "12.346". Leading spaces keep values under 100 at the same
             ' width.
-            ITm = CInt(Fix(dm)) ' remove.Below the decimal point
+            ITm = CInt(Fix(dm)) ' drop the fraction
             DTm = CInt((dm - ITm) * DotArr(2))
             If 0 <= ITm And ITm < 10 Then dotstr = "  "
             If 10 <= ITm And ITm < 100 Then dotstr = " "

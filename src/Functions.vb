@@ -473,7 +473,7 @@ Public Class Functions
     ''' </summary>
     ''' <param name="val1"></param>
     ''' <param name="val2"></param>
-    ''' <param name="bAbs">絶対値比較の場合、 True for 絶対値比較　絶対値比較なら True</param>
+    ''' <param name="bAbs">絶対値比較なら True</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function GetCompareDouble(val1 As Double, val2 As Double, bAbs As Boolean) As Double

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class MsgBoxEx
 
-    'DialogResult values
+    'Button set values
     Enum ShowMsgButtons
         OkOnly = 0
         ContinueCancel = 1

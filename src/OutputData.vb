@@ -28,7 +28,7 @@ Module OutputData
     Private row As Integer
 
     ''' <summary>
-    ''' Releases a COM object; an object that is not COM (a stand-in) has nothing to release.
+    ''' Releases a COM object; an object that is not COM has nothing to release.
     ''' </summary>
     Private Sub ReleaseComObject(ByVal o As Object)
         If System.Runtime.InteropServices.Marshal.IsComObject(o) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(o)

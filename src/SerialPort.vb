@@ -154,7 +154,7 @@ Module SerialPort
 
 
     ' *************************************
-    '   SerialPort_ReceiveData for the only Receive
+    '   Test_SerialPort_ReceiveData for the only Receive
     ' *************************************
     Function Test_SerialPort_ReceiveData(ByRef rcvdata As String) As Boolean
         Dim myportstatus As Boolean = False

@@ -40,7 +40,7 @@ Namespace My
                     Exit Sub
                 Else
                     ' Quit application
-                    e.Cancel = True         ' Quit application
+                    e.Cancel = True
                     Exit Sub
                 End If
             End Try

@@ -749,7 +749,7 @@ Partial Public Class Form_Analyzer
                     Dim mousePoint As Point = New Point(e.X, e.Y)
 
                     Try
-                        p = SearchNearlyDataPoint(Chart1.Series(SER_COLE2PLOT).Points, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.PixelPositionToValue(e.X))
+                        p = SearchNearestDataPoint(Chart1.Series(SER_COLE2PLOT).Points, Chart1.ChartAreas(AREA_COLE2PLOT).AxisX.PixelPositionToValue(e.X))
                     Catch ex As ArgumentException
                         Exit Sub
                     Catch ex As Exception

@@ -339,7 +339,7 @@ Public Class Functions
     ''' Returns the point whose X is closest to XPosition, found by linear scan, or Nothing for an
     ''' empty collection. On a tie the earlier point wins because the test is strict.
     ''' </summary>
-    Public Shared Function SearchNearlyDataPoint(ByRef DataPointList As DataPointCollection, XPosition As Double) As DataPoint
+    Public Shared Function SearchNearestDataPoint(ByRef DataPointList As DataPointCollection, XPosition As Double) As DataPoint
         Dim minDiff As Double = Double.MaxValue
         Dim retDataPoint As DataPoint = Nothing
 

@@ -12,11 +12,7 @@ Partial Public Class Form_Analyzer
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The base Dispose sits in Finally so the form is still released if disposing the
-        ' component container throws.
         Try
-            ' Managed components are released only on an explicit Dispose; components stays
-            ' Nothing when the designer added no non-visual components.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
@@ -28,10 +24,6 @@ Partial Public Class Form_Analyzer
     'Windows フォーム デザイナで必要です。
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' Assigning a new control to any WithEvents field moves its Handles event handlers from the
-    ''' old instance to the new one.
-    ''' </summary>
     Friend WithEvents Btn_ANA_trig As System.Windows.Forms.Button
     Friend WithEvents Btn_ANA_scale As System.Windows.Forms.Button
     Friend WithEvents Tab_ANA As System.Windows.Forms.TabControl

@@ -170,8 +170,7 @@ Public Class Form_MEAS_Interval
     '
     Private Sub Form_MEAS_Interval_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' A run in progress stops as with Stop.
-        flag_meascheck = False
-        Variable_lib.TmrStop()
+        Btn_MEAS_measstop_Click(sender, e)
         Call Variable_lib.SetTrig(trigger)
     End Sub
 End Class

@@ -721,8 +721,7 @@ Public Class Form_MEAS_Sweep
     Private Sub Form_MEAS_Sweep_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Runs on every close, including Cancel, after the trigger was forced to EXT at load and in
         ' each run. A run in progress stops as with Stop, so no later run forces it again.
-        flag_meascheck = False
-        Variable_lib.TmrStop()
+        Btn_MEAS_measstop_Click(sender, e)
         Call Variable_lib.SetTrig(trigger)
     End Sub
 End Class
